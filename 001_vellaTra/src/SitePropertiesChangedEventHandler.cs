@@ -1,0 +1,7 @@
+namespace vellaTra
+{
+    using System.Runtime.InteropServices;
+
+    [ComVisible(false)]
+    public delegate void SitePropertiesChangedEventHandler(object sender, SitePropertiesChangedEventArgs e);
+}

@@ -1,0 +1,11 @@
+using System.Runtime.InteropServices;
+
+namespace brimefen
+{
+    /// <summary>
+    /// Hidden from the type library; handler for the HookOn event.
+    /// </summary>
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    [ComVisible(false)]
+    public delegate void _IHandSetEvents_HookOnEventHandler();
+}

@@ -1,0 +1,10 @@
+namespace rensano
+{
+    using System.Runtime.InteropServices;
+
+    /// <summary>
+    /// Matches _ICallEvents.OnHold, which carries no arguments.
+    /// </summary>
+    [ComVisible(false)]
+    public delegate void _ICallEvents_OnHoldEventHandler();
+}
