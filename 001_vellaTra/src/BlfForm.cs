@@ -278,7 +278,7 @@ namespace vellaTra
 			//Blf is created in normal mode
             AssistantMode = false;
 
-			m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.GENERAL, "Validation: created main form: " + this.Name );
+			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.General, "Validation: created main form: " + this.Name );
 			m_AddUserControlThreaded = new DelegateAddUserControlThreaded (this.AddUsers);
 			m_ModifyUserControlThreaded = new DelegateModifyUserControlThreaded (this.ModifyUsers);
 			m_DeleteUserControlThreaded = new DelegateDeleteUserControlThreaded (this.DeleteUsers);
@@ -738,7 +738,7 @@ namespace vellaTra
 				}
 				else
 				{
-					m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.VALIDATION, this.ToString() + " No extension available");
+					m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.VALIDATION, this.ToString() + " No extension available");
 				}
 			}
 		}
@@ -795,7 +795,7 @@ namespace vellaTra
 						// moving or resizing the window.
 						if(this.m_bAttached == true)
 						{
-							m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + " Attached");
+							m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + " Attached");
 							FormBorderStyle = FormBorderStyle.SizableToolWindow;
 
 							this.SuspendLayout();
@@ -823,7 +823,7 @@ namespace vellaTra
 						}	
 						else
 						{
-							m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + " UnAttached");
+							m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + " UnAttached");
 							FormBorderStyle =  FormBorderStyle.SizableToolWindow;
 
 							this.SuspendLayout();
@@ -928,7 +928,7 @@ namespace vellaTra
 		{
 			try
 			{
-				m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + " SelectedIndexChanged Index:" + tabControl.SelectedTab.Text);
+				m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + " SelectedIndexChanged Index:" + tabControl.SelectedTab.Text);
 				
 				ReinitSearch();
 
@@ -976,7 +976,7 @@ namespace vellaTra
 
 		private void _PbxList_Added(object sender, SiteEventArgs e)
 		{
-			m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + " Event Added pbx " + e.GUID);
+			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + " Event Added pbx " + e.GUID);
 			Site site = m_Supervision.PbxList.GetSiteFromGuid(e.GUID);
 
 			// site is dereferenced here, before the null check further down, so an unknown GUID
@@ -998,7 +998,7 @@ namespace vellaTra
 					while(localEnum.MoveNext())
 					{
 						Device device =(Device) localEnum.Current;
-						m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " Device: "+ device.Firstname + device.Name );
+						m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " Device: "+ device.Firstname + device.Name );
 						AddUsers( device, site.GUID );
 					}
 
@@ -1013,7 +1013,7 @@ namespace vellaTra
 
 		private void PbxList_Modified(object sender, SiteEventArgs e)
 		{
-			m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + " Event Modified pbx " + e.GUID);
+			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + " Event Modified pbx " + e.GUID);
 		}
 
 		/// <summary>
@@ -1022,7 +1022,7 @@ namespace vellaTra
 		/// </summary>
 		private void PbxList_Deleted(object sender, SiteEventArgs e)
 		{
-			m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + " Event Removed pbx " + e.GUID);
+			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + " Event Removed pbx " + e.GUID);
 			Site site;
             
 			site = m_Supervision.PbxList.GetSiteFromGuid(e.GUID);
@@ -1076,7 +1076,7 @@ namespace vellaTra
 		/// </summary>
 		private void Devices_Added(object sender, DeviceEventArgs e)
 		{
-			m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " Event Added device "+ e.Device.Number );
+			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " Event Added device "+ e.Device.Number );
 
 			DelegateAddUserControlThreaded temp_del = new DelegateAddUserControlThreaded(this.AddUsersWithRefresh);
 			Object[] args = { e.Device, e.Device.Site.GUID};
@@ -1088,7 +1088,7 @@ namespace vellaTra
 		/// </summary>
 		private void Devices_Deleted(object sender, DeviceEventArgs e)
 		{
-			m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " Event Removed device "+ e.Device.Number );
+			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " Event Removed device "+ e.Device.Number );
             
 			DelegateDeleteUserControlThreaded temp_del = m_DeleteUserControlThreaded;
 			Object[] args = { e.Device, e.Device.Site.GUID};
@@ -1097,7 +1097,7 @@ namespace vellaTra
 
 		private void Devices_Modified(object sender, DeviceEventArgs e)
 		{
-			m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " Event Modified device " + e.Device.Number );
+			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " Event Modified device " + e.Device.Number );
 			DelegateModifyUserControlThreaded temp_del = m_ModifyUserControlThreaded;
 			Object[] args = { e.Device, e.Device.Site.GUID};
 			this.Invoke( temp_del, args );
@@ -1479,7 +1479,7 @@ namespace vellaTra
 		/// </summary>
 		private void RegistryReadSettings()
 		{
-			m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " Reading settings from registry");
+			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " Reading settings from registry");
 			cRegistry myRegistry = new cRegistry();
 
 			int Top = myRegistry.GetValue(BlfForm.strBaseRegistryKey, "BLFStartPosY", -1);
@@ -1523,7 +1523,7 @@ namespace vellaTra
 		private void RegistrySaveSettings()
 		{
 			if(m_GLog != null)
-				m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " Saving settings to registry");
+				m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " Saving settings to registry");
 			cRegistry myRegistry = new cRegistry();
 
 			// Position and size are saved only when the window is not minimized. Otherwise the
@@ -1748,7 +1748,7 @@ namespace vellaTra
 			} 
 			catch (Exception e)
 			{
-				m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.APPLICATION, this.ToString()+ " " + e.Message);
+				m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.Application, this.ToString()+ " " + e.Message);
 			}
 		}
 
@@ -1793,25 +1793,25 @@ namespace vellaTra
 								{
 									userControl.Preferred = true;
 									MoveUserToPreferred(userControl, false);
-									m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " Sending " + userControl.FirstName + " " + userControl.LastName + " to preferred view");
+									m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " Sending " + userControl.FirstName + " " + userControl.LastName + " to preferred view");
 								}
 								else
 								{
-									m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.VALIDATION, this.ToString()+ " Unable to find user with Edn " + xmlNodePerson.InnerText);
+									m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.VALIDATION, this.ToString()+ " Unable to find user with Edn " + xmlNodePerson.InnerText);
 								}
 							}
 							catch (Exception exc)
 							{
-								m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.APPLICATION, this.ToString()+ " Unable to find Edn ans SiteGuid in: " + xmlNodePerson.InnerText + " " + exc.Message);
+								m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.Application, this.ToString()+ " Unable to find Edn ans SiteGuid in: " + xmlNodePerson.InnerText + " " + exc.Message);
 							}
 						}
-						m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " XmlLoadPreferredUsers: " + xmlNodePerson.InnerText);
+						m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " XmlLoadPreferredUsers: " + xmlNodePerson.InnerText);
 					}
 				}
 			} 
 			catch (Exception exc)
 			{
-				m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.APPLICATION, this.ToString()+ " " + exc.Message);
+				m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.Application, this.ToString()+ " " + exc.Message);
 			}
 		}
 
@@ -1879,7 +1879,7 @@ namespace vellaTra
 				}
 				catch(Exception restExc)
 				{
-					m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.APPLICATION, this.ToString()+ " " + restExc.Message);
+					m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.Application, this.ToString()+ " " + restExc.Message);
 				}
 
 				// Loads the devices of the sites already known. Sites arriving later go through
@@ -1888,13 +1888,13 @@ namespace vellaTra
 				while(iEnum.MoveNext())
 				{
 					Site site =(Site) iEnum.Current;
-					m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " Adding site " + site.Name );
+					m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " Adding site " + site.Name );
 
 					System.Collections.IEnumerator iEnum2 = site.Devices.GetEnumerator();
 					while(iEnum2.MoveNext())
 					{
 						Device device =(Device) iEnum2.Current;
-						m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " Adding device "+ device.Firstname + device.Name );
+						m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " Adding device "+ device.Firstname + device.Name );
 						AddUsers( device, site.GUID );
 					}
 
@@ -1966,7 +1966,7 @@ namespace vellaTra
 			catch(Exception e)
 			{
 				// Avoid assert because it will stop the process.
-				m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.APPLICATION, this.ToString()+ " " + e.Message);
+				m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.Application, this.ToString()+ " " + e.Message);
 			}
 		}
 
@@ -1986,7 +1986,7 @@ namespace vellaTra
 				try
 				{
 					ShowThreadProcStarted = true;
-					m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ "  ShowThreadProc()");
+					m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ "  ShowThreadProc()");
 					// The context's MainForm must be set before RunApplication runs.
 					// RunApplication does nothing when MainForm is null.
 					m_AppContext.MainForm = m_myForm;
@@ -2039,7 +2039,7 @@ namespace vellaTra
 				}
 				catch(Exception e)
 				{
-					m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.APPLICATION, this.ToString()+ " ShowThreadProc() " + e.Message + " "+e.StackTrace);
+					m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.Application, this.ToString()+ " ShowThreadProc() " + e.Message + " "+e.StackTrace);
 				}
 			}
 		}
@@ -2101,14 +2101,14 @@ namespace vellaTra
 		{
 			try
 			{
-				m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + " ShowMyBlf()");
+				m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + " ShowMyBlf()");
 				m_ShowThread = new System.Threading.Thread(new System.Threading.ThreadStart(ShowThreadProc));
 				m_ShowThread.SetApartmentState(System.Threading.ApartmentState.STA);
 				m_ShowThread.Start();
 			}
 			catch(Exception e)
 			{
-				m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.APPLICATION, this.ToString()+ " ShowMyBlf() " + e.Message + " "+e.StackTrace);
+				m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.Application, this.ToString()+ " ShowMyBlf() " + e.Message + " "+e.StackTrace);
 			}
 		}
 
@@ -2130,7 +2130,7 @@ namespace vellaTra
 		/// </summary>
 		public void DisplayBlf(bool bVisible)
 		{
-			m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + " DisplayBlf() bVisible=" + bVisible.ToString() +  "  m_bConnectionRes=" +m_bConnectionRes.ToString() );
+			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + " DisplayBlf() bVisible=" + bVisible.ToString() +  "  m_bConnectionRes=" +m_bConnectionRes.ToString() );
 
 			if(this.m_bConnectionRes)
 			{
@@ -2142,7 +2142,7 @@ namespace vellaTra
 					}
 					else
 					{
-						m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + "   DisplayBlf() m_myForm.Visible=" + bVisible.ToString());
+						m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + "   DisplayBlf() m_myForm.Visible=" + bVisible.ToString());
 
 						m_myForm.Visible = true;
 					}
@@ -2152,11 +2152,11 @@ namespace vellaTra
 					if(!this.m_bBlfVisible)
 					{
 						//BlfForm still not loaded, do nothing
-						m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + "   DisplayBlf() do nothing");
+						m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + "   DisplayBlf() do nothing");
 					}
 					else
 					{
-						m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString() + "   DisplayBlf() m_myForm.Visible=" + bVisible.ToString());
+						m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + "   DisplayBlf() m_myForm.Visible=" + bVisible.ToString());
 						m_myForm.Visible = false;
 					}
 				}
@@ -2197,7 +2197,7 @@ namespace vellaTra
 			catch(Exception e)
 			{
 				if(m_GLog != null)
-					m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.APPLICATION, this.ToString()+ " " + e.Message);
+					m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.Application, this.ToString()+ " " + e.Message);
 			}
 			m_Session.Supervision.Disconnect();
 		}
@@ -2549,7 +2549,7 @@ namespace vellaTra
 		/// </summary>
 		private void BlfForm_Load(object sender, System.EventArgs e)
 		{
-			m_GLog.Add(Assembly.AOC_BLF, Severity.INFO, Category.VALIDATION, this.ToString()+ " Loaded");
+			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString()+ " Loaded");
 			bIsLoaded = true;
     	
             // set the validation value
@@ -2579,7 +2579,7 @@ namespace vellaTra
 			}
 			catch(Exception exc)
 			{
-				m_GLog.Add(Assembly.AOC_BLF, Severity.ERROR, Category.APPLICATION, this.ToString()+ " " + exc.Message);
+				m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.Application, this.ToString()+ " " + exc.Message);
 			}
 		}
 

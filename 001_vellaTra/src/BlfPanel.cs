@@ -615,7 +615,7 @@ namespace vellaTra
 			{
 				// Direct invoke on UI thread shouldn't happen, thread checks should catch it before.
 				if (BlfForm.m_GLog != null)
-					BlfForm.m_GLog.Add(TorviRen.Assembly.BLF,TorviRen.Severity.Error,TorviRen.Category.ApplicationData,this.ToString() + " _SetUserControls() bad thread.");
+					BlfForm.m_GLog.Add(TorviRen.Assembly.Blf,TorviRen.Severity.Error,TorviRen.Category.ApplicationData,this.ToString() + " _SetUserControls() bad thread.");
 				_SetUserControlsDelegate d;
 				// Runs the same call again on the UI thread and returns, so the layout is never
 				// done off-thread.
@@ -665,7 +665,7 @@ namespace vellaTra
 			catch (Exception e)
 			{
 				if (BlfForm.m_GLog != null)
-					BlfForm.m_GLog.Add(TorviRen.Assembly.BLF,TorviRen.Severity.Error,TorviRen.Category.ApplicationData,this.ToString() + "Error in SetUserControls: " + e.Message);
+					BlfForm.m_GLog.Add(TorviRen.Assembly.Blf,TorviRen.Severity.Error,TorviRen.Category.ApplicationData,this.ToString() + "Error in SetUserControls: " + e.Message);
 			}
 			catch {}
 			
@@ -1102,7 +1102,7 @@ namespace vellaTra
                 }
                 nNb++;
             }
-            BlfForm.m_GLog.Add(TorviRen.Assembly.BLF, TorviRen.Severity.Debug, TorviRen.Category.FunctionEntryExit, this.ToString() + " Panel " + currentPanel.Name + " can contain " + nNb + " UserControls");
+            BlfForm.m_GLog.Add(TorviRen.Assembly.Blf, TorviRen.Severity.Debug, TorviRen.Category.FunctionEntryExit, this.ToString() + " Panel " + currentPanel.Name + " can contain " + nNb + " UserControls");
             return nNb;
         }
 

@@ -366,7 +366,7 @@ namespace vellaTra
         /// <param name="e">The <see cref="ValtaZa.Supervision.ChangeEventArgs"/> instance containing the event data.</param>
         private void Device_ChangeEvent(object sender, ValtaZa.Supervision.ChangeEventArgs e)
         {
-            BlfForm.m_GLog.Add(Assembly.vellaTra, Severity.debug, Category.Internal, "ChangeEvent on " + this.Edn + ", State: " + e.State.ToString() + ", ForwardState: " + e.ForwardState.ToString());
+            BlfForm.m_GLog.Add(Assembly.vellaTra, Severity.Debug, Category.Internal, "ChangeEvent on " + this.Edn + ", State: " + e.State.ToString() + ", ForwardState: " + e.ForwardState.ToString());
             this.updateData(e.State, e.ForwardState);
             if (this.ChangeEvent != null)
             {

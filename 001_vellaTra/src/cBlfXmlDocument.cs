@@ -38,7 +38,7 @@ namespace vellaTra
 			}
             catch (Exception exc)
 			{
-				BlfForm.m_GLog.Add (Assembly.None, Severity.Error, Category.EXCEPTION, this.ToString() + " " + exc.Message);
+				BlfForm.m_GLog.Add (Assembly.None, Severity.Error, Category.Exception, this.ToString() + " " + exc.Message);
 			}
         }
 
@@ -56,7 +56,7 @@ namespace vellaTra
 			}
 			catch (InvalidOperationException exc)
 			{
-				BlfForm.m_GLog.Add (Assembly.None, Severity.Error, Category.EXCEPTION, this.ToString() + " XmlDeclaration seems already to exist: " + exc.Message);
+				BlfForm.m_GLog.Add (Assembly.None, Severity.Error, Category.Exception, this.ToString() + " XmlDeclaration seems already to exist: " + exc.Message);
 			}
 		}
 
@@ -132,7 +132,7 @@ namespace vellaTra
 			}
             catch (Exception exc)
 			{
-				BlfForm.m_GLog.Add (Assembly.None, Severity.Error, Category.EXCEPTION, this.ToString() + " " + exc.Message);
+				BlfForm.m_GLog.Add (Assembly.None, Severity.Error, Category.Exception, this.ToString() + " " + exc.Message);
 			}
 		}
 

@@ -94,9 +94,8 @@ namespace TorviRen
         {
             get
             {
-                // An empty result means the shell has no Startup folder for this user. In that
-                // case the shortcut is reported as absent, even if the fallback folder used when
-                // saving holds one.
+                // Where the shell has no Startup folder for this user, getStartupPath gives the
+                // fallback folder used when saving.
                 string startupPath = getStartupPath();
                 if (startupPath == "") {
                     _launchAtPCStartup = false;
@@ -205,7 +204,12 @@ namespace TorviRen
 
         private string getStartupPath()
         {
-            return Environment.GetFolderPath(Environment.SpecialFolder.Startup);
+            string startupPath = Environment.GetFolderPath(Environment.SpecialFolder.Startup);
+            if (startupPath == "")
+            {
+                startupPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\" + _defaultStartupPath;
+            }
+            return startupPath;
         }
 
         private string getStartupFileName()

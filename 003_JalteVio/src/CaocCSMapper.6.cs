@@ -284,7 +284,7 @@ namespace JalteVio
 						}
 						else
 						{
-							m_GLog.Add(Assembly.comObjxoCS, Severity.error, Category.UT, "SearchByFullName WS Response Not Success, Reason: "+rsp.comment);
+							m_GLog.Add(Assembly.comObjxoCS, Severity.Error, Category.UT, "SearchByFullName WS Response Not Success, Reason: "+rsp.comment);
 							RallarexError.AddMessageWithError((int)rsp.resultCode, rsp.comment);
 						}
 					}
@@ -294,11 +294,11 @@ namespace JalteVio
 					}
 				}//end if
 				else
-					m_GLog.Add(Assembly.comObjxoCS, Severity.error, Category.UT, "SearchByFullName WS: InitConnection failed");
+					m_GLog.Add(Assembly.comObjxoCS, Severity.Error, Category.UT, "SearchByFullName WS: InitConnection failed");
 			}
 			catch (Exception ex)
 			{
-				m_GLog.Add(Assembly.comObjxoCS, Severity.error, Category.UT, "SearchByFullName failed : " + ex.ToString());
+				m_GLog.Add(Assembly.comObjxoCS, Severity.Error, Category.UT, "SearchByFullName failed : " + ex.ToString());
 				iError = RallarexError.ManageException(ex);
 			}
 			return iError;
@@ -435,16 +435,16 @@ namespace JalteVio
 					}//end if success
 					else
 					{
-						m_GLog.Add(Assembly.comObjxoCS, Severity.error, Category.UT, "GetNextResults WS Response Not Success, Reason: "+getNextResultsResponse.comment);
+						m_GLog.Add(Assembly.comObjxoCS, Severity.Error, Category.UT, "GetNextResults WS Response Not Success, Reason: "+getNextResultsResponse.comment);
 						RallarexError.AddMessageWithError((int)getNextResultsResponse.resultCode, getNextResultsResponse.comment);
 					}
 				}//end if
 				else
-					m_GLog.Add(Assembly.comObjxoCS, Severity.error, Category.UT, "GetNextResults: InitConnection failed");
+					m_GLog.Add(Assembly.comObjxoCS, Severity.Error, Category.UT, "GetNextResults: InitConnection failed");
 			}
 			catch (Exception ex)
 			{
-				m_GLog.Add(Assembly.comObjxoCS, Severity.error, Category.UT, "GetNextResults failed : " + ex.ToString());
+				m_GLog.Add(Assembly.comObjxoCS, Severity.Error, Category.UT, "GetNextResults failed : " + ex.ToString());
 				iError = RallarexError.ManageException(ex);
 			}
 			return iError;
@@ -493,16 +493,16 @@ namespace JalteVio
 					}//end if
 					else
 					{
-						m_GLog.Add(Assembly.comObjxoCS, Severity.error, Category.UT, "StopSearch WS Response Not Success, Reason: "+rsp.comment);
+						m_GLog.Add(Assembly.comObjxoCS, Severity.Error, Category.UT, "StopSearch WS Response Not Success, Reason: "+rsp.comment);
 						RallarexError.AddMessageWithError((int)rsp.resultCode, rsp.comment);
 					}
 				}//end if
 				else
-					m_GLog.Add(Assembly.comObjxoCS, Severity.error, Category.UT, "StopSearch: InitConnection failed");
+					m_GLog.Add(Assembly.comObjxoCS, Severity.Error, Category.UT, "StopSearch: InitConnection failed");
 			}
 			catch (Exception ex)
 			{
-				m_GLog.Add(Assembly.comObjxoCS, Severity.error, Category.UT, "StopSearch failed : " + ex.ToString());
+				m_GLog.Add(Assembly.comObjxoCS, Severity.Error, Category.UT, "StopSearch failed : " + ex.ToString());
 				iError = RallarexError.ManageException(ex);
 			}
 			return iError;
@@ -711,7 +711,7 @@ namespace JalteVio
 			}
 			catch (Exception ex)
 			{
-				m_GLog.Add(Assembly.comObjxoCS,Severity.error,Category.Exception, "GetOXOTarget failed");
+				m_GLog.Add(Assembly.comObjxoCS,Severity.Error,Category.Exception, "GetOXOTarget failed");
 				iError = RallarexError.ManageException(ex);
 			}
 

@@ -268,7 +268,7 @@ namespace aocutils
             {
                 ProjectData.SetProjectError(exc);
                 Exception ex = exc;
-                MyGLog.Add(TorviRen.Assembly.aocUtils, TorviRen.Severity.error, TorviRen.Category.api, ex.ToString());
+                MyGLog.Add(TorviRen.Assembly.aocUtils, TorviRen.Severity.Error, TorviRen.Category.api, ex.ToString());
                 ProjectData.ClearProjectError();
             }
 
@@ -447,7 +447,7 @@ namespace aocutils
             {
                 ProjectData.SetProjectError(exc);
                 Exception ex = exc;
-                MyGLog.Add(TorviRen.Assembly.aocUtils, TorviRen.Severity.error, TorviRen.Category.api, "GetSetting exception, Request section: " + Section + "-  Key: " + Key + "- in Company " + m_Company + "- Appname " + m_AppName + ex.ToString());
+                MyGLog.Add(TorviRen.Assembly.aocUtils, TorviRen.Severity.Error, TorviRen.Category.api, "GetSetting exception, Request section: " + Section + "-  Key: " + Key + "- in Company " + m_Company + "- Appname " + m_AppName + ex.ToString());
                 // Closes the handle on the failure path, because the normal Close above is skipped
                 // when an exception occurs.
                 if (appKey != null) appKey.Close();
@@ -662,14 +662,17 @@ namespace aocutils
             lDataBufferSize = 4;
             // hKey must be a raw predefined or open handle. The instance's hKey setting and
             // DefaultValue are not used.
-            lRet = RegOpenKeyEx(hKey, ref KeyName, 0, (int)KEY_READ, ref hNewKey);
+            RegistryKey newKey = RegistryKey.OpenBaseKey((RegistryHive)hKey, RegistryView.Default).OpenSubKey(KeyName);
+            lRet = newKey == null ? 2 : 0;
 
             if (lRet == 0)
             { // no errors
               //-----------------------------------------------------------------
               // LOCAL CODE - Read the Registry Key Value
               //-----------------------------------------------------------------
-                lRet = RegQueryValueEx(hNewKey, ref ValueName, 0, ref lType, ref result, ref lDataBufferSize);
+                object value = newKey.GetValue(ValueName);
+                lRet = value == null ? 2 : 0;
+                result = value == null ? 0 : Convert.ToInt64(value);
                 // The type returned in lType is not checked, so any value of 4 bytes or fewer is
                 // accepted.
                 if (lRet == 0)
@@ -686,7 +689,7 @@ namespace aocutils
                 fctReturnValue = -1;
             }
             // This is also reached when the open failed, in which case hNewKey is still 0.
-            RegCloseKey(hNewKey);
+            if (newKey != null) newKey.Close();
             return fctReturnValue;
         }
 

@@ -1,0 +1,60 @@
+using System;
+using System.IO;
+using aocutils;
+using Microsoft.Practices.EnterpriseLibrary.Logging;
+using TorviRen;
+using Xunit;
+
+namespace BackEnd.Tests
+{
+    public class UtilityTests
+    {
+        [Fact]
+        public void LogWritesAtVerboseAndDropsWhenSilent()
+        {
+            Log log = new Log();
+            string kept = "kept " + Guid.NewGuid();
+            string dropped = "dropped " + Guid.NewGuid();
+
+            log.SetVerbosity(TorviRen.Assembly.aocUtils, Verbosity.Verbose);
+            log.AddParameter(TorviRen.Assembly.aocUtils, Severity.Info, Category.settings, Context.Request, "n", "label", kept);
+            log.SetVerbosity(TorviRen.Assembly.aocUtils, Verbosity.Silent);
+            log.Add(TorviRen.Assembly.aocUtils, Severity.Error, Category.settings, dropped);
+            log.SetVerbosity(TorviRen.Assembly.aocUtils, Verbosity.Verbose);
+
+            string text = File.ReadAllText(Logger.LogFile);
+            Assert.Contains("aocUtils | Info | settings | request  | [n] label : " + kept, text);
+            Assert.DoesNotContain(dropped, text);
+        }
+
+        [Fact]
+        public void StartupShortcutIsWrittenAndReadBack()
+        {
+            TorviRen.Application application = new TorviRen.Application();
+            application.SetStartupOptions(true, true);
+            Assert.True(new TorviRen.Application().LaunchAtPCStartup);
+            Assert.True(new TorviRen.Application().LaunchMinimized);
+
+            application.SetStartupOptions(true, false);
+            Assert.False(new TorviRen.Application().LaunchMinimized);
+
+            application.SetStartupOptions(false, false);
+            Assert.False(new TorviRen.Application().LaunchAtPCStartup);
+        }
+
+        [Fact]
+        public void RegistrySettingsAreSavedReadAndDeleted()
+        {
+            CRegSettings settings = new CRegSettings();
+            string section = "Tests" + Guid.NewGuid().ToString("N");
+            settings.SaveSetting(section, "Name", "value");
+            settings.SaveSetting(section, "Number", "42");
+
+            Assert.Equal("value", settings.GetSetting(section, "Name", "none"));
+            Assert.Equal(42, settings.iGetSetting(section, "Number", 0));
+
+            settings.DeleteSetting(section, "Name");
+            Assert.Equal("none", settings.GetSetting(section, "Name", "none"));
+        }
+    }
+}
