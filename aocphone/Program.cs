@@ -19,6 +19,7 @@ namespace aocphone
         private static int Main()
         {
             AddUtilityCommands();
+            AddLdapCommands();
 
             string line;
             while ((line = Console.ReadLine()) != null)
