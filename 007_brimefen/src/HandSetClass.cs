@@ -56,5 +56,12 @@ namespace brimefen
         [DispId(12)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void NotifyRingingState(int incoming);
+
+        [DispId(3)]
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern int Installed(int port);
+
+        public virtual extern event _IHandSetEvents_HookOnEventHandler HookOnEvent;
+        public virtual extern event _IHandSetEvents_HookOffEventHandler HookOffEvent;
     }
 }

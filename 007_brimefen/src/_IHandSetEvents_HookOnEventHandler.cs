@@ -3,9 +3,8 @@ using System.Runtime.InteropServices;
 namespace brimefen
 {
     /// <summary>
-    /// Hidden from the type library; handler for the HookOn event.
+    /// Handler for the HookOn event.
     /// </summary>
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void _IHandSetEvents_HookOnEventHandler();
 }

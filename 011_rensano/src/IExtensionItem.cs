@@ -55,5 +55,22 @@ namespace rensano
         void TranslateCanonicalNumber([In, MarshalAs(UnmanagedType.BStr)] string strToDial, [MarshalAs(UnmanagedType.BStr)] ref string DialableNumber, [MarshalAs(UnmanagedType.BStr)] ref string CanonicalNumber, int iTranslateOption);
         [DispId(0x1f), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         void SetCountryCode(int newVal);
+        /// <summary>
+        /// Dialing-location settings, the result of the last translation and whether the code given
+        /// to SetCountryCode is a country code. The component's DispIds for these are not known
+        /// from the callers; they take free ids.
+        /// </summary>
+        [DispId(7)]
+        string TelephonyOutsideAccess { [return: MarshalAs(UnmanagedType.BStr)] get; }
+        [DispId(8)]
+        string TelephonyCountryCode { [return: MarshalAs(UnmanagedType.BStr)] get; }
+        [DispId(9)]
+        string TelephonylongDistanceAccess { [return: MarshalAs(UnmanagedType.BStr)] get; }
+        [DispId(10)]
+        string TelephonyAreaCode { [return: MarshalAs(UnmanagedType.BStr)] get; }
+        [DispId(11)]
+        string DialableString { [return: MarshalAs(UnmanagedType.BStr)] get; }
+        [DispId(32)]
+        bool IsCountryCode { get; }
     }
 }

@@ -149,6 +149,24 @@ namespace rensano
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [DispId(33)]
         public virtual extern void DialDigits([MarshalAs(UnmanagedType.BStr)] string DialableDigits);
+
+        public virtual extern event _ICallEvents_AlertingEventHandler Alerting;
+        public virtual extern event _ICallEvents_ClearedEventHandler Cleared;
+        public virtual extern event _ICallEvents_ConferencedEventHandler Conferenced;
+        public virtual extern event _ICallEvents_ConnectedEventHandler Connected;
+        public virtual extern event _ICallEvents_ConsultationAlertingEventHandler ConsultationAlerting;
+        public virtual extern event _ICallEvents_ConsultationClearedEventHandler ConsultationCleared;
+        public virtual extern event _ICallEvents_ConsultationConnectedEventHandler ConsultationConnected;
+        public virtual extern event _ICallEvents_ConsultationOnHoldEventHandler ConsultationOnHold;
+        public virtual extern event _ICallEvents_NewConnectedEventHandler NewConnected;
+        public virtual extern event _ICallEvents_OfferingEventHandler Offering;
+        public virtual extern event _ICallEvents_OnHoldEventHandler OnHold;
+        public virtual extern event _ICallEvents_OnHoldForConsultationEventHandler OnHoldForConsultation;
+        public virtual extern event _ICallEvents_PropertyChangeEventHandler PropertyChange;
+        public virtual extern event _ICallEvents_ReCallingEventHandler ReCalling;
+        public virtual extern event _ICallEvents_ReOfferingEventHandler ReOffering;
+        public virtual extern event _ICallEvents_ReconnectedEventHandler Reconnected;
+        public virtual extern event _ICallEvents_ReplyEventHandler Reply;
     }
     
     /// <summary>
@@ -233,6 +251,8 @@ namespace rensano
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [DispId(10)]
         public virtual extern void set_State(int dID, [In()] int pVal);
+
+        public virtual extern event _IDeviceEvents_StateChangeEventHandler StateChange;
     }
     
     /// <summary>
@@ -323,6 +343,26 @@ namespace rensano
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [DispId(31)]
         public virtual extern void SetCountryCode(int newVal);
+
+        [DispId(7)]
+        public virtual extern string TelephonyOutsideAccess { [return: MarshalAs(UnmanagedType.BStr)] [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] get; }
+        [DispId(8)]
+        public virtual extern string TelephonyCountryCode { [return: MarshalAs(UnmanagedType.BStr)] [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] get; }
+        [DispId(9)]
+        public virtual extern string TelephonylongDistanceAccess { [return: MarshalAs(UnmanagedType.BStr)] [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] get; }
+        [DispId(10)]
+        public virtual extern string TelephonyAreaCode { [return: MarshalAs(UnmanagedType.BStr)] [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] get; }
+        [DispId(11)]
+        public virtual extern string DialableString { [return: MarshalAs(UnmanagedType.BStr)] [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] get; }
+        [DispId(32)]
+        public virtual extern bool IsCountryCode { [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] get; }
+
+        public virtual extern event _IExtensionItemEvents_ConnectionErrorEventHandler ConnectionError;
+        public virtual extern event _IExtensionItemEvents_MonitoringEventHandler Monitoring;
+        public virtual extern event _IExtensionItemEvents_MonitoringStopEventHandler MonitoringStop;
+        public virtual extern event _IExtensionItemEvents_NewCallEventHandler NewCall;
+        public virtual extern event _IExtensionItemEvents_PropertyChangeEventHandler PropertyChange;
+        public virtual extern event _IExtensionItemEvents_ReplyEventHandler Reply;
     }
     
     /// <summary>

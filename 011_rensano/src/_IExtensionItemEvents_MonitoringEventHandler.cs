@@ -5,7 +5,6 @@ namespace rensano
 	/// <summary>
 	/// Handler for Monitoring; parameters must match DispId 1's signature.
 	/// </summary>
-	[global::System.Runtime.InteropServices.TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public delegate void _IExtensionItemEvents_MonitoringEventHandler([MarshalAs(UnmanagedType.BStr)] string Ext);
 }

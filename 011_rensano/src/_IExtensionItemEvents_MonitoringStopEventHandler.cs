@@ -6,6 +6,5 @@ namespace rensano
 	/// Handler for MonitoringStop; parameters must match DispId 2's signature.
 	/// </summary>
 	[ComVisible(false)]
-	[global::System.Runtime.InteropServices.TypeLibType(TypeLibTypeFlags.FHidden)]
 	public delegate void _IExtensionItemEvents_MonitoringStopEventHandler([MarshalAs(UnmanagedType.BStr)] string Ext);
 }

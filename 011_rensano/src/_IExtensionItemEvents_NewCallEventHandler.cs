@@ -5,7 +5,6 @@ namespace rensano
 	/// <summary>
 	/// Handler for NewCall; its int parameter must match DispId 4's signature.
 	/// </summary>
-	[global::System.Runtime.InteropServices.TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public delegate void _IExtensionItemEvents_NewCallEventHandler(int Cref);
 }

@@ -6,6 +6,5 @@ namespace rensano
 	/// Handler for PropertyChange; parameters must match DispId 5's signature.
 	/// </summary>
 	[ComVisible(false)]
-	[global::System.Runtime.InteropServices.TypeLibType(TypeLibTypeFlags.FHidden)]
 	public delegate void _IExtensionItemEvents_PropertyChangeEventHandler(int Property, int Value);
 }

@@ -6,6 +6,5 @@ namespace rensano
 	/// Handler for Reply; both string parameters must match DispId 3's signature.
 	/// </summary>
 	[ComVisible(false)]
-	[global::System.Runtime.InteropServices.TypeLibType(TypeLibTypeFlags.FHidden)]
 	public delegate void _IExtensionItemEvents_ReplyEventHandler([MarshalAs(UnmanagedType.BStr)] string Method, [MarshalAs(UnmanagedType.BStr)] string ReturnCode);
 }

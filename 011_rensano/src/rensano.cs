@@ -228,5 +228,7 @@ namespace rensano {
 		[return: MarshalAs(UnmanagedType.BStr)]
 		[DispId(24), SpecialName]
 		public virtual extern string get_ProviderSwitchInfoExt(int iLine, [MarshalAs(UnmanagedType.BStr), Out] out string pVal2, [MarshalAs(UnmanagedType.BStr), Out] out string pVal3);
+
+		public virtual extern event _IACTEvents_PropertyChangeEventHandler PropertyChange;
 	}
 }
