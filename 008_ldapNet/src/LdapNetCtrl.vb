@@ -200,6 +200,7 @@ Public Class LdapNetCtrl
             m_RequestFinished = True
         Catch e As Exception
             Trace.WriteLine("LDAPNET::DoWork() : " & e.ToString)
+            m_SearchResult = Nothing
             m_RequestFinished = True
             m_LdapResultFound = False
         End Try

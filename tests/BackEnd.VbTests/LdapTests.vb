@@ -55,20 +55,26 @@ Public Class LdapTests
         Return ldap
     End Function
 
+    Private Shared Function Search(ldap As ldapNet.LdapNetCtrl, filter As String) As Integer
+        ldap.search(filter)
+        Do
+            Threading.Thread.Sleep(100)
+        Loop Until ldap.isRequestFinished()
+        Return ldap.getNumberOfResultFound()
+    End Function
+
     <Fact>
     Public Sub AnonymousSearchBySurnamePrefixReturnsOnlyPeopleWithATelephoneNumberSortedByLastThenFirstName()
         Dim ldap = Connect(Server.Port)
         Assert.Equal(0, ldap.testConnection())
-        ldap.search("(sn=Mar*)")
-        Do
-            Threading.Thread.Sleep(100)
-        Loop Until ldap.isRequestFinished()
         Dim names As New List(Of String)
-        For i = 1 To ldap.getNumberOfResultFound()
+        For i = 1 To Search(ldap, "(sn=Mar*)")
             names.Add(ldap.getOneEntry().Split({"#@$!&#"}, StringSplitOptions.RemoveEmptyEntries).Single(Function(p) p.StartsWith("cn:")))
             ldap.findNext()
         Next
         Assert.Equal({"cn:Zoe Marchand", "cn:Anne Martin", "cn:Paul Martin"}, names)
+        ' a filter the server refuses finds nothing, not the previous search's people
+        Assert.Equal(0, Search(ldap, "(sn=Mar*"))
     End Sub
 
     <Fact>
