@@ -71,7 +71,11 @@ namespace PIMPhony.ActPlugin
             instance.gcLock = GCHandle.Alloc(instance);
             instance.pUnk = Marshal.GetIUnknownForObject(instance);
             Guid clsIdT = new Guid("{4BCA5E99-57B8-4D62-8DB0-EFF90D4CA608}");
-            RegisterActiveObject(instance.pUnk, ref clsIdT, (UInt32)0, out instance.dwRegister);
+            try {
+                RegisterActiveObject(instance.pUnk, ref clsIdT, (UInt32)0, out instance.dwRegister);
+            } catch (DllNotFoundException) {
+                // No system COM libraries (Mono): nothing is registered and dwRegister stays -1.
+            }
         }
 
         public static void UnregisterInstance()
@@ -298,9 +302,9 @@ namespace PIMPhony.ActPlugin
         public void ActStoreHistory(ref string ID, ref bool Incomming, ref string Body)
         {
             HistoryType ht = new HistoryType(Incomming ? SystemHistoryType.PhoneCallIncoming : SystemHistoryType.PhoneCallOutgoing);
-            // The history is filed under the contact looked up by the current user's ID. Start and
-            // end are both the moment of the call.
-            Contact ct = GetContactByID(App.ActFramework.CurrentUser.ID);
+            // The history is filed under the contact with the given ID. Start and end are both the
+            // moment of the call.
+            Contact ct = GetContactByID(new Guid(ID));
 
             App.ActFramework.Histories.CreateHistory(
                 ct,                     // Contact regarding the history 
