@@ -819,7 +819,7 @@ namespace Norsafen.Device.Virtual
 
         public bool EnableIntellistand { get { LogWriter.Debug("EnableIntellistand Not Implemented for VirtualDevice"); return false; } set { LogWriter.Debug("EnableIntellistand Not Implemented for VirtualDevice"); } }
 
-        public PowerLevel PowerMode { get { LogWriter.Debug("PowerMode Not Implemented for VirtualDevice"); return PowerLevel.SYSTEM_RECOMMENDED; } set { LogWriter.Debug("PowerMode Not Implemented for VirtualDevice"); } }
+        public PowerLevel PowerMode { get { LogWriter.Debug("PowerMode Not Implemented for VirtualDevice"); return Norsafen.Device.Common.PowerLevel.SYSTEM_RECOMMENDED; } set { LogWriter.Debug("PowerMode Not Implemented for VirtualDevice"); } }
 
         public Hydra.AudioSource AudioSource
         { get { LogWriter.Debug("AudioSource Not Implemented for VirtualDevice"); return Norsafen.Device.Hydra.AudioSource.HANDSET; } set { LogWriter.Debug("AudioSource Not Implemented for VirtualDevice"); } }

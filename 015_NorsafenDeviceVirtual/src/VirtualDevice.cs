@@ -51,8 +51,16 @@ namespace Norsafen.Device.Virtual
             }
         }
 
+        internal class PipeNotConnectedException : System.Exception
+        {
+        }
+
+        internal class PipeWriteFailedException : System.Exception
+        {
+        }
+
         /// <summary>
-        /// This list holds replies to host queries until the matching CommandForMessage call takes
+        /// This list holds replies to host queries until the matching WriteToHIDInternalNoBlocking call takes
         /// them by messageId.
         /// </summary>
         protected volatile ArrayList hostResponseMessages = new ArrayList();
@@ -531,7 +539,7 @@ namespace Norsafen.Device.Virtual
                     Thread queryThread = new Thread(new ParameterizedThreadStart(OnQueryResponseReceivedHandler));
                     queryThread.IsBackground = true;
                     // Each query response is handed to its own background thread, so the pipe
-                    // callback returns right away and a caller blocked in CommandForMessage is not
+                    // callback returns right away and a caller blocked in WriteToHIDInternalNoBlocking is not
                     // holding up the reader.
                     queryThread.Start(fromService);
                     break;
@@ -550,7 +558,7 @@ namespace Norsafen.Device.Virtual
             if (pipeMessage != null)
             {
                 LogWriter.Debug("Handling Query Cmd Message Response: " + pipeMessage.messageId + "id:" + pipeMessage.messageId + " thread: " + Thread.CurrentThread.ManagedThreadId);
-                // The response list is shared with the threads waiting in CommandForMessage, so
+                // The response list is shared with the threads waiting in WriteToHIDInternalNoBlocking, so
                 // adds and removes take _responseLock.
                 lock (_responseLock)
                 {
@@ -591,7 +599,7 @@ namespace Norsafen.Device.Virtual
                     // Enum.Parse here is case-sensitive, so the value must match the BatteryLevel
                     // name exactly.
                     BatteryLevel level = (BatteryLevel)Enum.Parse(typeof(BatteryLevel), pipeMessage.value);
-                    ((BaseVirtualDeviceEvent)DeviceEvents).OnHeadsetStateChanged(new BatteryLevelEventArgs(level));
+                    ((BaseVirtualDeviceEvent)DeviceEvents).OnBatteryLevelChanged(new BatteryLevelEventArgs(level));
                 }
                 else if (pipeMessage.selector.Equals("InConference"))
                 {
@@ -606,7 +614,7 @@ namespace Norsafen.Device.Virtual
                 }
                 else if (pipeMessage.selector.Equals("Audio"))
                 {
-                    ((BaseVirtualDeviceEvent)DeviceEvents).OnHeadsetStateChanged(Boolean.Parse(pipeMessage.value));
+                    ((BaseVirtualDeviceEvent)DeviceEvents).OnMuteStateChanged(Boolean.Parse(pipeMessage.value));
                 }
                 else if (pipeMessage.selector.Equals("VolumeUp") ||
                         pipeMessage.selector.Equals("VolumeDown") ||
@@ -617,19 +625,19 @@ namespace Norsafen.Device.Virtual
                 {
                     if (pipeMessage.selector.Equals("VolumeUp"))
                     {
-                        ((BaseVirtualDeviceEvent)DeviceEvents).OnVolumeUp();
+                        ((BaseVirtualDeviceEvent)DeviceEvents).OnVolumeUpPressed();
                     }
                     else if (pipeMessage.selector.Equals("VolumeDown"))
                     {
-                        ((BaseVirtualDeviceEvent)DeviceEvents).OnVolumeDown();
+                        ((BaseVirtualDeviceEvent)DeviceEvents).OnVolumeDownPressed();
                     }
                     else if (pipeMessage.selector.Equals("VolumeUpHeld"))
                     {
-                        ((BaseVirtualDeviceEvent)DeviceEvents).OnVolumeUpHeld();
+                        ((BaseVirtualDeviceEvent)DeviceEvents).OnVolumeUpPressed();
                     }
                     else if (pipeMessage.selector.Equals("VolumeDownHeld"))
                     {
-                        ((BaseVirtualDeviceEvent)DeviceEvents).OnVolumeDownHeld();
+                        ((BaseVirtualDeviceEvent)DeviceEvents).OnVolumeDownPressed();
                     }
                     else if (pipeMessage.selector.Equals("Talk"))
                     {
@@ -640,7 +648,7 @@ namespace Norsafen.Device.Virtual
                         // Mute is reported on only for the exact text "On". Any other value,
                         // including "on", means off.
                         bool foo = pipeMessage.value.Equals("On") ? true : false;
-                        ((BaseVirtualDeviceEvent)DeviceEvents).OnMuteChanged(foo);
+                        ((BaseVirtualDeviceEvent)DeviceEvents).OnMicMutePressed(foo);
                     }
                     // The button selectors double as HeadsetButton names. After the specific
                     // device event fires, the listener also gets a generic button press.
@@ -652,7 +660,7 @@ namespace Norsafen.Device.Virtual
                 {
                     AudioSenseState state = (AudioSenseState)Enum.Parse(typeof(AudioSenseState), pipeMessage.value);
                     AudioSenseEventArgs args = new AudioSenseEventArgs(state);
-                    ((BaseVirtualDeviceEvent)this.DeviceEvents).OnHeadsetStateChanged(args);
+                    ((BaseVirtualDeviceEvent)this.DeviceEvents).OnAudioSenseChanged(args);
                 }
                 else if (pipeMessage.selector.Equals("DonDoffChange"))
                 {
@@ -759,13 +767,13 @@ namespace Norsafen.Device.Virtual
             }
         }
 
-        internal string CommandForMessage(DevicePipeMessage message)
+        internal string WriteToHIDInternalNoBlocking(DevicePipeMessage message)
         {
             string ret = string.Empty;
 
-            // Only Query messages are accepted. Any other type is logged and yields an empty
+            // Only GET_Value messages are accepted. Any other type is logged and yields an empty
             // string without sending anything.
-            if (message.messageType.Equals(BasePipeMessage.PipeMessageType.Query) == false)
+            if (message.messageType.Equals(BasePipeMessage.PipeMessageType.GET_Value) == false)
             {
                 LogWriter.Error("Incorrect message type for host query command: " + message.selector);
                 return ret;
@@ -792,7 +800,7 @@ namespace Norsafen.Device.Virtual
                 DevicePipeMessage response = null;
 
                 LogWriter.Debug("Sending Query Cmd ID: " + message.messageId + " " + message.selector + " " + message.value);
-                _pipe.SendMessage(BasePipeMessage.toXml(message, typeof(DevicePipeMessage)));
+                if (!_pipe.SendMessage(BasePipeMessage.toXml(message, typeof(DevicePipeMessage)))) throw new PipeWriteFailedException();
 
                 // The first wait is up to 1000 ms. Whether it is signalled or times out, the list
                 // is then polled by id, because the signal may belong to another caller's
@@ -856,7 +864,7 @@ namespace Norsafen.Device.Virtual
             return string.Empty;
         }
 
-        internal Boolean CommandSent(DevicePipeMessage message)
+        internal Boolean AddToSendQueue(DevicePipeMessage message)
         {
             // The state checks come before the type check here, so a wrong-type command still
             // throws when the device is off or out of range.
@@ -870,21 +878,21 @@ namespace Norsafen.Device.Virtual
                 LogWriter.Warn("Device is out of range: " + message.selector);
                 throw new OutOfRangeException();
             }
-            if (message.messageType.Equals(BasePipeMessage.PipeMessageType.Command) == false)
+            if (message.messageType.Equals(BasePipeMessage.PipeMessageType.SET_Value) == false)
             {
                 LogWriter.Error("Incorrect message type for host command: " + message.selector);
                 return false;
             }
             // Commands are fire-and-forget: true means the XML was written to the pipe, not that
             // the peer acted on it.
-            if (_pipe != null)
+            if (_pipe != null && _pipe.IsConnected())
             {
                 string messageBuffer = BasePipeMessage.toXml(message, typeof(DevicePipeMessage));
 
-                _pipe.SendMessage(messageBuffer);
+                if (!_pipe.SendMessage(messageBuffer)) throw new PipeWriteFailedException();
                 return true;
             }
-            return false;
+            throw new PipeNotConnectedException();
         }
 
         #region headset device commands
