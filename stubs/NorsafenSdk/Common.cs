@@ -62,7 +62,7 @@ namespace Norsafen.Device.Common
 
     public enum DeviceType { Headset, Base }
     public enum DeviceEventType { Headset, Base, BaseButton, ATD }
-    public enum DeviceState { Added, Removed }
+    public enum DeviceState { Removed }
     public enum AudioType { NOT_SET, ON, OFF }
     public enum HeadsetType { NOT_SET }
     public enum HeadsetState { NOT_SET, BatteryInfo, InConference }

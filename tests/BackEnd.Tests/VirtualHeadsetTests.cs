@@ -128,13 +128,17 @@ namespace BackEnd.Tests
         }
 
         [Fact]
-        public void QueryIsAnsweredAndUnansweredQueryTimesOut()
+        public void QueryIsAnswered()
         {
             fixture.Answer = "True";
             Assert.True(fixture.Device.HostCommand.Mute);
             Assert.Equal("Mute", fixture.Received.Take().selector);
-
             fixture.Answer = null;
+        }
+
+        [Fact]
+        public void QueryWithNoAnswerTimesOut()
+        {
             DateTime start = DateTime.Now;
             Assert.Equal(AudioType.NOT_SET, fixture.Device.HostCommand.AudioState);
             Assert.True(DateTime.Now - start >= TimeSpan.FromSeconds(1));
