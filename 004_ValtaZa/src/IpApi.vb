@@ -9,7 +9,6 @@ Imports System.Threading
 
 <ComClass("9A37F41E-BC30-43cf-8164-D2E46C73B647", "7EDD5508-22EC-4e5a-9D0E-5F14A69A6739", "5F5AB7A2-33DC-4da2-9F5A-EB097002E2C3")> _
 <ComVisible(True)> _
-<Guid("9A37F41E-BC30-43cf-8164-D2E46C73B647")> _
 Public Class IpApi
     Implements IDisposable
 

@@ -21,7 +21,7 @@ Public Class MailBoxItems
     Public Event Deleted(ByVal MsgId As String)
     Public Event Modified(ByRef mbItem As MailBoxItem)
     Public Event ReadStatusChanged(ByRef mbItem As MailBoxItem, ByVal status As Boolean)
-    Public Event MailBoxStateChanged(ByRef state As MessagesManager.lanralinMessageItemState)
+    Public Event MailBoxStateChanged(ByRef state As MessagesManager.aocMessageItemState)
 
     Private mCol As Collection
     Private mvarCount As Int32
@@ -211,12 +211,12 @@ Public Class MailBoxItems
         End Set
     End Property
 
-    Private _state As MessagesManager.lanralinMessageItemState
-    Public Property State() As MessagesManager.lanralinMessageItemState
+    Private _state As MessagesManager.aocMessageItemState
+    Public Property State() As MessagesManager.aocMessageItemState
         Get
             Return _state
         End Get
-        Set(ByVal Value As MessagesManager.lanralinMessageItemState)
+        Set(ByVal Value As MessagesManager.aocMessageItemState)
             ' Only stores the value. MailBoxStateChanged is raised from server events, not from
             ' this setter.
             If (_state <> Value) Then
@@ -237,7 +237,7 @@ Public Class MailBoxItems
 
     Private Sub OnMailBoxState(ByVal EvtMailBoxState As MessagingService.MailBoxStateEvent) Handles m_Session.OnMailBoxState
 
-        RaiseEvent MailBoxStateChanged(CType(EvtMailBoxState.mailboxState, MessagesManager.lanralinMessageItemState))
+        RaiseEvent MailBoxStateChanged(CType(EvtMailBoxState.mailboxState, MessagesManager.aocMessageItemState))
 
         MyGLog.Add(CType(Assembly.ActMgr, Assembly), CType(Severity.INFO, Severity), CType(Category.NOTY, Category), _
                    "Global State Change, Current State: " & EvtMailBoxState.mailboxState.ToString)

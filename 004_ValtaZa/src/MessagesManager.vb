@@ -18,7 +18,7 @@ Public Class MessagesManager
     End Sub
 
     Public Event Capabilities(ByRef cmd As Wrapper.IMCommands)
-    Public Event StateChanged(ByRef state As lanralinMessageItemState)
+    Public Event StateChanged(ByRef state As aocMessageItemState)
 
     Private mvarAttachment As Attachment
 
@@ -99,7 +99,7 @@ Public Class MessagesManager
         End If
     End Sub
 
-    Public Function Record(ByRef RecItem As RecordItem) As lanralinMessageItemState
+    Public Function Record(ByRef RecItem As RecordItem) As aocMessageItemState
 
         Dim addProgress As Wrapper.IMResult
         Try
@@ -167,7 +167,7 @@ Public Class MessagesManager
         Log_const.MyGLog.Add(Assembly.ValtaZa, Severity.ErrorInfo, Category.gUnitStatusChanged, "Global State Change, Current State: " & EvtMailBoxState.mailboxState.ToString)
     End Sub
 
-    Public Function Hangup() As lanralinMessageItemState
+    Public Function Hangup() As aocMessageItemState
         Dim result As Wrapper.IMResult = Nothing
 
         Try
@@ -198,7 +198,7 @@ Public Class MessagesManager
     ''' <summary>
     ''' Same rule: COM clients see these positions as numbers, so keep the order.
     ''' </summary>
-    Public Enum lanralinMessageItemState
+    Public Enum aocMessageItemState
         Unlogged
         Logged
         Dial

@@ -533,8 +533,6 @@ End Namespace
 #Region "Exported Classes"
 
 <ComVisible(True)> _
-<ClassInterface(ClassInterfaceType.None)> _
-<Guid(MessagingResult.ClassId)> _
 <ComClass(MessagingResult.ClassId, MessagingResult.InterfaceId, MessagingResult.EventsId)> _
 Public Class MessagingResult
     Inherits ValtaZa.MessagingService.RallarexStatus
@@ -608,8 +606,6 @@ Public Class MessagingResult
 End Class
 
 <ComVisible(True)> _
-<ClassInterface(ClassInterfaceType.None)> _
-<Guid(ValtaZa.NotifyOptions.ClassId)> _
 <ComClass(ValtaZa.NotifyOptions.ClassId, ValtaZa.NotifyOptions.InterfaceId, ValtaZa.NotifyOptions.EventsId)> _
 Public Class NotifyOptions
     Inherits ValtaZa.MessagingService.NotifyVoiceMailOptions
@@ -680,8 +676,6 @@ Public Class NotifyOptions
 End Class
 
 <ComVisible(True)> _
-<ClassInterface(ClassInterfaceType.None)> _
-<Guid(RecordDestination.ClassId)> _
 <ComClass(RecordDestination.ClassId, RecordDestination.InterfaceId, RecordDestination.EventsId)> _
 Public Class RecordDestination
     Inherits ValtaZa.MessagingService.IMDestination
@@ -778,7 +772,7 @@ Public Class RecordDestination
 #End Region
 
 End Class
-<ComVisible(True), ClassInterface(ClassInterfaceType.None), Guid(ValtaZa.AcdCall.ClassId), ComClass(ValtaZa.AcdCall.ClassId, ValtaZa.AcdCall.InterfaceId, ValtaZa.AcdCall.EventsId)> _
+<ComVisible(True), ComClass(ValtaZa.AcdCall.ClassId, ValtaZa.AcdCall.InterfaceId, ValtaZa.AcdCall.EventsId)> _
 Public Class AcdCall
     Inherits ValtaZa.PhoneService.AcdCalling
     ''

@@ -13,7 +13,7 @@ Namespace Supervision.Listeners
         Implements IListener
 
 
-        Dim WithEvents service As SupervisionService.XMLServices
+        Dim WithEvents service As XMLServices
         Private m_site As Site
 
         Private m_Hostname As String
@@ -255,7 +255,7 @@ Namespace Supervision.Listeners
                                         ' does not step on after the device list has changed.
                                         m_site.Devices.RemoveDevice(davice)
                                     Else
-                                        m_site.Devices.DoDeviceModified(New Valtaza.DeviceEventArgs(davice))
+                                        m_site.Devices.DoDeviceModified(New DeviceEventArgs(davice))
                                     End If
                                     bFound = True
                                     Exit For
@@ -269,7 +269,7 @@ Namespace Supervision.Listeners
 
                                 Dim newD As New Device("", "", EvtDevice.number, m_site)
                                 m_site.Devices.AddDevice(newD)
-                                m_site.Devices.DoDeviceModified(New Valtaza.DeviceEventArgs(newD))
+                                m_site.Devices.DoDeviceModified(New DeviceEventArgs(newD))
                             End If
                         Case SupervisionService.RallarexDeviceStatus.ADDED
                             ' Unlike the other branches, ADDED does not look for an existing
