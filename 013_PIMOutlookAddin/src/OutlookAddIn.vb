@@ -409,7 +409,7 @@ Partial Public NotInheritable Class OutlookAddIn
                 If IsContactFolderSelected(Folder) Then
                     If gDevelopper Then objFLog.Addlog("SetFolder : '" & Folder.FolderPath & "' selected (no " & CStr(Index) & ").")
 
-                    OutlookContactItems = Folder.Items
+                    WatchContactItems(Folder.Items)
                     Index = Index + 1
 
                 Else
@@ -502,7 +502,7 @@ Partial Public NotInheritable Class OutlookAddIn
             ' afterwards so only one added folder is taken.
             If Len(sValue) > 0 AndAlso sValue <> "0" Then ' Is set to 1 if it is the SBC folder 
                 If gDevelopper Then objFLog.Addlog("    Set event on SBC contacts folder...")
-                OutlookContactItems = Folder.Items
+                WatchContactItems(Folder.Items)
 
                 UpdateKey(HKEY_CURRENT_USER, "Software\Lormevan\4902\Popup\outlook98", "IsNewSBCFolder", "0")
             End If
