@@ -50,7 +50,7 @@ namespace Microsoft.Office.Interop.Outlook
         }
     }
 
-    public class Folders : IEnumerable
+    public class Folders
     {
         private readonly List<MAPIFolder> folders = new List<MAPIFolder>();
         private readonly object parent;
@@ -72,7 +72,7 @@ namespace Microsoft.Office.Interop.Outlook
         public MAPIFolder Add(string Name, OlDefaultFolders Type)
         {
             OlItemType itemType = Type == OlDefaultFolders.olFolderContacts ? OlItemType.olContactItem : OlItemType.olMailItem;
-            MAPIFolder folder = new MAPIFolder(owner, Name, owner.StoreID, owner.FolderPath + "\\" + Name, itemType);
+            MAPIFolder folder = new MAPIFolder(owner, owner.StoreID, owner.FolderPath + "\\" + Name, itemType);
             folders.Add(folder);
             return folder;
         }
@@ -80,20 +80,17 @@ namespace Microsoft.Office.Interop.Outlook
         /// <summary>A new store: a top folder of the session with an id of its own.</summary>
         internal MAPIFolder AddStore(string Name)
         {
-            MAPIFolder store = new MAPIFolder(parent, Name, Guid.NewGuid().ToString("N"), "\\\\" + Name, OlItemType.olMailItem);
+            MAPIFolder store = new MAPIFolder(parent, Guid.NewGuid().ToString("N"), "\\\\" + Name, OlItemType.olMailItem);
             folders.Add(store);
             return store;
         }
-
-        public IEnumerator GetEnumerator() { return folders.GetEnumerator(); }
     }
 
     public class MAPIFolder
     {
-        internal MAPIFolder(object parent, string name, string storeID, string folderPath, OlItemType defaultItemType)
+        internal MAPIFolder(object parent, string storeID, string folderPath, OlItemType defaultItemType)
         {
             Parent = parent;
-            Name = name;
             StoreID = storeID;
             FolderPath = folderPath;
             DefaultItemType = defaultItemType;
@@ -102,7 +99,6 @@ namespace Microsoft.Office.Interop.Outlook
         }
 
         public object Parent { get; private set; }
-        public string Name { get; private set; }
         public string StoreID { get; private set; }
         public string FolderPath { get; private set; }
         public OlItemType DefaultItemType { get; private set; }
@@ -117,8 +113,6 @@ namespace Microsoft.Office.Interop.Outlook
         public event ItemsEvents_ItemAddEventHandler ItemAdd;
         public event ItemsEvents_ItemChangeEventHandler ItemChange;
         public event ItemsEvents_ItemRemoveEventHandler ItemRemove;
-
-        public int Count { get { return items.Count; } }
 
         /// <summary>A new contact of this folder; it joins the folder when it is first saved.</summary>
         public ContactItem Add()
