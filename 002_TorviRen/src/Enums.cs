@@ -118,7 +118,8 @@ namespace TorviRen
         NOTY,
         UT,
         gITI,
-        gUnitStatusChanged
+        gUnitStatusChanged,
+        ProgrammingError
     }
 
     public enum Context

@@ -156,7 +156,7 @@ Public Class Address
 
     Private mvarNumber As String
 
-    Public ReadOnly Property Number() As String
+    Public Property Number() As String
         Get
             If mvarNumber Is Nothing Then
                 mvarNumber = ""
@@ -165,6 +165,10 @@ Public Class Address
             Number = mvarNumber
 
         End Get
+        Set(ByVal Value As String)
+            ' Without an origin the number is set as origin 0.
+            SetNumber(0, Value)
+        End Set
     End Property
 
     Public WriteOnly Property Number(ByVal iOrigin As aocAddressCallOrigin) As String

@@ -7,6 +7,9 @@ Imports TorviRen
 Imports Log_const
 Imports ValtaZa.PhoneService
 Imports ValtaZa.OxoService
+Imports RallarexForwardState = ValtaZa.PhoneService.RallarexForwardState
+Imports RallarexForwardTargetType = ValtaZa.PhoneService.RallarexForwardTargetType
+Imports RallarexStatus = ValtaZa.PhoneService.RallarexStatus
 
 '''-----------------------------------------------------
 '''
@@ -483,7 +486,7 @@ Public Property SwitchEvtPortType() As Integer
         Dim sFullNumber As String
         sFullNumber = strToDial
 
-        m_ToBeTranslateAddress.Number(ValtaZa.Address.aocAddressCallOrigin.Outgoing) = sFullNumber
+        m_ToBeTranslateAddress.Number(ValtaZa.Address.aocAddressCallOrigin.OriginOutbound) = sFullNumber
 
         pTransAddress = m_ToBeTranslateAddress
 
@@ -1290,7 +1293,7 @@ Public ReadOnly Property session() As XMLServices
             ' Only non-text targets go through Address translation, with the dialable form
             ' preferred over the raw input. Text mode sends ForwardAddress unchanged.
             If ForwardMode <> aocForwardModes.Text Then 'avoid unecessary translate for text numbers. 0x100000 OXO text call back.
-                pAddress.Number(ValtaZa.Address.aocAddressCallOrigin.Outgoing) = ForwardAddress
+                pAddress.Number(ValtaZa.Address.aocAddressCallOrigin.OriginOutbound) = ForwardAddress
                 If pAddress.DialableNumber.Length <> 0 Then
                     ForwardedAddress = pAddress.DialableNumber
                 Else
@@ -1676,7 +1679,7 @@ Public Property ExpectServiceStateNotification() As Boolean
             pAddress = New Address
             ' The home number is translated like any outgoing number, and the dialable form is
             ' preferred. A result code of 0 means success.
-            pAddress.Number(ValtaZa.Address.aocAddressCallOrigin.Outgoing) = HomeNumber
+            pAddress.Number(ValtaZa.Address.aocAddressCallOrigin.OriginOutbound) = HomeNumber
             If pAddress.DialableNumber.Length <> 0 Then
                 DialableHomeNumber = pAddress.DialableNumber
             Else

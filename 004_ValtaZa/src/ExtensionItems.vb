@@ -183,7 +183,7 @@ Public Class ExtensionItems
   End Sub
 
   ' Item
-  ReadOnly Property Item(ByVal vntIndexKey As Object) As ExtensionItem
+  Default ReadOnly Property Item(ByVal vntIndexKey As Object) As ExtensionItem
     Get
       Dim ext As ExtensionItem = Nothing
       Try

@@ -14,4 +14,5 @@ Module Log_const
     Public Const LOG_GENERAL = "General"
     Public Const LOG_SECURITY = "Security"
     Public Const LOG_PERFORMANCE = "Performance"
+    Public Const CategoryExtension As Category = Category.General
 End Module

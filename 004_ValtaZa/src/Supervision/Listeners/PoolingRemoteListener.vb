@@ -243,7 +243,7 @@ Public Class PoolingRemoteListener
                     If uSvRes.status IsNot Nothing Then
                         If uSvRes.status.code = 0 Then
 
-                            Dim LogoutResult As New RallarexStatus
+                            Dim LogoutResult As New AppService.RallarexStatus
 
                             ' Logout runs only after unsupervise succeeds. A logout error is
                             ' logged, but the listener still counts as disconnected.
