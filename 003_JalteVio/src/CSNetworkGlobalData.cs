@@ -13,6 +13,8 @@ namespace JalteVio
 
 		public const int TOPOLOGY_MONOSITE = 0;
 		public const int TOPOLOGY_MULTISITE = 1;
+		// The site-type bit of the network's reference site, which serves the others
+		public const int HQ = (int)NodeSiteType.REFERENCE;
 
 		System.Collections.Hashtable m_nodes;
 		NodeId m_localNodeId;

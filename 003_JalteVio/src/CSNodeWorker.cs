@@ -118,7 +118,7 @@ namespace JalteVio
 				RaiseSiteStatusEvent(m_Guid + " -> Get PhoneBook ");
 
 				RallarexPhoneBookDescription[] pabAblePb;
-				RallarexStatus rallarexRet = m_MgtServices.GetPhoneBook( PhoneBookType.OxoPhoneBook, true, out pabAblePb);
+				RallarexStatus rallarexRet = m_MgtServices.GetPhoneBook( (int)PhoneBookType.OxoPhoneBook, true, out pabAblePb);
 				iRet = CSTypeMapping.ConvertStatus(rallarexRet.Status);
 
 				if (iRet == ErrorCodes.ECODE_OK)

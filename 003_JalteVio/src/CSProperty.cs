@@ -46,6 +46,14 @@ namespace JalteVio
 		/// </summary>
 		public const int	PROPERTY_READ_ALL				=	PROPERTY_READ_USER | PROPERTY_READ_ADMIN | PROPERTY_READ_NETWORK;
 		public const int	PROPERTY_WRITE_ALL				=	PROPERTY_WRITE_USER | PROPERTY_WRITE_ADMIN | PROPERTY_WRITE_NETWORK;
+		/// <summary>
+		/// Who may read a value: its owner only, or other users too.
+		/// </summary>
+		public enum PropertyValuePlace
+		{
+			PRIVATE = PROPERTY_READ_USER | PROPERTY_WRITE_USER,
+			PUBLIC_TO_OTHERS = PROPERTY_READ_ALL
+		}
 		
 		protected CSProperty()
 		{

@@ -5,6 +5,8 @@ using GallaRen;
 using GallaRen.OxoServiceWrapper;
 using GallaRen.Service;
 using JalteVio.MgtSrvService;
+using Status = JalteVio.MgtSrvService.Status;
+using RallarexForwardState = GallaRen.OxoServiceWrapper.RallarexForwardState;
 
 namespace JalteVio
 {
@@ -868,7 +870,7 @@ namespace JalteVio
                 e = cs_global.getStringPropertyByName("IPaddress", out strIp, out nMode);
                 RallarexTrace.Trace(" \n guid = " + strGuid + "\n");
                 RallarexTrace.Trace(" \n ipadd = " + strIp + "\n");
-                if (e != 0 || !CSProperty.IsReadable(nMode))
+                if (e != 0 || !CSProperty.IsReadable(nMode, CSProperty.PRIVILAGE_NETWORK))
                 {
                     RallarexTrace.Trace("Guid not available in CSGlobalData");
                 }
@@ -897,7 +899,7 @@ namespace JalteVio
                         // SiteType is saved before the conversion and written back after it, so
                         // the local site type is the one kept in cs_global.
                         e = cs_global.getIntPropertyByName("SiteType", out nSitetype, out nMode);
-                        if (e == 0 && CSProperty.IsReadable(nMode))
+                        if (e == 0 && CSProperty.IsReadable(nMode, CSProperty.PRIVILAGE_NETWORK))
                         {
                             // convert OXOGlobalProperties => CSGlobalData
                             e = ConvertOxoGlobal_GlobalData(oxo_global, cs_global, false);

@@ -3,6 +3,13 @@ using System.Collections;
 using GallaRen;
 using GallaRen.OxoServiceWrapper;
 using GallaRen.OxoService;
+using getOXOuserProfileInvoke = GallaRen.OxoServiceWrapper.getOXOuserProfileInvoke;
+using OXOuserProfileResult = GallaRen.OxoServiceWrapper.OXOuserProfileResult;
+using OXOuserProfile = GallaRen.OxoServiceWrapper.OXOuserProfile;
+using setOXOUserProfileInvoke = GallaRen.OxoServiceWrapper.setOXOUserProfileInvoke;
+using AdminStatus = GallaRen.OxoServiceWrapper.AdminStatus;
+using RallarexGetLicenseResult = GallaRen.OxoServiceWrapper.RallarexGetLicenseResult;
+using RallarexLicenseAppInfo = GallaRen.OxoServiceWrapper.RallarexLicenseAppInfo;
 using JalteVio.PhoneServiceWrapper;
 using JalteVio.AdminService;
 

@@ -142,7 +142,7 @@ namespace JalteVio
 
                 if (rallarexStatus == ErrorCode.RALLAREX_NO_ERROR)
                 {
-                    RallarexStatus statusCode = nodeAccess.mgtSrvService.Logout(nodeAccess.strMgtSrvSessionId);
+                    MgtSrvService.RallarexStatus statusCode = nodeAccess.mgtSrvService.Logout(nodeAccess.strMgtSrvSessionId);
                     rallarexStatus = CSTypeMapping.ConvertStatus(statusCode.Status);
 
                     if (rallarexStatus != ErrorCode.RALLAREX_NO_ERROR)
@@ -933,7 +933,7 @@ namespace JalteVio
             int rallarexStatus = ErrorCode.RALLAREX_INTERNAL_ERROR;
             try
             {
-                RallarexStatus result = null;
+                GallaRen.OxoServiceWrapper.RallarexStatus result = null;
                 OXOGlobalPropertiesInvoke oglPropertiesInvoke = m_oxoServiceFactory.CreateOXOGlobalPropertiesInvoke();
                 oglPropertiesInvoke.oxoGlobalProperties = oxoGlobal;
                 oglPropertiesInvoke.sessionId = m_strAdminSessionId;
@@ -1004,7 +1004,7 @@ namespace JalteVio
                 if (nodeAccess != null)
                 {
                     RallarexTrace.Trace(RallarexErrorLevel_enum.NORMAL_LEVEL, "XmlAdminService.logoutAdmin");
-                    RallarexStatus result = nodeAccess.xmlAdminService.logoutAdmin(nodeAccess.strAdminSessionId);
+                    AdminService.RallarexStatus result = nodeAccess.xmlAdminService.logoutAdmin(nodeAccess.strAdminSessionId);
                     rallarexStatus = result.code;
                     // The session id is cleared only when the logout succeeds.
                     if (rallarexStatus == ErrorCode.RALLAREX_NO_ERROR)
@@ -1039,7 +1039,7 @@ namespace JalteVio
                     {
                         try
                         {
-                            RallarexStatus result = null;
+                            GallaRen.OxoServiceWrapper.RallarexStatus result = null;
                             OXOGlobalPropertiesInvoke oglPropertiesInvoke = nodeAccess.oxoServiceFactory.CreateOXOGlobalPropertiesInvoke();
                             oglPropertiesInvoke.sessionId = nodeAccess.strAdminSessionId;
                             oglPropertiesInvoke.oxoGlobalProperties = oxoGlobal;

@@ -199,7 +199,7 @@ namespace JalteVio
 
                                 int siteType;
                                 int flags;
-                                nRetCode = node.getIntPropertyByName(CSNetworkGlobalData.SITE_TYPE,out siteType, out flags);
+                                nRetCode = node.getIntPropertyByName(CSGlobalData.SITE_TYPE,out siteType, out flags);
                                 if (nRetCode != CSErrors.OK || !CSProperty.IsReadable(flags, GetCurrentPrivilageLevel()))
                                 {
                                     RallarexTrace.Trace("Couldn't get siteType from node");
@@ -209,7 +209,7 @@ namespace JalteVio
                                 // check if the node info flag is set - if not we simply won't update the node as
                                 // it doesn't exist as far as we are concerned
                                 int nodeInfo;
-                                nRetCode = node.getIntPropertyByName(CSNetworkGlobalData.NODE_INFO,out nodeInfo, out flags);
+                                nRetCode = node.getIntPropertyByName(CSGlobalData.NODE_INFO,out nodeInfo, out flags);
                                 if (nRetCode != CSErrors.OK || !CSProperty.IsReadable(flags, GetCurrentPrivilageLevel()))
                                 {
                                     RallarexTrace.Trace("Couldn't get nodeInfo from node");
@@ -997,7 +997,7 @@ namespace JalteVio
             {
                 // Only bits inside SUBSCRIBERTYPE_ALL are accepted; any other bit is rejected with
                 // INVALID_PARAMETER.
-                if ((subscriberTypeMask & (~CSPhoneBookEntry.SUBSCRIBERTYPE_ALL)) != 0)
+                if ((subscriberTypeMask & (~CSPhoneBookEntry.SUBSCRIBER_TYPE_ALL)) != 0)
                 {
                     RallarexTrace.Trace(RallarexTrace.WARNING, "Bad subscriberTypeMask, only bits corresponding to flags defined in CSPhoneBookEntry");
                     nRetCode = CSErrors.INVALID_PARAMETER;
@@ -1029,7 +1029,7 @@ namespace JalteVio
                             {
                                 // The append flag is false only when all subscriber types are
                                 // requested; any narrower mask sets it.
-                                bool appendValue = subscriberTypeMask != CSPhoneBookEntry.SUBSCRIBERTYPE_ALL;
+                                bool appendValue = subscriberTypeMask != CSPhoneBookEntry.SUBSCRIBER_TYPE_ALL;
 
                                 RallarexTrace.Trace(RallarexTrace.VERBOSE, "WS => SessionManager.GetPhoneBook()");
                                 RallarexPhoneBookDescription[] phoneBookDescriptions;
@@ -1187,7 +1187,7 @@ namespace JalteVio
                             // A failed site-type read stops the loop, but the synchronizer below
                             // is still built from whatever server and clients were filled so far,
                             // and nRetCode carries the failure.
-                            nRetCode = node.getIntPropertyByName(CSNetworkGlobalData.SITE_TYPE, out siteType, out flags);
+                            nRetCode = node.getIntPropertyByName(CSGlobalData.SITE_TYPE, out siteType, out flags);
                             if (nRetCode != CSErrors.OK)
                             {
                                 break;
@@ -1196,7 +1196,7 @@ namespace JalteVio
                             if ((siteType & CSNetworkGlobalData.HQ) == CSNetworkGlobalData.HQ)
                             {
                                 //this is the server
-                                node.getStringPropertyByName(CSNetworkGlobalData.GUID, out guid, out flags);
+                                node.getStringPropertyByName(CSGlobalData.GUID, out guid, out flags);
                                 NodeAccess nodeServer;
                                 // nodeServer is used without a check on nRetCode or null, so a
                                 // failed lookup throws here and is caught below.
@@ -1213,7 +1213,7 @@ namespace JalteVio
                             }
                             else
                             {
-                                node.getStringPropertyByName(CSNetworkGlobalData.GUID, out guid, out flags);
+                                node.getStringPropertyByName(CSGlobalData.GUID, out guid, out flags);
                                 NodeAccess nodeClient;
                                 // The same unchecked lookup as for the server; a null nodeClient
                                 // throws when its mgtSrvService is read.

@@ -4,7 +4,6 @@ using System.Web.Services.Protocols;
 using System.Text.RegularExpressions;
 using TorviRen;
 using GallaRen;
-using GallaRen.ErrorMgr;
 using JalteVio.AdminService;
 using JalteVio.MgtSrvService;
 using JalteVio.UdaServiceWrapper;
@@ -553,7 +552,7 @@ namespace JalteVio
 					RallarexCollectiveSpeedDialDescription[] externalSubscribers;
 
 					RallarexTrace.Trace(1, "WS => SessionManager.GetCollectiveSpeedDial()");
-					RallarexStatus status = access.mgtSrvService.GetCollectiveSpeedDial(out externalSubscribers);
+					MgtSrvService.RallarexStatus status = access.mgtSrvService.GetCollectiveSpeedDial(out externalSubscribers);
 					// An empty speed-dial list counts as success, not as an error.
 					if (status.Status == JalteVio.MgtSrvService.Status.EmptyResult)
 					{
@@ -629,7 +628,7 @@ namespace JalteVio
 					if (iError == 0)
 					{
 						RallarexTrace.Trace(1, "WS => SessionManager.SetCollectiveSpeedDial()");
-						RallarexStatus status = access.mgtSrvService.SetCollectiveSpeedDial(externalSubscribers);
+						MgtSrvService.RallarexStatus status = access.mgtSrvService.SetCollectiveSpeedDial(externalSubscribers);
 
 						iError = CSTypeMapping.ConvertStatus(status.Status);
 					}

@@ -8,15 +8,12 @@ using System.Collections;
 using GallaRen;
 using GallaRen.Service;
 using GallaRen.OxoServiceWrapper;
-using GallaRen.ApplicationService;
 
 using TorviRen;
 
 using JalteVio.PhoneServiceWrapper;
 using JalteVio.MgtSrvService;
 using JalteVio.UdaServiceWrapper;
-using JalteVio.ICmtServiceWrapper;
-using JalteVio.IldapServiceWrapper;
 
 using JalteVio.AdminService;
 using JalteVio.AppService;
@@ -157,7 +154,7 @@ namespace JalteVio
               
                 // GetCallingAssembly reports the assembly that created the mapper, not this one.
                 // That tells the trace which application built it.
-                Assembly myAssembly = Assembly.GetCallingAssembly();
+                System.Reflection.Assembly myAssembly = System.Reflection.Assembly.GetCallingAssembly();
                 RallarexTrace.Trace("Building CaocCSMapper");
                 RallarexTrace.Trace("    (" + myAssembly.FullName + ")");
                 RallarexTrace.Trace("    (" + myAssembly.CodeBase + ")");

@@ -1,9 +1,7 @@
 using System;
 using System.Runtime.InteropServices;
-using Accensus;
 using TorviRen;
 using GallaRen;
-using CommonAddImpl;
 
 namespace JalteVio
 {
@@ -72,7 +70,7 @@ namespace JalteVio
       public void SetVerbosity(RallarexTrace.Verbosity verbosity)
       {
         // The verbosity applies only to the OCxCs assembly's entries.
-        m_log.SetVerbosity(TorviRen.Assembly.OCxCs, verbosity);
+        m_log.SetVerbosity(TorviRen.Assembly.OCxCs, (TorviRen.Verbosity)verbosity);
       }
 
       #endregion

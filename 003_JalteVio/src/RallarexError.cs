@@ -28,6 +28,13 @@ namespace JalteVio
 			GallaRen.RallarexError.AddMessageWithError(iError,strMessage);
 		}
 
+		static public int ManageException(Exception ex)
+		{
+			return GallaRen.RallarexError.ManageException(ex);
+		}
+
+		public const int S_OK = GallaRen.RallarexError.S_OK;
+
 		//OSAP constants
 		public const int TSA_SUCCESS = 0;
 		/// <summary>

@@ -424,7 +424,7 @@ namespace JalteVio
                         RallarexTrace.Trace(1,"XmlPhoneService.login");
 
                         // Call login() only once.
-                        RallarexLogonResult loginResult = m_xmlPhoneService.login(userLogin);
+                        PhoneServiceWrapper.RallarexLogonResult loginResult = m_xmlPhoneService.login(userLogin);
 
 						RallarexTrace.Trace("newAddress : " + loginResult.newAddress);
 						RallarexTrace.Trace("newPort : " + loginResult.newPort);

@@ -176,6 +176,16 @@ namespace GallaRen {
         public const int ERROR_UNEXPECTED= 14; // DMDEV00386539 - Erreur interne des Centralized Services (200414)
         /* -------------------- New errors codes from distant service --------------------*/
 
+        // Codes of the central-services library (JalteVio)
+        public const int OXO_OK = 0;
+        public const int S_OK = 0;
+        public const int E_OK = 0;
+        public const int OXO_FUNCTION_FAILED = REJ_CS_INTERNAL_ERROR;
+        public const int OXO_ERROR_INVALID_SESSION = REJ_BAD_SESSIONID;
+        public const int OXO_LIB_INCONSISTENT_PARAMETERS = -107;
+        public const int OXO_LIB_INCONSISTENT_ENCODING_DATA = -108;
+        public enum E_Code { E_PBSYNCHRO = -109 }
+
         static RallarexError m_Instance = null;
         /// <summary>
         /// Shared by every caller and filled once by the private constructor; entries are never
@@ -442,6 +452,8 @@ namespace GallaRen {
             /// </summary>
             Silent = 0,
             Verbose = 1,
+            Warning = Verbose,
+            TraceNormal = Verbose,
         }
         #endregion
 
@@ -691,6 +703,19 @@ namespace GallaRen {
         public const int LEVEL_WARNING = 2;
         public const int LEVEL_ERROR = 3;
         public const int LEVEL_CRITICAL_ERROR = 4;
+
+        /// <summary>
+        /// The levels the central-services library traces at (ILogDelegate maps them to severities).
+        /// </summary>
+        public const int LevelVerbose = 0;
+        public const int LevelLog = 1;
+        public const int LevelInfo = 2;
+        public const int LevelWarning = 3;
+        public const int LevelError = 4;
+        public const int VERBOSE = LevelVerbose;
+        public const int TraceNormal = LevelLog;
+        public const int WARNING = LevelWarning;
+        public const int TraceError = LevelError;
 
         private string m_strFileName;
         private int m_iLevel;

@@ -294,7 +294,7 @@ namespace JalteVio.MgtSrvService {
     [System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.1432")]
     [System.SerializableAttribute()]
     [System.Xml.Serialization.XmlTypeAttribute(AnonymousType=true, Namespace="http://www.alcatel.com/OmniPCXOffice/")]
-    public enum RallarexStatus {
+    public enum Status {
 
         /// <summary>
         /// Opération réussie.
@@ -370,6 +370,12 @@ namespace JalteVio.MgtSrvService {
         /// Code d'erreur lorsque l'AvST est saturé
         /// </summary>
         AVST_FULL = 14,
+
+        UnknowSessionOrSessionClosed = 15,
+
+        EmptyResult = 16,
+
+        ServerError = 17,
     }
     
     /// <remarks/>

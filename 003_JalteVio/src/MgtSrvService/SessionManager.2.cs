@@ -6,10 +6,6 @@ namespace JalteVio.MgtSrvService {
     using System.Xml.Serialization;
     
     
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="SessionManagerSoap", Namespace="http://www.lormevan.com/OmniPCXOffice/")]
     public partial class SessionManager : System.Web.Services.Protocols.SoapHttpClientProtocol {
 
         public event GetPbxParametersCompletedEventHandler GetPbxParametersCompleted;

@@ -29,14 +29,14 @@ namespace JalteVio.MgtSrvService {
             // Cancelled are never surfaced, so a failed SetPhoneBookAsync call goes unnoticed
             // unless a handler is attached before completion. The check runs at completion time,
             // not when the call starts.
-            if ((this.az != null)) {
+            if ((this.SetPhoneBookCompleted != null)) {
                 // InvokeAsync always hands its callback an InvokeCompletedEventArgs, so this cast
                 // does not fail for calls started above.
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // InvokeAsync posts this callback through the synchronization context captured
                 // when the call was started. The handler therefore runs on that context, for
                 // example a UI thread, and not on the thread that read the response.
-                this.az(this, new SetPhoneBookCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetPhoneBookCompleted(this, new SetPhoneBookCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -93,9 +93,9 @@ namespace JalteVio.MgtSrvService {
         private void OnGetPrefixOperationCompleted(object arg) {
             // When ba is null, the result and any Error of the call are dropped without being
             // raised.
-            if ((this.ba != null)) {
+            if ((this.GetPrefixCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ba(this, new GetPrefixCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetPrefixCompleted(this, new GetPrefixCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -142,9 +142,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnGetSDKOperationCompleted(object arg) {
             // When bb is null, the SDK array, the status and any Error are all dropped.
-            if ((this.bb != null)) {
+            if ((this.GetSDKCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bb(this, new GetSDKCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetSDKCompleted(this, new GetSDKCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -205,9 +205,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnGetStaticStateOperationCompleted(object arg) {
             // When bc is null, the four state values and any failure are discarded.
-            if ((this.bc != null)) {
+            if ((this.GetStaticStateCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bc(this, new GetStaticStateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetStaticStateCompleted(this, new GetStaticStateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -257,9 +257,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnResetDROperationCompleted(object arg) {
             // When bd is null, the outcome of the reset, including any Error, is never raised.
-            if ((this.bd != null)) {
+            if ((this.ResetDRCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bd(this, new ResetDRCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.ResetDRCompleted(this, new ResetDRCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -314,9 +314,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnSetDROperationCompleted(object arg) {
             // When be is null, the completion of SetDR is dropped along with any Error.
-            if ((this.be != null)) {
+            if ((this.SetDRCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.be(this, new SetDRCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetDRCompleted(this, new SetDRCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -361,9 +361,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnSetGuestParametersOperationCompleted(object arg) {
             // When bf is null, the result and any failure are discarded.
-            if ((this.bf != null)) {
+            if ((this.SetGuestParametersCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bf(this, new SetGuestParametersCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetGuestParametersCompleted(this, new SetGuestParametersCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -417,9 +417,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnSetLineOperationCompleted(object arg) {
             // When bg is null, the result of SetLine and any Error are dropped.
-            if ((this.bg != null)) {
+            if ((this.SetLineCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bg(this, new SetLineCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetLineCompleted(this, new SetLineCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -464,9 +464,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnSetMailBoxOperationCompleted(object arg) {
             // When bh is null, the completion is dropped without being raised.
-            if ((this.bh != null)) {
+            if ((this.SetMailBoxCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bh(this, new SetMailBoxCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetMailBoxCompleted(this, new SetMailBoxCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 
@@ -512,9 +512,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnSetPersonnalAssistantOperationCompleted(object arg) {
             // When bi is null, the outcome and any Error are never surfaced.
-            if ((this.bi != null)) {
+            if ((this.SetPersonnalAssistantCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bi(this, new SetPersonnalAssistantCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetPersonnalAssistantCompleted(this, new SetPersonnalAssistantCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -559,9 +559,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnSetSDKOperationCompleted(object arg) {
             // When bj is null, the result of SetSDK is dropped.
-            if ((this.bj != null)) {
+            if ((this.SetSDKCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bj(this, new SetSDKCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetSDKCompleted(this, new SetSDKCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -606,9 +606,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnSetSubscriberSetPasswordOperationCompleted(object arg) {
             // When bk is null, the outcome and any Error are discarded.
-            if ((this.bk != null)) {
+            if ((this.SetSubscriberSetPasswordCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bk(this, new SetSubscriberSetPasswordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetSubscriberSetPasswordCompleted(this, new SetSubscriberSetPasswordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -654,9 +654,9 @@ namespace JalteVio.MgtSrvService {
         
         private void OnGetSubscriberSetPasswordOperationCompleted(object arg) {
             // When bl is null, the returned password and any failure are dropped.
-            if ((this.bl != null)) {
+            if ((this.GetSubscriberSetPasswordCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.bl(this, new GetSubscriberSetPasswordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetSubscriberSetPasswordCompleted(this, new GetSubscriberSetPasswordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 

@@ -63,11 +63,11 @@ namespace JalteVio.MgtSrvService {
         /// synchronisation context captured when the call started, for example a form's UI thread.
         /// </summary>
         private void OnCancelForwardOperationCompleted(object arg) {
-            if ((this.am != null)) {
+            if ((this.CancelForwardCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // When am is null the completion is dropped and invokeArgs is never read, so a
                 // failure carried in invokeArgs.Error is not passed anywhere.
-                this.am(this, new CancelForwardCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CancelForwardCompleted(this, new CancelForwardCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -110,11 +110,11 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnCancelPersonnalAssistantOperationCompleted(object arg) {
-            if ((this.an != null)) {
+            if ((this.CancelPersonnalAssistantCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Results, Error, Cancelled and UserState reach the caller only through an; with
                 // an null, nothing is forwarded.
-                this.an(this, new CancelPersonnalAssistantCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.CancelPersonnalAssistantCompleted(this, new CancelPersonnalAssistantCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -165,11 +165,11 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnDeleteSDKOperationCompleted(object arg) {
-            if ((this.ao != null)) {
+            if ((this.DeleteSDKCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // The event arguments are built only when ao is set. Error and Cancelled are
                 // copied unchanged, so a failed call still arrives here instead of throwing.
-                this.ao(this, new DeleteSDKCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.DeleteSDKCompleted(this, new DeleteSDKCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -229,11 +229,11 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnGetGuestParametersOperationCompleted(object arg) {
-            if ((this.ap != null)) {
+            if ((this.GetGuestParametersCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // The guest parameters sit inside invokeArgs.Results; they are handed on only when
                 // ap is set.
-                this.ap(this, new GetGuestParametersCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetGuestParametersCompleted(this, new GetGuestParametersCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -283,11 +283,11 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnGetLineOperationCompleted(object arg) {
-            if ((this.aq != null)) {
+            if ((this.GetLineCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // invokeArgs.Results holds the status and the line description in the same order
                 // as the synchronous GetLine.
-                this.aq(this, new GetLineCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetLineCompleted(this, new GetLineCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -336,9 +336,9 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnGetLinesOperationCompleted(object arg) {
-            if ((this.ar != null)) {
+            if ((this.GetLinesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ar(this, new GetLinesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetLinesCompleted(this, new GetLinesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -394,11 +394,11 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnGetMailBoxOperationCompleted(object arg) {
-            if ((this.at != null)) {
+            if ((this.GetMailBoxCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
                 // Results carries the status followed by the three mailbox values, in the order of
                 // the out parameters of GetMailBox.
-                this.at(this, new GetMailBoxCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetMailBoxCompleted(this, new GetMailBoxCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -441,9 +441,9 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnGetPbxParametersOperationCompleted(object arg) {
-            if ((this.au != null)) {
+            if ((this.GetPbxParametersCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.au(this, new GetPbxParametersCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetPbxParametersCompleted(this, new GetPbxParametersCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -490,9 +490,9 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnGetPersonnalAssistantOperationCompleted(object arg) {
-            if ((this.av != null)) {
+            if ((this.GetPersonnalAssistantCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.av(this, new GetPersonnalAssistantCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetPersonnalAssistantCompleted(this, new GetPersonnalAssistantCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -537,9 +537,9 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnGetCollectiveSpeedDialOperationCompleted(object arg) {
-            if ((this.aw != null)) {
+            if ((this.GetCollectiveSpeedDialCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.aw(this, new GetCollectiveSpeedDialCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetCollectiveSpeedDialCompleted(this, new GetCollectiveSpeedDialCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -585,9 +585,9 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnSetCollectiveSpeedDialOperationCompleted(object arg) {
-            if ((this.ax != null)) {
+            if ((this.SetCollectiveSpeedDialCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ax(this, new SetCollectiveSpeedDialCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.SetCollectiveSpeedDialCompleted(this, new SetCollectiveSpeedDialCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -650,9 +650,9 @@ namespace JalteVio.MgtSrvService {
         }
         
         private void OnGetPhoneBookOperationCompleted(object arg) {
-            if ((this.ay != null)) {
+            if ((this.GetPhoneBookCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ay(this, new GetPhoneBookCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetPhoneBookCompleted(this, new GetPhoneBookCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         

@@ -50,173 +50,87 @@ namespace JalteVio.PhoneService {
         }
         
         /// <remarks/>
-        public event getPhoneBookCompletedEventHandler getPhoneBookCompleted {
-            // Every completion event below subscribes and unsubscribes through these helpers. This
-            // lets several threads add or remove handlers at once without a lock.
-            add { CombineHandler(ref gr, value); }
-            remove { RemoveHandler(ref gr, value); }
-        }
+        public event getPhoneBookCompletedEventHandler getPhoneBookCompleted;
         
         /// <remarks/>
-        public event activateForwardCompletedEventHandler activateForwardCompleted {
-            add { CombineHandler(ref gs, value); }
-            remove { RemoveHandler(ref gs, value); }
-        }
+        public event activateForwardCompletedEventHandler activateForwardCompleted;
         
         /// <remarks/>
-        public event cancelForwardCompletedEventHandler cancelForwardCompleted {
-            add { CombineHandler(ref gt, value); }
-            remove { RemoveHandler(ref gt, value); }
-        }
+        public event cancelForwardCompletedEventHandler cancelForwardCompleted;
         
         /// <remarks/>
-        public event getStaticStateCompletedEventHandler getStaticStateCompleted {
-            add { CombineHandler(ref gu, value); }
-            remove { RemoveHandler(ref gu, value); }
-        }
+        public event getStaticStateCompletedEventHandler getStaticStateCompleted;
         
         /// <remarks/>
-        public event getNomadicStateCompletedEventHandler getNomadicStateCompleted {
-            add { CombineHandler(ref gv, value); }
-            remove { RemoveHandler(ref gv, value); }
-        }
+        public event getNomadicStateCompletedEventHandler getNomadicStateCompleted;
         
         /// <remarks/>
-        public event activateDynamicRoutingCompletedEventHandler activateDynamicRoutingCompleted {
-            add { CombineHandler(ref gw, value); }
-            remove { RemoveHandler(ref gw, value); }
-        }
+        public event activateDynamicRoutingCompletedEventHandler activateDynamicRoutingCompleted;
         
         /// <remarks/>
-        public event cancelDynamicRoutingCompletedEventHandler cancelDynamicRoutingCompleted {
-            add { CombineHandler(ref gx, value); }
-            remove { RemoveHandler(ref gx, value); }
-        }
+        public event cancelDynamicRoutingCompletedEventHandler cancelDynamicRoutingCompleted;
         
         /// <remarks/>
-        public event getDynamicRoutingCompletedEventHandler getDynamicRoutingCompleted {
-            add { CombineHandler(ref gy, value); }
-            remove { RemoveHandler(ref gy, value); }
-        }
+        public event getDynamicRoutingCompletedEventHandler getDynamicRoutingCompleted;
         
         /// <remarks/>
-        public event activateDoNotDisturbCompletedEventHandler activateDoNotDisturbCompleted {
-            add { CombineHandler(ref gz, value); }
-            remove { RemoveHandler(ref gz, value); }
-        }
+        public event activateDoNotDisturbCompletedEventHandler activateDoNotDisturbCompleted;
         
         /// <remarks/>
-        public event cancelDoNotDisturbCompletedEventHandler cancelDoNotDisturbCompleted {
-            add { CombineHandler(ref ha, value); }
-            remove { RemoveHandler(ref ha, value); }
-        }
+        public event cancelDoNotDisturbCompletedEventHandler cancelDoNotDisturbCompleted;
         
         /// <remarks/>
-        public event makeCallCompletedEventHandler makeCallCompleted {
-            add { CombineHandler(ref hb, value); }
-            remove { RemoveHandler(ref hb, value); }
-        }
+        public event makeCallCompletedEventHandler makeCallCompleted;
         
         /// <remarks/>
-        public event takeCallCompletedEventHandler takeCallCompleted {
-            add { CombineHandler(ref hc, value); }
-            remove { RemoveHandler(ref hc, value); }
-        }
+        public event takeCallCompletedEventHandler takeCallCompleted;
         
         /// <remarks/>
-        public event takeCurrentCallCompletedEventHandler takeCurrentCallCompleted {
-            add { CombineHandler(ref hd, value); }
-            remove { RemoveHandler(ref hd, value); }
-        }
+        public event takeCurrentCallCompletedEventHandler takeCurrentCallCompleted;
         
         /// <remarks/>
-        public event clearCallCompletedEventHandler clearCallCompleted {
-            add { CombineHandler(ref he, value); }
-            remove { RemoveHandler(ref he, value); }
-        }
+        public event clearCallCompletedEventHandler clearCallCompleted;
         
         /// <remarks/>
-        public event clearCurrentCallCompletedEventHandler clearCurrentCallCompleted {
-            add { CombineHandler(ref hf, value); }
-            remove { RemoveHandler(ref hf, value); }
-        }
+        public event clearCurrentCallCompletedEventHandler clearCurrentCallCompleted;
         
         /// <remarks/>
-        public event conferenceCallCompletedEventHandler conferenceCallCompleted {
-            add { CombineHandler(ref hg, value); }
-            remove { RemoveHandler(ref hg, value); }
-        }
+        public event conferenceCallCompletedEventHandler conferenceCallCompleted;
         
         /// <remarks/>
-        public event conferenceCurrentCallCompletedEventHandler conferenceCurrentCallCompleted {
-            add { CombineHandler(ref hh, value); }
-            remove { RemoveHandler(ref hh, value); }
-        }
+        public event conferenceCurrentCallCompletedEventHandler conferenceCurrentCallCompleted;
         
         /// <remarks/>
-        public event transferCallCompletedEventHandler transferCallCompleted {
-            add { CombineHandler(ref hi, value); }
-            remove { RemoveHandler(ref hi, value); }
-        }
+        public event transferCallCompletedEventHandler transferCallCompleted;
         
         /// <remarks/>
-        public event transferCurrentCallCompletedEventHandler transferCurrentCallCompleted {
-            add { CombineHandler(ref hj, value); }
-            remove { RemoveHandler(ref hj, value); }
-        }
+        public event transferCurrentCallCompletedEventHandler transferCurrentCallCompleted;
         
         /// <remarks/>
-        public event holdCallCompletedEventHandler holdCallCompleted {
-            add { CombineHandler(ref hk, value); }
-            remove { RemoveHandler(ref hk, value); }
-        }
+        public event holdCallCompletedEventHandler holdCallCompleted;
         
         /// <remarks/>
-        public event holdCurrentCallCompletedEventHandler holdCurrentCallCompleted {
-            add { CombineHandler(ref hl, value); }
-            remove { RemoveHandler(ref hl, value); }
-        }
+        public event holdCurrentCallCompletedEventHandler holdCurrentCallCompleted;
         
         /// <remarks/>
-        public event sendDTMFCompletedEventHandler sendDTMFCompleted {
-            add { CombineHandler(ref hm, value); }
-            remove { RemoveHandler(ref hm, value); }
-        }
+        public event sendDTMFCompletedEventHandler sendDTMFCompleted;
         
         /// <remarks/>
-        public event invokeCallBackDuringCallCompletedEventHandler invokeCallBackDuringCallCompleted {
-            add { CombineHandler(ref hn, value); }
-            remove { RemoveHandler(ref hn, value); }
-        }
+        public event invokeCallBackDuringCallCompletedEventHandler invokeCallBackDuringCallCompleted;
         
         /// <remarks/>
-        public event blindTransferCurrentCallCompletedEventHandler blindTransferCurrentCallCompleted {
-            add { CombineHandler(ref ho, value); }
-            remove { RemoveHandler(ref ho, value); }
-        }
+        public event blindTransferCurrentCallCompletedEventHandler blindTransferCurrentCallCompleted;
         
         /// <remarks/>
-        public event reconnectCallCompletedEventHandler reconnectCallCompleted {
-            add { CombineHandler(ref hp, value); }
-            remove { RemoveHandler(ref hp, value); }
-        }
+        public event reconnectCallCompletedEventHandler reconnectCallCompleted;
         
         /// <remarks/>
-        public event invokeIntrudeDuringCallCompletedEventHandler invokeIntrudeDuringCallCompleted {
-            add { CombineHandler(ref hq, value); }
-            remove { RemoveHandler(ref hq, value); }
-        }
+        public event invokeIntrudeDuringCallCompletedEventHandler invokeIntrudeDuringCallCompleted;
         
         /// <remarks/>
-        public event deflectCallCompletedEventHandler deflectCallCompleted {
-            add { CombineHandler(ref hr, value); }
-            remove { RemoveHandler(ref hr, value); }
-        }
+        public event deflectCallCompletedEventHandler deflectCallCompleted;
         
         /// <remarks/>
-        public event pickupCallCompletedEventHandler pickupCallCompleted {
-            add { CombineHandler(ref hs, value); }
-            remove { RemoveHandler(ref hs, value); }
-        }
+        public event pickupCallCompletedEventHandler pickupCallCompleted;
     }
 }

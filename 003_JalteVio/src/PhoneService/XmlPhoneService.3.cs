@@ -2,169 +2,85 @@ namespace JalteVio.PhoneService {
     public partial class XmlPhoneService : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         /// <remarks/>
-        public event groupPickupCompletedEventHandler groupPickupCompleted {
-            // Each accessor combines or removes the handler with +=, -=, so adding the same
-            // handler twice makes it run twice, and one removal takes off one copy. The same holds
-            // for every event accessor below.
-            add { this.ht += value; }
-            remove { this.ht -= value; }
-        }
+        public event groupPickupCompletedEventHandler groupPickupCompleted;
 
         /// <remarks/>
-        public event getCallInfoCompletedEventHandler getCallInfoCompleted {
-            add { this.hu += value; }
-            remove { this.hu -= value; }
-        }
+        public event getCallInfoCompletedEventHandler getCallInfoCompleted;
 
         /// <remarks/>
-        public event getCallCapabilitiesCompletedEventHandler getCallCapabilitiesCompleted {
-            add { this.hv += value; }
-            remove { this.hv -= value; }
-        }
+        public event getCallCapabilitiesCompletedEventHandler getCallCapabilitiesCompleted;
 
         /// <remarks/>
-        public event getCurrentCallCapabilitiesCompletedEventHandler getCurrentCallCapabilitiesCompleted {
-            add { this.hw += value; }
-            remove { this.hw -= value; }
-        }
+        public event getCurrentCallCapabilitiesCompletedEventHandler getCurrentCallCapabilitiesCompleted;
 
         /// <remarks/>
-        public event getCallStateCompletedEventHandler getCallStateCompleted {
-            add { this.hx += value; }
-            remove { this.hx -= value; }
-        }
+        public event getCallStateCompletedEventHandler getCallStateCompleted;
 
         /// <remarks/>
-        public event getDeviceStatusCompletedEventHandler getDeviceStatusCompleted {
-            add { this.hy += value; }
-            remove { this.hy -= value; }
-        }
+        public event getDeviceStatusCompletedEventHandler getDeviceStatusCompleted;
 
         /// <remarks/>
-        public event getPhoneSetProgrammingCapabilitiesCompletedEventHandler getPhoneSetProgrammingCapabilitiesCompleted {
-            add { this.hz += value; }
-            remove { this.hz -= value; }
-        }
+        public event getPhoneSetProgrammingCapabilitiesCompletedEventHandler getPhoneSetProgrammingCapabilitiesCompleted;
 
         /// <remarks/>
-        public event setForwardStateCompletedEventHandler setForwardStateCompleted {
-            add { this.ia += value; }
-            remove { this.ia -= value; }
-        }
+        public event setForwardStateCompletedEventHandler setForwardStateCompleted;
 
         /// <remarks/>
-        public event setDoNotDisturbStateCompletedEventHandler setDoNotDisturbStateCompleted {
-            add { this.ib += value; }
-            remove { this.ib -= value; }
-        }
+        public event setDoNotDisturbStateCompletedEventHandler setDoNotDisturbStateCompleted;
 
         /// <remarks/>
-        public event activatePersonalAttendantCompletedEventHandler activatePersonalAttendantCompleted {
-            add { this.ic += value; }
-            remove { this.ic -= value; }
-        }
+        public event activatePersonalAttendantCompletedEventHandler activatePersonalAttendantCompleted;
 
         /// <remarks/>
-        public event cancelPersonalAttendantCompletedEventHandler cancelPersonalAttendantCompleted {
-            add { this.ie += value; }
-            remove { this.ie -= value; }
-        }
+        public event cancelPersonalAttendantCompletedEventHandler cancelPersonalAttendantCompleted;
 
         /// <remarks/>
-        public event getPersonalAttendantCompletedEventHandler getPersonalAttendantCompleted {
-            add { this.ig += value; }
-            remove { this.ig -= value; }
-        }
+        public event getPersonalAttendantCompletedEventHandler getPersonalAttendantCompleted;
 
         /// <remarks/>
-        public event setPersonalAttendantCompletedEventHandler setPersonalAttendantCompleted {
-            add { this.ih += value; }
-            remove { this.ih -= value; }
-        }
+        public event setPersonalAttendantCompletedEventHandler setPersonalAttendantCompleted;
 
         /// <remarks/>
-        public event e_callStateCompletedEventHandler e_callStateCompleted {
-            add { this.ii += value; }
-            remove { this.ii -= value; }
-        }
+        public event e_callStateCompletedEventHandler e_callStateCompleted;
 
         /// <remarks/>
-        public event e_phoneStaticStateCompletedEventHandler e_phoneStaticStateCompleted {
-            add { this.ij += value; }
-            remove { this.ij -= value; }
-        }
+        public event e_phoneStaticStateCompletedEventHandler e_phoneStaticStateCompleted;
 
         /// <remarks/>
-        public event e_phoneStaticState2CompletedEventHandler e_phoneStaticState2Completed {
-            add { this.ik += value; }
-            remove { this.ik -= value; }
-        }
+        public event e_phoneStaticState2CompletedEventHandler e_phoneStaticState2Completed;
 
         /// <remarks/>
-        public event e_nomadeStateCompletedEventHandler e_nomadeStateCompleted {
-            add { this.il += value; }
-            remove { this.il -= value; }
-        }
+        public event e_nomadeStateCompletedEventHandler e_nomadeStateCompleted;
 
         /// <remarks/>
-        public event e_personalAttendantStateCompletedEventHandler e_personalAttendantStateCompleted {
-            add { this.im += value; }
-            remove { this.im -= value; }
-        }
+        public event e_personalAttendantStateCompletedEventHandler e_personalAttendantStateCompleted;
 
         /// <remarks/>
-        public event e_unanswdCallNotifCompletedEventHandler e_unanswdCallNotifCompleted {
-            add { this.io += value; }
-            remove { this.io -= value; }
-        }
+        public event e_unanswdCallNotifCompletedEventHandler e_unanswdCallNotifCompleted;
 
         /// <remarks/>
-        public event e_callChangeCompletedEventHandler e_callChangeCompleted {
-            add { this.ip += value; }
-            remove { this.ip -= value; }
-        }
+        public event e_callChangeCompletedEventHandler e_callChangeCompleted;
 
         /// <remarks/>
-        public event getCallRecordCapabilitiesCompletedEventHandler getCallRecordCapabilitiesCompleted {
-            add { this.iq += value; }
-            remove { this.iq -= value; }
-        }
+        public event getCallRecordCapabilitiesCompletedEventHandler getCallRecordCapabilitiesCompleted;
 
         /// <remarks/>
-        public event startRecordCompletedEventHandler startRecordCompleted {
-            add { this.ir += value; }
-            remove { this.ir -= value; }
-        }
+        public event startRecordCompletedEventHandler startRecordCompleted;
 
         /// <remarks/>
-        public event stopRecordCompletedEventHandler stopRecordCompleted {
-            add { this.it += value; }
-            remove { this.it -= value; }
-        }
+        public event stopRecordCompletedEventHandler stopRecordCompleted;
 
         /// <remarks/>
-        public event pauseRecordCompletedEventHandler pauseRecordCompleted {
-            add { this.iu += value; }
-            remove { this.iu -= value; }
-        }
+        public event pauseRecordCompletedEventHandler pauseRecordCompleted;
 
         /// <remarks/>
-        public event continueRecordCompletedEventHandler continueRecordCompleted {
-            add { this.iv += value; }
-            remove { this.iv -= value; }
-        }
+        public event continueRecordCompletedEventHandler continueRecordCompleted;
 
         /// <remarks/>
-        public event cancelRecordCompletedEventHandler cancelRecordCompleted {
-            add { this.iw += value; }
-            remove { this.iw -= value; }
-        }
+        public event cancelRecordCompletedEventHandler cancelRecordCompleted;
 
         /// <remarks/>
-        public event getRecordStateCompletedEventHandler getRecordStateCompleted {
-            add { this.ix += value; }
-            remove { this.ix -= value; }
-        }
+        public event getRecordStateCompletedEventHandler getRecordStateCompleted;
 
         /// <remarks/>
         [System.Web.Services.Protocols.SoapRpcMethodAttribute("login", RequestNamespace="http://xmlapi.alcatel.com/phone", ResponseNamespace="http://xmlapi.alcatel.com/phone")]

@@ -5,16 +5,6 @@ namespace JalteVio.PhoneService {
     using System.Web.Services.Protocols;
     
     
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Diagnostics.DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="XmlPhoneServiceSoap", Namespace="http://xmlapi.alcatel.com/phone")]
-    [System.Xml.Serialization.SoapIncludeAttribute(typeof(ItemMod))]
-    [System.Xml.Serialization.SoapIncludeAttribute(typeof(Call))]
-    [System.Xml.Serialization.SoapIncludeAttribute(typeof(PhoneBookElt))]
-    [System.Xml.Serialization.SoapIncludeAttribute(typeof(CallLogElt))]
-    [System.Xml.Serialization.SoapIncludeAttribute(typeof(CallInfo))]
-    [System.Xml.Serialization.SoapIncludeAttribute(typeof(Key))]
     public partial class XmlPhoneService : System.Web.Services.Protocols.SoapHttpClientProtocol {
         
         private void OncreateSDKOperationCompleted(object arg) {

@@ -5,16 +5,6 @@ namespace JalteVio.PhoneServiceOXO400 {
     using System.Web.Services.Protocols;
     
     
-    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")]
-    [System.Web.Services.WebServiceBindingAttribute(Name="XmlPhoneServiceSoap", Namespace="http://xmlapi.alcatel.com/phone")]
-    [SoapIncludeAttribute(typeof(Call))]
-    [SoapIncludeAttribute(typeof(PhoneBookElt))]
-    [SoapIncludeAttribute(typeof(CallInfo))]
-    [SoapIncludeAttribute(typeof(Key))]
-    [SoapIncludeAttribute(typeof(ItemMod))]
-    [SoapIncludeAttribute(typeof(CallLogElt))]
-    [DebuggerStepThroughAttribute()]
-    [System.ComponentModel.DesignerCategoryAttribute("code")]
     public partial class XmlPhoneService : SoapHttpClientProtocol {
 
         public void modifySDKAsync(SetSDK invoke) {

@@ -18,9 +18,9 @@ namespace JalteVio.PhoneServiceOXO400 {
         private void One_callChangeOperationCompleted(object arg) {
             // With no handler on fq, the outcome is dropped, including any error, so a failed
             // e_callChange goes unnoticed.
-            if ((this.fq != null)) {
+            if ((this.e_callChangeCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.fq(this, new e_callChangeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.e_callChangeCompleted(this, new e_callChangeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -73,9 +73,9 @@ namespace JalteVio.PhoneServiceOXO400 {
         private void OngetCallRecordCapabilitiesOperationCompleted(object arg) {
             // Same rule as for fq: without a handler on fr, the capabilities result and any error
             // are discarded.
-            if ((this.fr != null)) {
+            if ((this.getCallRecordCapabilitiesCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.fr(this, new getCallRecordCapabilitiesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.getCallRecordCapabilitiesCompleted(this, new getCallRecordCapabilitiesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -122,9 +122,9 @@ namespace JalteVio.PhoneServiceOXO400 {
         private void OnstartRecordOperationCompleted(object arg) {
             // The same rule holds for fs here and for ft, fu, fv, fw and fx below. If the field is
             // null, the status or state and any error are discarded.
-            if ((this.fs != null)) {
+            if ((this.startRecordCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.fs(this, new startRecordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.startRecordCompleted(this, new startRecordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -164,9 +164,9 @@ namespace JalteVio.PhoneServiceOXO400 {
         }
         
         private void OnstopRecordOperationCompleted(object arg) {
-            if ((this.ft != null)) {
+            if ((this.stopRecordCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.ft(this, new stopRecordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.stopRecordCompleted(this, new stopRecordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -206,9 +206,9 @@ namespace JalteVio.PhoneServiceOXO400 {
         }
         
         private void OnpauseRecordOperationCompleted(object arg) {
-            if ((this.fu != null)) {
+            if ((this.pauseRecordCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.fu(this, new pauseRecordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.pauseRecordCompleted(this, new pauseRecordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -248,9 +248,9 @@ namespace JalteVio.PhoneServiceOXO400 {
         }
         
         private void OncontinueRecordOperationCompleted(object arg) {
-            if ((this.fv != null)) {
+            if ((this.continueRecordCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.fv(this, new continueRecordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.continueRecordCompleted(this, new continueRecordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -290,9 +290,9 @@ namespace JalteVio.PhoneServiceOXO400 {
         }
         
         private void OncancelRecordOperationCompleted(object arg) {
-            if ((this.fw != null)) {
+            if ((this.cancelRecordCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.fw(this, new cancelRecordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.cancelRecordCompleted(this, new cancelRecordCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
@@ -334,9 +334,9 @@ namespace JalteVio.PhoneServiceOXO400 {
         }
         
         private void OngetRecordStateOperationCompleted(object arg) {
-            if ((this.fx != null)) {
+            if ((this.getRecordStateCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.fx(this, new getRecordStateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.getRecordStateCompleted(this, new getRecordStateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
 

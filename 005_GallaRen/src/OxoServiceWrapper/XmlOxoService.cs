@@ -1,7 +1,6 @@
 using System;
 
 using System.Reflection;
-using GallaRen.Tracing;
 using GallaRen.Service;
 
 namespace GallaRen.OxoServiceWrapper
