@@ -430,10 +430,10 @@ namespace vellaTra
 			bool isHttps = default( bool );
 			int useWindowsAuthentication = default( int );
 			// Only the mode and port are used. The host name and authentication flag are ignored.
-			BlfForm.m_CentralServices.GetConnectionParameters2( ref sHostName,
-				ref port, 
-				ref isHttps, 
-				ref useWindowsAuthentication );
+			BlfForm.m_CentralServices.GetConnectionParameters2( out sHostName,
+				out port, 
+				out isHttps, 
+				out useWindowsAuthentication );
 
 			this.HttpscheckBox.Checked = isHttps;
 			this.PortCombo.Text = Convert.ToString( port );

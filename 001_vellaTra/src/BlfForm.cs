@@ -14,7 +14,7 @@ using JalteVio;
 using TorviRen;
 using ValtaZa;
 using ValtaZa.Supervision;
-using cLocalizeBlf;
+using static vellaTra.cLocalizeBlf;
 using detecsrvlib;
 
 namespace vellaTra
@@ -223,6 +223,7 @@ namespace vellaTra
 		{
 			//Create Main window
 			InitializeComponent();
+			BlfImages.Fill(imglistState, imglistPunaise);
 
 			// Create Locak Log file
 			m_GLog = new Log();
@@ -817,9 +818,10 @@ namespace vellaTra
 
 							// The Move item is taken out of the system menu and its text is kept,
 							// so detaching can restore it.
-							SetupSystemMenu(false);
+							try { SetupSystemMenu(false);
 							SetWindowLong(this.Handle, GWL_EXSTYLE, GetWindowLong(this.Handle, GWL_EXSTYLE) & ~WS_EX_APPWINDOW);
 							SetWindowPos(this.Handle, IntPtr.Zero, 0, 0, 0, 0, (SWP_NOSIZE | SWP_NOMOVE | SWP_NOZORDER | SWP_NOACTIVATE | SWP_FRAMECHANGED | SWP_NOOWNERZORDER));
+							} catch (TypeLoadException) { } // user32 is not there under Mono
 						}	
 						else
 						{
@@ -844,9 +846,10 @@ namespace vellaTra
 							
 							// Puts Move back before the Size item, but only if an earlier attach
 							// removed it.
-							SetupSystemMenu(true);
+							try { SetupSystemMenu(true);
 							SetWindowLong(this.Handle, GWL_EXSTYLE, GetWindowLong(this.Handle, GWL_EXSTYLE) | WS_EX_APPWINDOW);
 							SetWindowPos(this.Handle, IntPtr.Zero, 0, 0, 0, 0, (SWP_NOSIZE | SWP_NOMOVE | SWP_NOZORDER | SWP_NOACTIVATE | SWP_FRAMECHANGED | SWP_NOOWNERZORDER));
+							} catch (TypeLoadException) { } // user32 is not there under Mono
 
 						}
 						if(m_BlfPanel != null)
@@ -985,7 +988,7 @@ namespace vellaTra
 
 			// Only the operator profile, or a local site, gets its devices added and its events
 			// wired.
-			if(Profile == 3 || site.Location == SiteLocation.LOCAL)
+			if(Profile == 3 || site.Location == SiteLocation.Local)
 			{
 
 				if(site != null)
@@ -993,7 +996,7 @@ namespace vellaTra
 					site.ConnectionStatusChangeEventHandler += new ValtaZa.Supervision.Site.ConnectionStatusChangeEventHandlerEventHandler(this.Site_ConnectionStatusChangeEventHandler);
 					// The current status is pushed once at once, so the site filter does not wait
 					// for the next status change.
-					this.Site_ConnectionStatusChangeEventHandler(sender , new ConnectionStatusEventArgs(site.ConnectionStatus));
+					this.Site_ConnectionStatusChangeEventHandler(site, new ConnectionStatusEventArgs(site.ConnectionStatus));
 					System.Collections.IEnumerator localEnum = site.Devices.GetEnumerator();
 					while(localEnum.MoveNext())
 					{
@@ -1919,7 +1922,7 @@ namespace vellaTra
 					// filter and marks the reference and local sites.
 					if(Profile == (int)BlfForm.eProfile.Operator)
 					{
-						if (site.ConnectionStatus != ValtaZa.Supervision.ConnectionStatus.CONNECTED)
+						if (site.ConnectionStatus != ValtaZa.Supervision.ConnectionStatus.InService)
 						{
 							m_SitesFilter.AddSiteOutOfService(szSiteName);
 						}
@@ -1935,7 +1938,7 @@ namespace vellaTra
 						}
 
 						//Determine if the site is the local one.
-						if(site.Location == ValtaZa.Supervision.SiteLocation.LOCAL)
+						if(site.Location == ValtaZa.Supervision.SiteLocation.Local)
 						{
 							m_SitesFilter.LocalSite = szSiteName;
 						}
@@ -2067,7 +2070,7 @@ namespace vellaTra
 				}
 				else
 				{
-					Application.Run(m_AppContext);
+					System.Windows.Forms.Application.Run(m_AppContext);
 				}
 			}
 		}
@@ -2116,7 +2119,7 @@ namespace vellaTra
 		{
 			cRegistry cReg = new cRegistry();
 			string HelpFileName = cReg.GetValue(BlfForm.strBaseRegistryKey, "Help", "AOCHelp.chm");
-			string strAssemblyBaseDir = System.IO.Path.GetDirectoryName(Application.ExecutablePath);
+			string strAssemblyBaseDir = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath);
 			return (System.IO.Path.Combine(strAssemblyBaseDir,HelpFileName));
 		}
 
@@ -2472,7 +2475,7 @@ namespace vellaTra
 						szSiteName = site.IPAddress; 
 					}
 							
-					if (site.ConnectionStatus != ValtaZa.Supervision.ConnectionStatus.CONNECTED)
+					if (site.ConnectionStatus != ValtaZa.Supervision.ConnectionStatus.InService)
 					{
 						m_SitesFilter.AddSiteOutOfService(szSiteName);
 					}

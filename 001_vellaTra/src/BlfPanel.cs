@@ -393,7 +393,7 @@ namespace vellaTra
 		{
 			bool bDisplay = false;
 			
-			if(CurrentControl.Preferred || (CurrentControl.Device.Site.Location == ValtaZa.Supervision.SiteLocation.remote && !tabMenuNames.Checked ))
+			if(CurrentControl.Preferred || (CurrentControl.Device.Site.Location == ValtaZa.Supervision.SiteLocation.Remote && !tabMenuNames.Checked ))
 			{
 				bDisplay = true;
 			}

@@ -1,7 +1,7 @@
 using System;
 using System.Runtime.InteropServices;
-using torviRen;
-using valtaZa;
+using TorviRen;
+using ValtaZa;
 
 namespace vellaTra
 {

@@ -10,7 +10,7 @@ namespace vellaTra
 	using JalteVio;
 	using ValtaZa;
 	using ValtaZa.Supervision;
-	using cLocalizeBlf;
+	using static vellaTra.cLocalizeBlf;
 
 	/// <summary>
 	/// Summary description for SiteFilterControl.

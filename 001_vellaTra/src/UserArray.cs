@@ -2,8 +2,8 @@ using System;
 using System.Windows.Forms;
 using System.Collections;
 using System.Runtime.InteropServices;
-using torviRen;
-using valtaZa;
+using TorviRen;
+using ValtaZa;
 
 namespace vellaTra
 {
