@@ -350,9 +350,8 @@ namespace JalteVio
             {
                 RallarexTrace.Trace("GetErrorMessageFromCode " + error);
 
-                // On success err is never set to AOC_SUCCESS, so this method returns AOC_BAD_STATE
-                // even when a message was found.
                 message = RallarexError.GetMessageFromError(error);
+                err = RallarexErrorCode.AOC_SUCCESS;
             }
             catch (Exception exc)
             {
