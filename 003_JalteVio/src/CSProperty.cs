@@ -51,7 +51,7 @@ namespace JalteVio
 		/// </summary>
 		public enum PropertyValuePlace
 		{
-			PRIVATE = PROPERTY_READ_USER | PROPERTY_WRITE_USER,
+			PRIVATE = PROPERTY_WRITE_USER,
 			PUBLIC_TO_OTHERS = PROPERTY_READ_ALL
 		}
 		

@@ -95,7 +95,6 @@ namespace JalteVio
     public class QueryPrivilageLevel
     {
         public const int USER_PRIVILAGE = CSProperty.PRIVILAGE_USER;
-        public const int ADMIN_PRIVILAGE = CSProperty.PRIVILAGE_ADMIN;
     }
 
     /// <summary>

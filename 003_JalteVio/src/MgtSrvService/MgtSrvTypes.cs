@@ -96,6 +96,7 @@ namespace JalteVio.MgtSrvService {
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://www.alcatel.com/OmniPCXOffice/")]
     public partial class RallarexNumberingPlanDesc { }
 
+    // The serializer reflects every operation and refuses an enum without members.
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://www.alcatel.com/OmniPCXOffice/")]
     public enum OCAPIBarringCategory { Normal }
 
