@@ -20,6 +20,7 @@ namespace aocphone
         {
             AddUtilityCommands();
             AddLdapCommands();
+            AddUpdateCommands();
 
             string line;
             while ((line = Console.ReadLine()) != null)

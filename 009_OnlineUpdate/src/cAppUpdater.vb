@@ -362,6 +362,7 @@ Public Class cAppUpdater
 
         Catch ex As Exception
             cTrace.TraceError(ex, oCheckTaskRes.FileName, "[LAUNCH APP]")
+            Return APP_ERROR
         End Try
     End Function
     '*****************************************************************************
