@@ -1,7 +1,7 @@
 # Stand-in for the PBX: the XmlOxo service (rpc/encoded) - the site's global properties, its clock,
 # user profiles and states, its network view and the application licence, which it always refuses.
 # API version 1 sites know only the operations in V1 (and send the time as text).
-from state import OK, UNAUTHORIZED, UNKNOWN_USER, BAD_SESSION, BAD_PARAMETER, status
+from state import LOCAL_SITE, OK, UNAUTHORIZED, UNKNOWN_USER, BAD_SESSION, BAD_PARAMETER, status
 from soap import Arr
 from wire import shape, schema, parse_time
 
@@ -33,7 +33,7 @@ def refused(ctx, sid, admin=False):
 # ---- global properties -------------------------------------------------------------------------
 def global_properties(site):
     g = dict(site.node(local=True))
-    g.update({k: v for k, v in site.glob.items() if k not in g or k in ("name", "siteType")})
+    g.update({k: v for k, v in site.glob.items() if k not in g})
     g["oxo_release"] = site.d.get("release", "")
     g["oxo_cpuid"] = site.d.get("cpuid", "")
     g["shortOXOUser"] = [short_user(site, u) for u in site.users]
@@ -66,10 +66,12 @@ def setOXOGlobalProperties(ctx, op):
     if bad is None:
         new = inv.child("oxoGlobalProperties").value(schema("OXOGlobalProperties"))
         for k, v in (new or {}).items():
-            if k not in FIXED:
+            if k == "name":
+                ctx.site.name = v
+            elif k == "siteType":
+                ctx.site.d["siteType"] = v & ~LOCAL_SITE
+            elif k not in FIXED:
                 ctx.site.glob[k] = v
-        if "name" in (new or {}):
-            ctx.site.name = new["name"]
     return [("status", bad or status(OK))]
 
 
@@ -231,8 +233,11 @@ def getAPIVersion(ctx, op):
 
 
 def network(ctx):
+    """The site's network view; the local bit marks the node of the site that answers."""
     site = ctx.site
-    return {"topology": site.topology, "api_version": site.api, "oxoNodes": list(site.network)}
+    nodes = [dict(n, siteType=(int(n.get("siteType", 0)) & ~LOCAL_SITE) | (LOCAL_SITE if n.get("guid") == site.guid else 0))
+             for n in site.network]
+    return {"topology": site.topology, "api_version": site.api, "oxoNodes": nodes}
 
 
 def getNetworkGlobalProperties(ctx, op):

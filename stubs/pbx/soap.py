@@ -88,6 +88,8 @@ class Node:
                 out[fname] = c.value(kind)
             elif isinstance(kind, tuple):
                 out[fname] = [i.value(kind[1]) for i in c.items()]
+            elif kind == "[string":
+                out[fname] = [i.text() for i in c.items()]
             elif kind in ("l", "i"):
                 out[fname] = c.int()
             elif kind == "b":

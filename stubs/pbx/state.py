@@ -20,7 +20,9 @@ LABELS = {OK: "OK", BAD_FRAMEWORK_SESSION: "BadFrameworkSessionIdentifier", UNKN
           UNAUTHORIZED: "Unauthorized", BAD_PASSWORD: "BadPassword", BAD_PARAMETER: "IncorrectParameter",
           BAD_SESSION: "BadSessionId"}
 
-LOCAL_SITE = 8   # siteType bit of the node a site answers for
+# siteType bits of the node a site answers for: the client's network code reads 8 as "local"
+# (adding a site), its profile code 16; the node of the answering site carries both, roles are 2 and 4.
+LOCAL_SITE = 8 | 16
 
 
 def status(code, label=None):
