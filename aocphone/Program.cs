@@ -21,6 +21,7 @@ namespace aocphone
             AddUtilityCommands();
             AddLdapCommands();
             AddUpdateCommands();
+            AddCentralCommands();
 
             string line;
             while ((line = Console.ReadLine()) != null)

@@ -75,8 +75,15 @@ namespace JalteVio
 					}
 
 				// WaitHandle.WaitAll on several handles is not supported on an STA thread, so this
-				// thread is asked for MTA before any wait.
-				Thread.CurrentThread.SetApartmentState(ApartmentState.MTA);
+				// thread is asked for MTA before any wait. Mono refuses the call on any running
+				// thread (its threads have no COM apartment), so there it is skipped.
+				try
+				{
+					Thread.CurrentThread.SetApartmentState(ApartmentState.MTA);
+				}
+				catch (ThreadStateException)
+				{
+				}
 
 				if (m_RefNodeWorker != null)
 				{
