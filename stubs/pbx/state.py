@@ -70,8 +70,9 @@ class Site:
         return {"guid": self.guid, "name": self.name, "ipAddress": self.address, "httpPort": self.port,
                 "httpsPort": int(self.d.get("httpsPort", -1)),
                 "siteType": int(self.d.get("siteType", 2)) | (LOCAL_SITE if local else 0),
-                "lastSyncDate": self.now(), "syncInfo": "", "localPbkState": 0,
-                "modemNumber": self.glob.get("modemNumber", ""), "v24port": 0, "api_version": self.api}
+                "lastSyncDate": self.now(), "syncInfo": self.glob.get("syncInfo", ""),
+                "localPbkState": self.glob.get("localPbkState", 0), "modemNumber": self.glob.get("modemNumber", ""),
+                "v24port": self.glob.get("v24port", 0), "api_version": self.api}
 
 
 class State:
