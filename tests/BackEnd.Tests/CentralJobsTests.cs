@@ -11,8 +11,9 @@ namespace BackEnd.Tests
     /// <summary>
     /// The central-services jobs C1-C16 through CaocCentralServices against the PBX stand-in
     /// (stubs/pbx with its pbx.json). Each test starts its own stand-in, its sites moved to a loopback
-    /// block of their own (127.x.y.1-4), the first on a free port and all on port 80, where the client
-    /// finds the management server; the test stops it.
+    /// block of their own (127.x.y.1-4), the first on a free port; the stand-in also listens on port 80
+    /// of each (it must run as root for that), where the client finds the management server (C3, C14,
+    /// C15). The test stops it.
     /// </summary>
     public class CentralJobsTests : IDisposable
     {
@@ -59,18 +60,21 @@ namespace BackEnd.Tests
             File.Delete(data);
         }
 
-        /// <summary>Central services connected to a site of the block (port 80), logged in as <paramref name="user"/>.</summary>
-        private CaocCentralServices Login(string user = "alice", string password = "1111", int site = 1)
+        /// <summary>
+        /// Central services connected to Headquarters, logged in as <paramref name="user"/>; on port
+        /// 80 (<paramref name="management"/>) the client reaches the management server too.
+        /// </summary>
+        private CaocCentralServices Login(string user = "alice", string password = "1111", bool management = false)
         {
             CaocCentralServices cs = new CaocCentralServices();
-            Assert.Equal(0, cs.SetConnectionParameters2(block + site, 80, false, 10000));
+            Assert.Equal(0, cs.SetConnectionParameters2(block + "1", management ? 80 : port, false, 10000));
             Assert.Equal(0, cs.LoginUser(user, password));
             return cs;
         }
 
-        private CaocCentralServices Admin()
+        private CaocCentralServices Admin(bool management = false)
         {
-            CaocCentralServices cs = Login();
+            CaocCentralServices cs = Login(management: management);
             Assert.Equal(0, cs.LoginAdmin("admin", "pbxadmin"));
             return cs;
         }
@@ -105,7 +109,7 @@ namespace BackEnd.Tests
             Assert.Equal(0, cs.LogoutUser());
 
             CaocCentralServices other = new CaocCentralServices();
-            Assert.Equal(0, other.SetConnectionParameters2(block + "1", 80, false, 10000));
+            Assert.Equal(0, other.SetConnectionParameters2(block + "1", port, false, 10000));
             Assert.Equal(GallaRen.RallarexError.REJ_INCORRECT_PASSWORD, other.LoginUser("alice", "1111"));
             Assert.Equal(GallaRen.RallarexError.REJ_UNKNOWN_USER, other.LoginUser("nobody", "1111"));
             Assert.Equal(0, other.LoginUser("alice", "2468"));
@@ -114,7 +118,7 @@ namespace BackEnd.Tests
         [Fact]
         public void AdminAndManagementSessionsOpenWithTheAdminPasswordOnly()
         {
-            CaocCentralServices cs = Login();
+            CaocCentralServices cs = Login(management: true);
             Assert.Equal(GallaRen.RallarexError.REJ_INCORRECT_PASSWORD, cs.LoginAdmin("admin", "wrong"));
             Assert.Equal(0, cs.LoginAdmin("admin", "pbxadmin"));
             Assert.Equal(0, cs.LoginMgtSrv());
@@ -298,7 +302,7 @@ namespace BackEnd.Tests
             CSNetwork network;
             CSPhoneBookEntry[] book;
             CSExternalSubscriber[] speedDial;
-            CaocCentralServices cs = Admin();
+            CaocCentralServices cs = Admin(management: true);
             Assert.Equal(0, cs.GetNetworkGlobalProperties(false, out network));
             Assert.Equal(0, cs.GetPhoneBook(Branch, out book));
             Assert.Equal(new[] { "0156000001", "0156000002" }, Array.ConvertAll(book, entry => entry.directoryNumber));
@@ -312,7 +316,7 @@ namespace BackEnd.Tests
             CSNetwork network;
             CSPhoneBookSynchronizer synchronizer;
             CSPhoneBookEntry[] book;
-            CaocCentralServices cs = Admin();
+            CaocCentralServices cs = Admin(management: true);
             Assert.Equal(0, cs.GetNetworkGlobalProperties(false, out network));
             Assert.Equal(0, cs.GetPhoneBookSynchronizer(out synchronizer));
             Assert.Equal(0, synchronizer.FullSynchronization());
