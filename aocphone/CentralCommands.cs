@@ -82,6 +82,16 @@ namespace aocphone
                 Show("LoginUser2", Central.LoginUser2(words[1], Rest(words, 2), out port, out secure));
                 Console.WriteLine("suggested port " + port + (secure ? " https" : " http"));
             };
+            Commands["asynclogin"] = words =>
+            {
+                CSAsyncLogin login = new CSAsyncLogin();
+                login.Login(Central, words[1], Rest(words, 2));
+                while (login.Alive())
+                {
+                    System.Threading.Thread.Sleep(50);
+                }
+                Show("CSAsyncLogin", login.getResult());
+            };
             Commands["logout"] = words => Show("LogoutUser", Central.LogoutUser());
             Commands["password"] = words => Show("ChangePassword", Central.ChangePassword(words[1], words[2]));
             Commands["admin"] = words => Show("LoginAdmin", Central.LoginAdmin(words[1], words[2]));

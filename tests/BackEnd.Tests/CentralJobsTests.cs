@@ -113,6 +113,14 @@ namespace BackEnd.Tests
             Assert.Equal(GallaRen.RallarexError.REJ_INCORRECT_PASSWORD, other.LoginUser("alice", "1111"));
             Assert.Equal(GallaRen.RallarexError.REJ_UNKNOWN_USER, other.LoginUser("nobody", "1111"));
             Assert.Equal(0, other.LoginUser("alice", "2468"));
+
+            CSAsyncLogin login = new CSAsyncLogin();
+            login.Login(other, "bob", "2222");
+            while (login.Alive())
+            {
+                System.Threading.Thread.Sleep(50);
+            }
+            Assert.Equal(0, login.getResult());
         }
 
         [Fact]
