@@ -170,12 +170,12 @@ namespace JalteVio
     }
 
     /// <summary>
-    /// Site-type bits kept in a node's SiteType property: the PBX's local bit plus the node's
-    /// roles in a multi-site network.
+    /// Site-type bits kept in a node's SiteType property: the local bit (8, as FixSiteTypes,
+    /// CreateNewNode and ValtaZa's Site read it) plus the node's roles in a multi-site network.
     /// </summary>
     public class CSSiteType
     {
-        public const int Local_site = (int)NodeSiteType.LOCAL;
+        public const int Local_site = 8;
         public const int Multi_site = 32;
         public const int Administration = 64;
         public const int Communications = 128;
