@@ -27,6 +27,8 @@ namespace BackEnd.Tests
             connection.deviceEventInterfaceToken = typeof(VirtualDeviceEventExt).FullName;
             connection.hostCommandInterfaceToken = typeof(VirtualHostCommandExt).FullName;
             Device = new VirtualDevice(typeof(VirtualDevice).Assembly.GetName().Name, connection);
+            // The device waits for its own end only; the service's end is connected once it has accepted.
+            SpinWait.SpinUntil(Service.IsConnected, 5000);
         }
 
         public void Send(BasePipeMessage.PipeMessageType type, string selector, string value)
