@@ -34,6 +34,8 @@ namespace VirtualHeadset
             connection.deviceEventInterfaceToken = typeof(VirtualDeviceEventExt).FullName;
             connection.hostCommandInterfaceToken = typeof(VirtualHostCommandExt).FullName;
             VirtualDevice device = new VirtualDevice(typeof(VirtualDevice).Assembly.GetName().Name, connection);
+            // The device waits for its own end only: wait until the service's end has accepted it.
+            SpinWait.SpinUntil(service.IsConnected, 5000);
             device.Attach();
             device.RegisterNotification();
             Console.WriteLine("device  {0} {1} serial {2}, pipe connected {3}, attached {4}", device.ManufacturerName, device.ProductName, device.SerialNumber, service.IsConnected(), device.IsAttached);
