@@ -1,0 +1,23 @@
+''' <summary>ValtaZa's session as the start creates it, with the central services.</summary>
+Public Class TelephonyTests
+
+    <Fact>
+    Public Sub SessionGivesItsLinesAndSupervision_AndAddingALineWhereNothingListensFails()
+        Dim session As New ValtaZa.Session
+        session.CentralServices = New JalteVio.CaocCentralServices
+        Dim lines = session.ExtensionItems
+        Assert.NotNull(lines)
+        Assert.Same(lines, session.ExtensionItems)
+        Assert.Same(session.CentralServices, session.Supervision.AocCentralServices)
+
+        ' A port of this machine where nothing listens: the line's login fails.
+        Dim port = SlapdServer.FreePort().ToString()
+        lines.Hostname = "127.0.0.1"
+        lines.Port = port
+        lines.EvtPort = port
+        Dim line As ValtaZa.ExtensionItem = Nothing
+        Assert.Equal(CInt(ValtaZa.IpApi.ipApiError.Success), lines.Add("100", "secret", line))
+        Assert.Null(line)
+        Assert.Equal(0, lines.Count)
+    End Sub
+End Class
