@@ -22,6 +22,7 @@ namespace aocphone
             AddLdapCommands();
             AddUpdateCommands();
             AddCentralCommands();
+            AddBlfCommands();
 
             string line;
             while ((line = Console.ReadLine()) != null)

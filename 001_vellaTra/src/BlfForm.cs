@@ -2202,7 +2202,8 @@ namespace vellaTra
 				if(m_GLog != null)
 					m_GLog.Add(Assembly.AOC_BLF, Severity.Error, Category.Application, this.ToString()+ " " + e.Message);
 			}
-			m_Session.Supervision.Disconnect();
+			if(m_Session != null)
+				m_Session.Supervision.Disconnect();
 		}
 
 		/// <summary>

@@ -11,7 +11,8 @@ namespace vellaTra
 	/// <summary>
 	/// The properties of one site: its name, address, kind (local or remote, reference) and PBX
 	/// release, read from the site's node in central services. An operator may rename the site:
-	/// the name is written to the node, and PbxNameChanged tells the window.
+	/// once the administrator logged in, the name is written to the PBX, and PbxNameChanged tells
+	/// the window.
 	/// </summary>
 	[ComVisible(false)]
 	public class SiteProperties : System.Windows.Forms.Form
@@ -163,35 +164,62 @@ namespace vellaTra
 		}
 
 		/// <summary>
-		/// A new name is written to the site's node; the form closes once the PBX took it.
+		/// A new name is written to the PBX after the administrator logged in; the form closes
+		/// once the PBX took it.
 		/// </summary>
 		private void btnOk_Click(object sender, EventArgs e)
 		{
 			string szNewName = txtName.Text.Trim();
 			if (!txtName.ReadOnly && szNewName != string.Empty && szNewName != m_szSiteName)
 			{
-				CSNode node = FindNode();
-				int res = node == null ? GallaRen.RallarexError.OXO_FUNCTION_FAILED : node.WritePropertyString(CSGlobalData.NAME, szNewName);
+				OperatorPassword password = new OperatorPassword();
+				password.AdminLogged += new EventHandler(this.PasswordForm_AdminLogged);
+				password.LoginAdmin();
+				return;
+			}
+			this.Close();
+		}
+
+		/// <summary>
+		/// The local site's name is one of the PBX's global properties; another site's is
+		/// written through its node. The administrator is logged out either way.
+		/// </summary>
+		private void PasswordForm_AdminLogged(object sender, EventArgs e)
+		{
+			string szNewName = txtName.Text.Trim();
+			CaocCentralServices cs = BlfForm.m_CentralServices;
+			int res;
+			if (m_bLocal)
+			{
+				res = cs.GetGlobalProperties();
 				if (res == 0)
-				{
-					res = BlfForm.m_CentralServices.SetNode(node);
-				}
-				if (res != 0)
-				{
-					BlfForm.m_GLog.Add(Assembly.Blf, Severity.Warn, Category.Tracing, this.ToString() + " Unable to rename site " + m_szSiteName + ": " + res);
-					new Message(cErrorMessage.GetErrorMessageFromCode(res), this.Text).ShowDialog(this);
-					return;
-				}
-				SitePropertiesChangedEventArgs args = new SitePropertiesChangedEventArgs();
-				args.OldName = m_szSiteName;
-				args.NewName = szNewName;
-				args.LocalSite = m_bLocal;
-				args.ReferenceSite = m_bReference;
-				m_szSiteName = szNewName;
-				if (PbxNameChanged != null)
-				{
-					PbxNameChanged(this, args);
-				}
+					res = cs.WriteGlobalPropertyString(CSGlobalData.NAME, szNewName);
+				if (res == 0)
+					res = cs.CommitGlobalProperties();
+			}
+			else
+			{
+				CSNode node = FindNode();
+				res = node == null ? GallaRen.RallarexError.OXO_FUNCTION_FAILED : node.WritePropertyString(CSGlobalData.NAME, szNewName);
+				if (res == 0)
+					res = cs.SetNode(node);
+			}
+			cs.LogoutAdmin();
+			if (res != 0)
+			{
+				BlfForm.m_GLog.Add(Assembly.Blf, Severity.Warn, Category.Tracing, this.ToString() + " Unable to rename site " + m_szSiteName + ": " + res);
+				new Message(cErrorMessage.GetErrorMessageFromCode(res), this.Text).ShowDialog(this);
+				return;
+			}
+			SitePropertiesChangedEventArgs args = new SitePropertiesChangedEventArgs();
+			args.OldName = m_szSiteName;
+			args.NewName = szNewName;
+			args.LocalSite = m_bLocal;
+			args.ReferenceSite = m_bReference;
+			m_szSiteName = szNewName;
+			if (PbxNameChanged != null)
+			{
+				PbxNameChanged(this, args);
 			}
 			this.Close();
 		}

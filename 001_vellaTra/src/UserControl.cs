@@ -594,9 +594,11 @@ namespace vellaTra
 
 		protected override void Dispose(bool disposing)
 		{
+			// The card lets go of its device, whose events go on after the window closed.
 			if (m_UserData != null)
 			{
 				m_UserData.ChangeEvent -= new ChangeEventHandler(this.UserData_ChangeEvent);
+				m_UserData.Device = null;
 			}
 			base.Dispose(disposing);
 		}

@@ -2,8 +2,6 @@ using System;
 using System.Xml;
 using System.Runtime.InteropServices;
 using TorviRen;
-using TorviRen.Telephony.Bloomberg;
-using TorviRen.Telephony.Redirection;
 
 using System.Text;
 

@@ -1,7 +1,5 @@
 using System.Runtime.InteropServices;
 using TorviRen.Telephony;
-using TorviRen.Telephony.Service;
-using TorviRen.Telephony.Redirection;
 
 namespace vellaTra 
 {	
