@@ -1,8 +1,9 @@
 # Stand-in for the PBX: the XmlApp service (rpc/encoded) - the list of the site's users for an
-# application. The event stream (startSubscribeApp and the e_* events) is for a later module to add
-# to HANDLERS: a handler may return an object whose stream(http) writes the held-open answer.
+# application, and the event stream: startSubscribeApp answers with a stream held open (events.py),
+# stopSubscribeApp ends it.
+import events
 from soap import Arr
-from state import OK, BAD_PARAMETER, status
+from state import OK, BAD_PARAMETER, BAD_SESSION, status
 from wire import shape
 
 PATH = "XmlApp"
@@ -21,4 +22,18 @@ def getUsersApp(ctx, op):
     return [("result", {"status": status(OK), "total": len(users), "users": Arr("User", users)})]
 
 
-HANDLERS = {"getUsersApp": getUsersApp}
+def startSubscribeApp(ctx, op):
+    return events.Stream(op.ns.rsplit("/", 1)[0])
+
+
+def stopSubscribeApp(ctx, op):
+    s = events.STREAMS.get(op.child("invoke").int("subscribeId"))
+    if s is not None:
+        for sess in ctx.state.sessions.values():
+            if sess.get("subscribeId") == s.id:
+                sess.pop("subscribeId")
+        s.close()
+    return [("status", status(OK if s else BAD_SESSION))]
+
+
+HANDLERS = {"getUsersApp": getUsersApp, "startSubscribeApp": startSubscribeApp, "stopSubscribeApp": stopSubscribeApp}

@@ -16,10 +16,10 @@ from http.server import BaseHTTPRequestHandler, ThreadingHTTPServer
 sys.path.insert(0, os.path.dirname(os.path.abspath(__file__)))
 import soap  # noqa: E402
 from state import State  # noqa: E402
-import oxo, phone, app, admin, mgtsrv, uda  # noqa: E402,E401
+import oxo, phone, app, admin, mgtsrv, uda, messaging  # noqa: E402,E401
 
 SERVICES = {}
-for module in (oxo, phone, app, admin, mgtsrv, uda):
+for module in (oxo, phone, app, admin, mgtsrv, uda, messaging):
     SERVICES[module.PATH.lower()] = module
 
 

@@ -45,6 +45,7 @@ class Site:
         self.clock_offset = timedelta(0)
         self.network = None      # set from the data file once all sites are known
         self.topology = 0
+        self.legs = []           # the legs of the calls of its lines (calls.py)
 
     @property
     def v1(self):
