@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 ''' <summary>
 ''' What the dialogs take from the installed product: its names (TorviRen.Application), icon,
 ''' update folders, operator and the localizer of their texts.
@@ -9,8 +7,15 @@ Public Class cCustomPIMphony
     Private Const SETTINGS_KEY As String = "Software\Lormevan\4902\AOCPhone\Settings"
     Private Shared ReadOnly mvarApplication As New TorviRen.Application
 
-    ''' <summary>The texts' localizer: "id=default" strings, the default text where no resource has the id.</summary>
-    Public Shared localizer As New cLocalize("label.Resources", CultureInfo.CurrentUICulture.Name, "res.label")
+    ''' <summary>
+    ''' The texts' localizer, the client's own (vellaTra's, in the language the settings choose):
+    ''' "id=default" strings, the default text where no resource has the id.
+    ''' </summary>
+    Public Shared ReadOnly Property localizer As cLocalize
+        Get
+            Return vellaTra.cLocalizeBlf.Localizer
+        End Get
+    End Property
 
     ''' <summary>The dialogs' caption.</summary>
     Public Shared AppTitle As String = mvarApplication.CompleteName
