@@ -122,11 +122,13 @@ namespace BackEnd.Tests
             }
         }
 
+        /// <summary>Waits up to 20 s, running the messages of the windows this thread opened.</summary>
         private static void WaitFor(Func<bool> condition)
         {
             for (int i = 0; i < 200 && !condition(); i++)
             {
                 Thread.Sleep(100);
+                System.Windows.Forms.Application.DoEvents();
             }
             Assert.True(condition());
         }
@@ -195,6 +197,45 @@ namespace BackEnd.Tests
             };
             timer.Start();
             return timer;
+        }
+
+        [Fact]
+        public void OperatorAddsASiteWhoseUsersThenShow()
+        {
+            using (Pbx pbx = new Pbx())
+            {
+                CaocCentralServices cs = pbx.Login();
+                ValtaZa.Session session = new ValtaZa.Session();
+                session.CentralServices = cs;
+                BlfForm form = new BlfForm();
+                form.CentralServices = cs;
+                form.Session = session;
+                form.Profile = (int)BlfForm.eProfile.Operator;
+                bool? connected = null;
+                form.Connected += ok => connected = ok;
+                form.Connect();
+                WaitFor(() => connected != null);
+                try
+                {
+                    SiteFilterControl sites = Filter<SiteFilterControl>(form, "tabPageSites");
+                    sites.ContextMenu.MenuItems[2].PerformClick();
+                    AddSiteForm addSite = System.Windows.Forms.Application.OpenForms.OfType<AddSiteForm>().Single();
+                    addSite.txtIPLANAdd.Text = "127.0.0.3";
+                    addSite.Controls.OfType<ComboBox>().Single().Text = "8080";
+                    using (AnswerAdminLogin("admin", "pbxadmin"))
+                    {
+                        addSite.btnOk.PerformClick();
+                    }
+
+                    WaitFor(() => form.FindUserFromEdn("401", "6f1c2a40-0003-4c1e-9a51-0000000000c3") != null);
+                    Assert.Contains("Annex", sites.GetList().Cast<string>());
+                    WaitFor(() => addSite.IsDisposed);
+                }
+                finally
+                {
+                    form.Dispose();
+                }
+            }
         }
 
         [Fact]
