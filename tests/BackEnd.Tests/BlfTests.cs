@@ -200,7 +200,7 @@ namespace BackEnd.Tests
         }
 
         [Fact]
-        public void OperatorAddsASiteWhoseUsersThenShow()
+        public void OperatorAddsASiteWhoseUsersThenShowAndRemovesIt()
         {
             using (Pbx pbx = new Pbx())
             {
@@ -230,6 +230,14 @@ namespace BackEnd.Tests
                     WaitFor(() => form.FindUserFromEdn("401", "6f1c2a40-0003-4c1e-9a51-0000000000c3") != null);
                     Assert.Contains("Annex", sites.GetList().Cast<string>());
                     WaitFor(() => addSite.IsDisposed);
+
+                    // Removing it takes its cards away.
+                    sites.SelectedItem = "Annex";
+                    using (AnswerAdminLogin("admin", "pbxadmin"))
+                    {
+                        sites.ContextMenu.MenuItems[3].PerformClick();
+                    }
+                    WaitFor(() => form.FindUserFromEdn("401", "6f1c2a40-0003-4c1e-9a51-0000000000c3") == null);
                 }
                 finally
                 {
