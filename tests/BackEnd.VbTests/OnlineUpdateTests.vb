@@ -40,6 +40,7 @@ Public Class UpdateServer
 
     Public Sub Dispose() Implements IDisposable.Dispose
         cUtile.SetValue(SETTINGS, "OnlineUpdateURL", "")
+        cConfig.UpdatesDirectory = ""
         Server.Kill()
         Server.WaitForExit()
         Directory.Delete(Folder, True)
