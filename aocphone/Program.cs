@@ -23,6 +23,7 @@ namespace aocphone
             AddUpdateCommands();
             AddCentralCommands();
             AddBlfCommands();
+            AddTelephonyCommands();
 
             string line;
             while ((line = Console.ReadLine()) != null)

@@ -57,6 +57,8 @@ def send(state, leg, present=True):
                  "origin": leg.origin, "correlator": "", "isCurrentCall": leg is current(leg.site, leg.login),
                  "capabilities": leg.caps() if present else 0, "changeFlag": 4095}
         events.push(s["subscribeId"], "phone", "e_callChangeResponse", [("e_callChange", event)])
+    import supervision
+    supervision.changed(state, leg.site, leg.login)
 
 
 def snapshot(state, site, sid, login):
@@ -162,7 +164,7 @@ def redirect(state, out, caller, target, fwd, cause, hops):
     """Sends the call on to the forward's target: a line of the site, or the target's mailbox."""
     if fwd.get("targetType") == "VOICE_MAIL":
         out.voicemail = target["login"]
-        change(state, out, "active", cause, target.get("profile", {}).get("vmailNumber", "") or "voicemail",
+        change(state, out, "active", cause, target.get("profile", {}).get("vmailNumber") or target.get("number", ""),
                "Voice mail " + full_name(target))
         return True
     nxt = out.site.user_by_number(fwd.get("targetNumber", ""))
@@ -229,6 +231,15 @@ def hold(state, l):
 
 
 def clear(state, l, cause="none"):
+    """Ends the leg and its peer; a line leaving a conference ends all the conference's legs."""
+    if l.state == "conferenced":
+        for other in legs_of(l.site, l.login):
+            if other is not l and other.state == "conferenced":
+                _clear(state, other, cause)
+    _clear(state, l, cause)
+
+
+def _clear(state, l, cause):
     peer = l.peer
     if l.state == "ringingOutgoing" and peer is not None and peer.state == "ringingIncoming":
         missed(state, peer)
