@@ -2,6 +2,7 @@
 # application, and the event stream: startSubscribeApp answers with a stream held open (events.py),
 # stopSubscribeApp ends it.
 import events
+import supervision
 from soap import Arr
 from state import OK, BAD_PARAMETER, BAD_SESSION, status
 from wire import shape
@@ -37,3 +38,4 @@ def stopSubscribeApp(ctx, op):
 
 
 HANDLERS = {"getUsersApp": getUsersApp, "startSubscribeApp": startSubscribeApp, "stopSubscribeApp": stopSubscribeApp}
+HANDLERS.update(supervision.APP_HANDLERS)

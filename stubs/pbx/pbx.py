@@ -16,10 +16,10 @@ from http.server import BaseHTTPRequestHandler, ThreadingHTTPServer
 sys.path.insert(0, os.path.dirname(os.path.abspath(__file__)))
 import soap  # noqa: E402
 from state import State  # noqa: E402
-import oxo, phone, app, admin, mgtsrv, uda, messaging  # noqa: E402,E401
+import oxo, phone, app, admin, mgtsrv, uda, messaging, supervision  # noqa: E402,E401
 
 SERVICES = {}
-for module in (oxo, phone, app, admin, mgtsrv, uda, messaging):
+for module in (oxo, phone, app, admin, mgtsrv, uda, messaging, supervision):
     SERVICES[module.PATH.lower()] = module
 
 
@@ -72,6 +72,8 @@ class Handler(BaseHTTPRequestHandler):
             return parts.stream(self)
         if service.STYLE == "rpc":
             text = soap.rpc_envelope(op.name, op.ns, service.types_ns(op.ns, site), parts)
+        elif service.STYLE == "unqualified":
+            text = service.envelope(op.name, op.ns, parts)
         elif service.STYLE == "bare":
             text = soap.bare_envelope(op.ns, parts)
         else:

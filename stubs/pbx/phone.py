@@ -7,6 +7,7 @@ from datetime import datetime, timezone
 
 import calls
 import events
+import supervision
 from soap import Arr
 from state import OK, UNKNOWN_USER, BAD_PASSWORD, BAD_PARAMETER, BAD_SESSION, status
 from wire import shape
@@ -137,6 +138,7 @@ def push_line(ctx, login, op, build):
     for sid, s in calls.sessions_of(ctx.state, ctx.site, login):
         if "subscribeId" in s:
             events.push(s["subscribeId"], "phone", op + "Response", [(op, build(sid))])
+    supervision.changed(ctx.state, ctx.site, login)
 
 
 def send_static(ctx, login):
