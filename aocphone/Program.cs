@@ -23,6 +23,7 @@ namespace aocphone
             AddUpdateCommands();
             AddCentralCommands();
             AddBlfCommands();
+            AddSupervisionCommands();
             AddTelephonyCommands();
 
             string line;

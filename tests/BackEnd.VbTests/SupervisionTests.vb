@@ -1,0 +1,180 @@
+Imports System.Diagnostics
+Imports ValtaZa
+Imports ValtaZa.Supervision
+
+''' <summary>
+''' Supervision of the users' phones across the sites (T8) through Session.Supervision, as the start
+''' joins it, against the PBX stand-in (stubs/pbx with its pbx.json: Headquarters with alice 101
+''' forwarding to 102, bob 102 on DND and carol 103; Branch, a remote site of its network, with dave
+''' 201 forwarding on busy to voice mail and erin 202). Each test starts its own stand-in on a loopback
+''' block of its own, the first site on a free port, Branch on port 8080 of the block's second address.
+''' </summary>
+Public Class SupervisionTests
+    Implements IDisposable
+
+    Private Pbx As Process
+    Private ReadOnly Block As String
+    Private ReadOnly Port As Integer
+    Private ReadOnly Data As String
+    Private ReadOnly Dir As String
+
+    Public Sub New()
+        Dim random As New Random(Guid.NewGuid().GetHashCode())
+        Block = "127." & random.Next(10, 250) & "." & random.Next(1, 250) & "."
+        Port = SlapdServer.FreePort()
+        Dir = AppDomain.CurrentDomain.BaseDirectory
+        While Not File.Exists(Path.Combine(Dir, "stubs", "pbx", "pbx.py"))
+            Dir = Path.GetDirectoryName(Dir.TrimEnd(Path.DirectorySeparatorChar))
+        End While
+        Dir = Path.Combine(Dir, "stubs", "pbx")
+        Data = Path.GetTempFileName()
+        File.WriteAllText(Data, File.ReadAllText(Path.Combine(Dir, "pbx.json")).Replace("""127.0.0.", """" & Block))
+        StartPbx()
+    End Sub
+
+    Private Sub StartPbx()
+        Dim start As New ProcessStartInfo("python3", "pbx.py --data " & Data & " --port " & Port)
+        start.WorkingDirectory = Dir
+        start.UseShellExecute = False
+        start.RedirectStandardOutput = True
+        Pbx = Process.Start(start)
+        While Pbx.StandardOutput.ReadLine() <> "pbx: ready"
+        End While
+    End Sub
+
+    Private Sub StopPbx()
+        If Not Pbx.HasExited Then Pbx.Kill()
+        Pbx.WaitForExit()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopPbx()
+        File.Delete(Data)
+    End Sub
+
+    ''' <summary>A session on the central services logged in as the user, with the user's line added and
+    ''' monitored when <paramref name="withLine"/>.</summary>
+    Private Function NewSession(login As String, password As String, withLine As Boolean) As Session
+        Dim session As New Session
+        session.CentralServices = New JalteVio.CaocCentralServices
+        Assert.Equal(0, session.CentralServices.SetConnectionParameters2(Block & "1", Port, False, 10000))
+        Assert.Equal(0, session.CentralServices.LoginUser(login, password))
+        If withLine Then
+            Dim lines = session.ExtensionItems
+            lines.Hostname = Block & "1"
+            lines.Port = Port.ToString()
+            lines.EvtPort = lines.Port
+            Dim line As ExtensionItem = Nothing
+            Dim code = lines.Add(login, password, line)
+            Assert.True(line IsNot Nothing, "Add " & code)
+            line.Monitor(ExtensionItem.aocMonitorModes.Client_DiallerNotInSysTray)
+            WaitFor(Function() line.ConnectionState = ExtensionItem.aocExtensionStates.StateInService, login & "'s line in service")
+        End If
+        Return session
+    End Function
+
+    Private Shared Function SiteOf(session As Session, name As String) As Site
+        Return session.Supervision.PbxList.Cast(Of Site).First(Function(s) s.Name = name)
+    End Function
+
+    Private Shared Function DeviceOf(session As Session, site As String, number As String) As Device
+        Return SiteOf(session, site).Devices.Cast(Of Device).First(Function(d) d.Number = number)
+    End Function
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean), what As String, Optional seconds As Integer = 15)
+        Dim limit = DateTime.Now.AddSeconds(seconds)
+        While Not condition()
+            Assert.True(DateTime.Now < limit, "waited for " & what)
+            Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub SupervisingTheLocalSiteShowsItsDevicesWithTheirStateAndForward()
+        Dim session = NewSession("carol", "3333", True)
+        Assert.True(session.Supervision.Connect(True))
+        Assert.Equal({"Headquarters", "Branch"}, session.Supervision.PbxList.Cast(Of Site).Select(Function(s) s.Name).ToArray())
+        Dim hq = SiteOf(session, "Headquarters")
+        Assert.Equal(SiteLocation.Local, hq.Location)
+        Assert.Equal({"101", "102", "103"}, hq.Devices.Cast(Of Device).Select(Function(d) d.Number).ToArray())
+        WaitFor(Function() hq.ConnectionStatus = ConnectionStatus.InService, "Headquarters in service")
+
+        Dim alice = DeviceOf(session, "Headquarters", "101")
+        WaitFor(Function() alice.ForwardState = DeviceForwardStates.Immediate, "alice's immediate forward")
+        Assert.Equal("102", alice.Destination)
+        Assert.Equal(DeviceStates.Idle, alice.State)
+        WaitFor(Function() DeviceOf(session, "Headquarters", "102").ForwardState = DeviceForwardStates.DoNotDisturb, "bob's DND")
+        Assert.Equal(DeviceForwardStates.None, DeviceOf(session, "Headquarters", "103").ForwardState)
+        ' Only the local site was asked for.
+        Assert.Equal(ConnectionStatus.OutOfService, SiteOf(session, "Branch").ConnectionStatus)
+    End Sub
+
+    <Fact>
+    Public Sub ACallMadeAnsweredAndClearedBetweenTwoLinesShowsOnTheirDevices()
+        Dim carol = NewSession("carol", "3333", True)
+        carol.Supervision.Connect(True)
+        WaitFor(Function() SiteOf(carol, "Headquarters").ConnectionStatus = ConnectionStatus.InService, "Headquarters in service")
+        Dim bobDevice = DeviceOf(carol, "Headquarters", "102")
+        Dim carolDevice = DeviceOf(carol, "Headquarters", "103")
+        Dim changes As New List(Of String)
+        AddHandler carolDevice.ChangeEvent, Sub(sender, e)
+                                                SyncLock changes
+                                                    changes.Add(e.State.ToString())
+                                                End SyncLock
+                                            End Sub
+
+        Dim bob = NewSession("bob", "2222", True)
+        Assert.NotNull(bob.ExtensionItems(1).CallItems.MakeCall("103"))
+        WaitFor(Function() bobDevice.State = (DeviceStates.Busy Or DeviceStates.Internal Or DeviceStates.Outgoing), "bob calling")
+        WaitFor(Function() carolDevice.State = (DeviceStates.Internal Or DeviceStates.Incoming), "carol ringing")
+
+        WaitFor(Function() carol.ExtensionItems(1).CallItems.Count = 1, "carol's call")
+        carol.ExtensionItems(1).CallItems.Cast(Of CallItem).First().Answer()
+        WaitFor(Function() carolDevice.State = (DeviceStates.Busy Or DeviceStates.Internal Or DeviceStates.Incoming), "carol talking")
+        Assert.Equal(DeviceStates.Busy Or DeviceStates.Internal Or DeviceStates.Outgoing, bobDevice.State)
+
+        bob.ExtensionItems(1).CallItems.Cast(Of CallItem).First().Clear()
+        WaitFor(Function() carolDevice.State = DeviceStates.Idle AndAlso bobDevice.State = DeviceStates.Idle, "both idle")
+        SyncLock changes
+            Assert.Equal({"Internal, Incoming", "Busy, Internal, Incoming", "Idle"}, changes.ToArray())
+        End SyncLock
+    End Sub
+
+    <Fact>
+    Public Sub ARemoteSiteIsSupervisedThroughALoginFromAppAndItsChangesArePushed()
+        Dim session = NewSession("alice", "1111", False)
+        Assert.True(session.Supervision.Connect(False))
+        Dim branch = SiteOf(session, "Branch")
+        Assert.Equal(SiteLocation.Remote, branch.Location)
+        Assert.Equal(Block & "2", branch.IPAddress)
+        WaitFor(Function() branch.ConnectionStatus = ConnectionStatus.InService, "Branch in service")
+        Dim dave = DeviceOf(session, "Branch", "201")
+        WaitFor(Function() dave.ForwardState = (DeviceForwardStates.OnBusy Or DeviceForwardStates.VoiceMail), "dave's forward on busy to voice mail")
+        Assert.Equal("500", dave.Destination)
+
+        ' dave's own line, on his site, turns do-not-disturb on: the remote site's stream brings it.
+        Dim own As New Session
+        own.ExtensionItems.Hostname = Block & "2"
+        own.ExtensionItems.Port = "8080"
+        own.ExtensionItems.EvtPort = "8080"
+        Dim line As ExtensionItem = Nothing
+        own.ExtensionItems.Add("dave", "4444", line)
+        line.DND = True
+        WaitFor(Function() (dave.ForwardState And DeviceForwardStates.DoNotDisturb) <> 0, "dave's DND pushed")
+    End Sub
+
+    <Fact>
+    Public Sub ARemoteSiteGoingOutOfServiceComesBackWhenItAnswersAgain()
+        Dim session = NewSession("alice", "1111", False)
+        session.Supervision.Connect(False)
+        Dim branch = SiteOf(session, "Branch")
+        WaitFor(Function() branch.ConnectionStatus = ConnectionStatus.InService, "Branch in service")
+
+        StopPbx()
+        WaitFor(Function() branch.ConnectionStatus = ConnectionStatus.OutOfService, "Branch out of service")
+        StartPbx()
+        ' The site's listener tries its event stream again 30 s after the link went down.
+        WaitFor(Function() branch.ConnectionStatus = ConnectionStatus.InService, "Branch back in service", 45)
+        WaitFor(Function() DeviceOf(session, "Branch", "201").ForwardState = (DeviceForwardStates.OnBusy Or DeviceForwardStates.VoiceMail), "dave's state again")
+    End Sub
+End Class
