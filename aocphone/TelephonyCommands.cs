@@ -14,8 +14,17 @@ namespace aocphone
         {
             get
             {
+                if (Line == null)
+                {
+                    throw new InvalidOperationException("no line: add one with line LOGIN PASSWORD");
+                }
                 CallItem[] calls = Line.CallItems.Cast<CallItem>().ToArray();
-                return calls.FirstOrDefault(c => c.EntryID == Line.CallItems.CurrentCallEntryID) ?? calls.LastOrDefault();
+                CallItem call = calls.FirstOrDefault(c => c.EntryID == Line.CallItems.CurrentCallEntryID) ?? calls.LastOrDefault();
+                if (call == null)
+                {
+                    throw new InvalidOperationException("the line has no call");
+                }
+                return call;
             }
         }
 
@@ -139,6 +148,14 @@ namespace aocphone
             };
             Commands["pickup"] = words => Line.Pickup(Rest(words, 1));
             Commands["park"] = words => Console.WriteLine("Park: " + CurrentCall.Park());
+            // record start|stop|pause|continue|cancel: recording the current call (kept in the line's mailbox)
+            Commands["record"] = words =>
+            {
+                CallItem call = CurrentCall;
+                Func<int> step = words[1] == "start" ? call.StartRecord : words[1] == "stop" ? call.StopRecord
+                    : words[1] == "pause" ? call.PauseRecord : words[1] == "continue" ? (Func<int>)call.ContinueRecord : call.CancelRecord;
+                Console.WriteLine("record " + words[1] + ": " + step());
+            };
             Commands["unpark"] = words => Line.UnPark(Rest(words, 1));
 
             // forward immediate|busy|noanswer|text NUMBER [SECONDS] | forward vm immediate|busy|noanswer | forward off (T4)
