@@ -10,6 +10,8 @@ import threading
 from datetime import datetime
 
 import events
+import messaging
+from soap import Arr
 
 _refs = itertools.count(1001)
 
@@ -65,7 +67,6 @@ def snapshot(state, site, sid, login):
     """The e_callState of a line: all its calls."""
     s = state.sessions[sid]
     items = [{"callRef": l.ref, "number": l.number, "name": l.name, "state": l.state} for l in legs_of(site, login)]
-    from soap import Arr
     events.push(s["subscribeId"], "phone", "e_callStateResponse",
                 [("e_callState", {"sessionId": sid, "content": Arr("item", items) if items else None})])
 
@@ -244,14 +245,14 @@ def _clear(state, l, cause):
     if l.state == "ringingOutgoing" and peer is not None and peer.state == "ringingIncoming":
         missed(state, peer)
     if l.voicemail and l.state == "active":
-        leave_message(l)
+        leave_message(state, l)
     release(state, l, cause)
     if peer is not None:
         peer.peer = None
         release(state, peer, cause)
 
 
-def leave_message(l):
+def leave_message(state, l):
     """The caller talked to a mailbox: a message from the caller is left there."""
     owner = l.site.user(l.voicemail)
     caller = l.user
@@ -260,8 +261,7 @@ def leave_message(l):
     box.append({"id": "m%d" % l.ref, "from": caller.get("number", ""), "name": full_name(caller),
                 "subject": "Message from " + full_name(caller), "length": seconds, "unRead": True,
                 "type": "VOICE", "callType": "internal"})
-    import messaging
-    messaging.notify(owner)
+    messaging.notify(owner, state)
 
 
 def connect(state, a, b, cause):

@@ -61,19 +61,13 @@ def push(ctx_state, site, login, op, build):
             events.push(s["subscribeId"], "messaging", op + "Response", [(op, build(sid))])
 
 
-def notify(u, state=None):
+def notify(u, state):
     """Tells the mailbox's subscribed sessions of its counters (after a message came or went)."""
-    st = state or notify.state
-    if st is None:
-        return
     c = counters(u)
-    for site in st.sites:
+    for site in state.sites:
         if u in site.users:
-            push(st, site, u["login"], "e_MailNotif",
+            push(state, site, u["login"], "e_MailNotif",
                  lambda sid: {"sessionId": sid, "nbVmail": c["newVoice"], "nbFax": 0, "nbText": 0})
-
-
-notify.state = None
 
 
 def state_changed(ctx, s, sid):
@@ -81,7 +75,6 @@ def state_changed(ctx, s, sid):
 
 
 def login(ctx, op):
-    notify.state = ctx.state
     number = op.text("number")
     u = ctx.site.user(number) or ctx.site.user_by_number(number)
     if u is None or box(u).get("password", u.get("password", "")) != op.text("password"):

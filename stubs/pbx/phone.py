@@ -386,6 +386,7 @@ def record(ctx, op):
         box = u.setdefault("mailbox", {}).setdefault("messages", [])
         box.append({"id": "r%d" % talking.ref, "from": talking.number, "name": talking.name,
                     "subject": "Recorded call", "length": 1, "unRead": True, "type": "RECORDONLINE"})
+        calls.messaging.notify(u, ctx.state)
     return [("status", status(OK))]
 
 

@@ -268,13 +268,14 @@ Public Class TelephonyJobsTests
         Dim settings As New aocutils.CRegSettings()
         settings.Company = FileVersionInfo.GetVersionInfo(GetType(IpApi).Assembly.Location).CompanyName
         settings.AppName = "TSpi_CSTA"
-        settings.SaveSetting("Provider", "EdnIP", "carol")
+        ' A login no other test adds: the IP set starts before the line logs in.
+        settings.SaveSetting("Provider", "EdnIP", "gina")
         Try
             Dim code As Integer
             Assert.NotNull(AddLine("alice", "1111", code))
             Assert.Equal(CInt(IpApi.ipApiError.Success), code)
             ' Under Mono the IP-set library is loaded through kernel32, which Mono lacks.
-            Assert.Null(AddLine("carol", "3333", code))
+            Assert.Null(AddLine("gina", "7777", code))
             Assert.Equal(CInt(IpApi.ipApiError.ErrorIpApiInternal), code)
         Finally
             settings.SaveSetting("Provider", "EdnIP", "")
