@@ -33,7 +33,16 @@ namespace aocphone
                     supervision.PbxList.Added += (sender, e) =>
                     {
                         Site site = supervision.PbxList.GetSiteFromGuid(e.GUID);
-                        site.ConnectionStatusChangeEventHandler += (s, status) => Console.WriteLine("event: site " + site.Name + " " + status.ConnectionStatus);
+                        // a polled site reports its status after each poll: only changes are printed
+                        ConnectionStatus? last = null;
+                        site.ConnectionStatusChangeEventHandler += (s, status) =>
+                        {
+                            if (last != status.ConnectionStatus)
+                            {
+                                last = status.ConnectionStatus;
+                                Console.WriteLine("event: site " + site.Name + " " + status.ConnectionStatus);
+                            }
+                        };
                         site.Devices.Added += (s, d) => WatchDevice(site, d.Device);
                         foreach (Device device in site.Devices)
                         {

@@ -10,6 +10,7 @@ from xml.sax.saxutils import escape
 
 import calls
 import events
+import soap
 from soap import HEAD, Arr, literal
 from state import OK, BAD_PARAMETER, BAD_SESSION, status
 
@@ -127,7 +128,21 @@ def synchronize(ctx, op):
     return [("synchronizeResult", {"status": status(OK), "supervisions": records(ctx.site, users)})]
 
 
+class ServerFault:
+    """The answer of a site that has no event supervision ("supervisionEvents": false in its data) to
+    subscribe and snapshot: a SOAP server fault, after which the client polls the site."""
+
+    def stream(self, http):
+        http.send(500, soap.fault("Server", "Server fault"))
+
+
+def events_offered(ctx):
+    return ctx.site.d.get("supervisionEvents", True) is not False
+
+
 def subscribe(ctx, op):
+    if not events_offered(ctx):
+        return ServerFault()
     inv = op.child("SubscribeInvoke")
     s = session_of(ctx, inv.text("sessionId"))
     if s is None:
@@ -148,6 +163,8 @@ def unsubscribe(ctx, op):
 
 
 def snapshot(ctx, op):
+    if not events_offered(ctx):
+        return ServerFault()
     s = session_of(ctx, op.text("sessionId"))
     if s is None:
         return [("snapshotResult", {"status": status(BAD_SESSION)})]

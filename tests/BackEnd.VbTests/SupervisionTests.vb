@@ -164,6 +164,24 @@ Public Class SupervisionTests
     End Sub
 
     <Fact>
+    Public Sub SitesWithoutEventSupervisionArePolled()
+        StopPbx()
+        File.WriteAllText(Data, File.ReadAllText(Data).Replace("""siteType"":", """supervisionEvents"": false, ""siteType"":"))
+        StartPbx()
+        Dim carol = NewSession("carol", "3333", True)
+        carol.Supervision.Connect(False)
+        Dim carolDevice = DeviceOf(carol, "Headquarters", "103")
+        WaitFor(Function() SiteOf(carol, "Headquarters").ConnectionStatus = ConnectionStatus.InService, "Headquarters in service")
+        WaitFor(Function() DeviceOf(carol, "Headquarters", "101").ForwardState = DeviceForwardStates.Immediate, "alice's forward polled")
+        WaitFor(Function() SiteOf(carol, "Branch").ConnectionStatus = ConnectionStatus.InService, "Branch in service")
+        WaitFor(Function() DeviceOf(carol, "Branch", "201").ForwardState = (DeviceForwardStates.OnBusy Or DeviceForwardStates.VoiceMail), "dave's forward polled")
+
+        Dim bob = NewSession("bob", "2222", True)
+        bob.ExtensionItems(1).CallItems.MakeCall("103")
+        WaitFor(Function() carolDevice.State = (DeviceStates.Internal Or DeviceStates.Incoming), "carol ringing, polled")
+    End Sub
+
+    <Fact>
     Public Sub ARemoteSiteGoingOutOfServiceComesBackWhenItAnswersAgain()
         Dim session = NewSession("alice", "1111", False)
         session.Supervision.Connect(False)
