@@ -252,7 +252,8 @@ namespace aocphone
                 }
             };
 
-            // ipset on|off (T7): the line's IP set: the IP-set line is the one registered as EdnIP.
+            // ipset on|off (T7): the line's IP set: the IP-set line is the one registered as EdnIP, attached
+            // at the address of the PBX the connect command named.
             Commands["ipset"] = words =>
             {
                 var settings = new aocutils.CRegSettings();
@@ -261,6 +262,7 @@ namespace aocphone
                 if (words[1] == "on")
                 {
                     settings.SaveSetting("Provider", "EdnIP", Line.UserLogin);
+                    settings.SaveSetting("Provider", "IpAddress", Line.SwitchInfo);
                     int code = 0;
                     Console.WriteLine("IPSetInit: " + Line.IPAPI.IPSetInit(ref code) + " (" + (IpApi.ipApiError)code + "), handset " + (Line.IPAPI.MyHandset != null));
                 }

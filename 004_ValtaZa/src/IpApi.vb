@@ -457,11 +457,6 @@ Public Class IpApi
                     Log_const.MyGLog.Add(Assembly.IFDial, Severity.Debug, Category.CommunicationToLink, "IP API CloseTSCIP end")
                 End If
             End If
-            If m_Hlibrary <> 0 Then
-                Log_const.MyGLog.Add(Assembly.IFDial, Severity.Debug, Category.CSTAGeneral, "- FreeLibrary - In ")
-                FreeLibrary(m_Hlibrary)
-                Log_const.MyGLog.Add(Assembly.IFDial, Severity.Debug, Category.CSTAGeneral, "- FreeLibrary - Out ")
-            End If
 
             If m_bEdnIp And Not m_MyHandset Is Nothing Then
                 m_MyHandset.ReleaseCapture()
@@ -627,7 +622,7 @@ Public Class IpApi
     ''' Start IpApi
     ''' </summary>
     <ComVisible(False)> Public Function StartIpApi(ByVal strEdnIP As String) As Integer
-        Dim hKey As Integer
+        Dim hKey As Microsoft.Win32.RegistryKey
         Dim lRegRet As Integer
         Dim Ret As Integer
         Dim p_lSizeSegment As Integer
@@ -646,7 +641,13 @@ Public Class IpApi
             p_lSizeSegment = 0
             lRegRet = 0
             'Ip set
-            m_Hlibrary = LoadLibrary("UASig.dll")
+            ' Binding one entry point loads UASig.dll; Prelink throws when the library or the entry is missing.
+            Try
+                Marshal.Prelink(GetType(IpApi).GetMethod("InitTSCIP"))
+                m_Hlibrary = 1
+            Catch
+                m_Hlibrary = 0
+            End Try
             If m_Hlibrary <> 0 Then
 
                 m_sIpAddress = regAOC.GetSetting("Provider", "IpAddress")
@@ -659,12 +660,12 @@ Public Class IpApi
                 End If
 
                 sHKLMAbers = "Software\" & FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly().Location).CompanyName & "\TSpi_CSTA\Provider\AbersOff"
-                ' &H80000001 is HKEY_CURRENT_USER. Only the existence of the AbersOff key
-                ' matters, so the handle is closed at once. If the key is present, the IP_API
-                ' stack is used. If it is missing or cannot be opened, ABERS is used.
-                lRegRet = RegOpenKeyEx(&H80000001, sHKLMAbers, 0, KEY_READ, hKey)
+                ' Only the existence of the AbersOff key under HKEY_CURRENT_USER matters, so
+                ' the key is closed at once. If the key is present, the IP_API stack is used.
+                ' If it is missing or cannot be opened, ABERS is used.
+                hKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sHKLMAbers)
                 'Dialer init
-                If lRegRet <> 0 Then
+                If hKey Is Nothing Then
                     ' The registry key doesn't yet exist or we haven't got
                     ' sufficient access rights to open it.
                     Log_const.MyGLog.Add(Assembly.IFDial, Severity.Debug, Category.CommunicationToLink, "IP API SetStack with ABERS start")
@@ -673,7 +674,7 @@ Public Class IpApi
                     SetStack(IF_ABERS)
                     Log_const.MyGLog.Add(Assembly.IFDial, Severity.Debug, Category.CommunicationToLink, "IP API SetStack with ABERS end")
                 Else
-                    RegCloseKey(hKey)
+                    hKey.Close()
                     Log_const.MyGLog.Add(Assembly.IFDial, Severity.Debug, Category.CommunicationToLink, "IP API SetStack with IP_API start")
                     SetStack(IF_IP_API)
                     Log_const.MyGLog.Add(Assembly.IFDial, Severity.Debug, Category.CommunicationToLink, "IP API SetStack with IP_API end")
@@ -708,18 +709,16 @@ Public Class IpApi
                 Log_const.MyGLog.Add(Assembly.IFDial, Severity.Error, Category.CommunicationToLink, "StartIpApi - UASig.dll is not found!!!")
                 Ret = ipApiError.ErrorLoadUaSig
             End If
-            ' On any failure the library is freed and m_Hlibrary is reset to 0. This makes
-            ' IPSetClose skip CloseTSCIP and FreeLibrary for a session that never started.
+            ' On any failure m_Hlibrary is reset to 0. This makes IPSetClose skip
+            ' CloseTSCIP for a session that never started.
             If Ret <> ipApiError.Success Then
                 If m_Hlibrary <> 0 Then
-                    FreeLibrary(m_Hlibrary)
                     m_Hlibrary = 0
                 End If
                 StartIpApi = Ret
             End If
         Catch ex As Exception
             If m_Hlibrary <> 0 Then
-                FreeLibrary(m_Hlibrary)
                 m_Hlibrary = 0
             End If
             Log_const.MyGLog.Add(Assembly.IFDial, Severity.Error, Category.CommunicationToLink, "StartIpApi exception occurs : " & ex.ToString())

@@ -1,8 +1,10 @@
 /* Stand-in for UASig.dll, the IP set's signalling library (a device's native library, not to be had):
  * only the functions 004_ValtaZa IpApi calls, as the plain device they drive. InitTSCIP attaches the
- * set to the IP LAN box at the given address and queues its "connected" status (0x97), which
- * ReceiveUAMessage hands out; CloseTSCIP detaches it. Built by ValtaZa.vbproj as libUASig.so. */
+ * set to the IP LAN box at the given address (one that resolves) and queues its "connected" status
+ * (0x97), which ReceiveUAMessage hands out; TestWave works while attached; CloseTSCIP detaches it.
+ * Built by ValtaZa.vbproj as libUASig.so. */
 #include <string.h>
+#include <netdb.h>
 
 #define TSCIP_API_OK 0x00
 #define TSCIP_NO_IPLAN 0x91
@@ -19,6 +21,9 @@ int InitTSCIP(int lMode, int lCodec, const char *spIpAddress, int *lpSegmentSize
 {
     if (initialized) return TSCIP_ALREADY_INIT;
     if (spIpAddress == NULL || *spIpAddress == '\0') return TSCIP_NO_IPLAN;
+    struct addrinfo *box;
+    if (getaddrinfo(spIpAddress, NULL, NULL, &box) != 0) return TSCIP_NO_IPLAN;
+    freeaddrinfo(box);
     strncpy(address, spIpAddress, sizeof address - 1);
     codec = lCodec;
     initialized = 1;

@@ -45,14 +45,15 @@ Public Class TelephonyJobsTests
         File.Delete(Data)
     End Sub
 
-    ''' <summary>A line added to a session of its own on the stand-in (T1), Nothing when Add refused it.</summary>
-    Private Function AddLine(login As String, password As String, Optional ByRef code As Integer = 0) As ExtensionItem
+    ''' <summary>A line added to a session of its own on the stand-in (T1), on its first site unless another is
+    ''' given, Nothing when Add refused it.</summary>
+    Private Function AddLine(login As String, password As String, Optional ByRef code As Integer = 0, Optional siteHost As String = Nothing, Optional sitePort As Integer = 0) As ExtensionItem
         Dim session As New Session
         session.CentralServices = New JalteVio.CaocCentralServices
         Dim lines = session.ExtensionItems
-        lines.Hostname = Host
-        lines.Port = Port.ToString()
-        lines.EvtPort = Port.ToString()
+        lines.Hostname = If(siteHost, Host)
+        lines.Port = If(siteHost Is Nothing, Port, sitePort).ToString()
+        lines.EvtPort = lines.Port
         Dim line As ExtensionItem = Nothing
         code = lines.Add(login, password, line)
         Return line
@@ -264,19 +265,30 @@ Public Class TelephonyJobsTests
     End Sub
 
     <Fact>
-    Public Sub T7_OnlyTheLineRegisteredAsIpSetStartsTheIpSet()
+    Public Sub T7_TheLineRegisteredAsIpSetStartsAndClosesTheIpSet()
         Dim settings As New aocutils.CRegSettings()
         settings.Company = FileVersionInfo.GetVersionInfo(GetType(IpApi).Assembly.Location).CompanyName
         settings.AppName = "TSpi_CSTA"
-        ' A login no other test adds: the IP set starts before the line logs in.
+        ' A login no other test adds, the user of the data file's third site (port 8080 of the block's
+        ' third address): the IP set starts (UASig stand-in, attached at that address) before the
+        ' line logs in.
+        Dim annex = Host.Remove(Host.LastIndexOf("."c)) & ".3"
         settings.SaveSetting("Provider", "EdnIP", "gina")
+        settings.SaveSetting("Provider", "IpAddress", annex)
         Try
             Dim code As Integer
-            Assert.NotNull(AddLine("alice", "1111", code))
+            Assert.False(AddLine("alice", "1111", code).IPAPI.IsEdnIP)
             Assert.Equal(CInt(IpApi.ipApiError.Success), code)
-            ' Under Mono the IP-set library is loaded through kernel32, which Mono lacks.
-            Assert.Null(AddLine("gina", "7777", code))
-            Assert.Equal(CInt(IpApi.ipApiError.ErrorIpApiInternal), code)
+            Dim ipSet = AddLine("gina", "7777", code, annex, 8080).IPAPI
+            Assert.Equal(CInt(IpApi.ipApiError.Success), code)
+            Assert.True(ipSet.IsEdnIP)
+            ' Off hook runs the library's wave test, which passes only while the set is attached.
+            Assert.True(ipSet.OffHookHandset("test"))
+            ipSet.IPSetClose()
+            Assert.False(ipSet.OffHookHandset("test"))
+            Assert.True(ipSet.IPSetInit(code))
+            Assert.Equal(CInt(IpApi.ipApiError.Success), code)
+            ipSet.IPSetClose()
         Finally
             settings.SaveSetting("Provider", "EdnIP", "")
         End Try
