@@ -4,6 +4,7 @@
 from state import LOCAL_SITE, OK, UNAUTHORIZED, UNKNOWN_USER, BAD_SESSION, BAD_PARAMETER, status
 from soap import Arr
 from wire import shape, schema, parse_time
+import supervision
 
 PATH = "XmlOxo"
 STYLE = "rpc"
@@ -171,11 +172,13 @@ def setOXOUserProfile(ctx, op):
     u, bad = _may_write_user(ctx, inv.text("sessionId"), inv.text("loginName"))
     if bad is None:
         new = inv.child("oxoUserProfile").value(schema(_profile_type(ctx))) or {}
+        before = (u.get("number"), u.get("name"), u.get("firstName"))
         for k, v in new.items():
             if k in NAMES:
                 u[NAMES[k]] = v
             elif k not in ("loginName", "site", "pwdStatus"):
                 u.setdefault("profile", {})[k] = v
+        supervision.profile_changed(ctx.state, ctx.site, before, u)
     return [("status", {"status": bad or status(OK), "content": shape_rejected([])})]
 
 
@@ -203,6 +206,7 @@ def setOXOUserState(ctx, op):
                             "targetType": f.get("targetType", "NONE")}
         if "nomadicMode" in nomad:
             u["nomadicMode"] = nomad["nomadicMode"]
+        supervision.changed(ctx.state, ctx.site, u["login"])
     return [("result", bad or status(OK))]
 
 

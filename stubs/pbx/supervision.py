@@ -1,9 +1,10 @@
 # Stand-in for the PBX: the XmlSupervision service (document/literal, the parameters and members
 # unqualified) - other users' phones watched by a session: supervise, unsupervise and synchronize
 # (polling: synchronize answers the states changed since the last call), subscribe and unsubscribe
-# (the states pushed as e_Supervisions events on a stream of XmlApp), snapshot (every watched
-# state). A device's state is read from the calls the site holds (calls.py) and the user's forward,
-# do-not-disturb and nomadic state; changes() is called by calls.py and phone.py on each change.
+# (the states pushed as e_Supervisions events on a stream of XmlApp, a user renumbered or renamed as
+# e_Devices), snapshot (every watched state). A device's state is read from the calls the site holds
+# (calls.py) and the user's forward, do-not-disturb and nomadic state; changed() is called by calls.py,
+# phone.py and oxo.py on each change, profile_changed() by oxo.py.
 # Also XmlApp's loginFromApp and logout: an application's session on behalf of one of the site's
 # lines, which a remote site's supervision opens.
 from xml.sax.saxutils import escape
@@ -86,6 +87,33 @@ def changed(state, site, login):
             s.setdefault("changed", set()).add(number)
 
 
+def devices_changed(state, site, changes):
+    """Devices of the site added, modified or deleted, [(number, status)]: pushed as e_Devices to the
+    sessions subscribed, kept for the next synchronize of those polling that ask for devices."""
+    for sid, s in list(state.sessions.items()):
+        if s["site"] is not site or s.get("supervised") is None:
+            continue
+        for number, st in changes:
+            if st == "DELETED":
+                s["supervised"].discard(number)
+            elif st == "ADDED" and s.get("allLines"):
+                s["supervised"].add(number)
+        if s.get("supervisionStream") in events.STREAMS:
+            events.push(s["supervisionStream"], "supervision", "e_DevicesResponse",
+                        [("e_Devices", Arr("Device", [{"number": n, "status": st} for n, st in changes]))])
+        else:
+            s.setdefault("devices", []).extend(changes)
+
+
+def profile_changed(state, site, before, u):
+    """A user's number or names written (before: number, name, first name): the device is modified,
+    or deleted and added under its new number."""
+    if before[0] != u.get("number"):
+        devices_changed(state, site, [(before[0], "DELETED"), (u.get("number"), "ADDED")])
+    elif before[1:] != (u.get("name"), u.get("firstName")):
+        devices_changed(state, site, [(before[0], "MODIFIED")])
+
+
 def invoke_lines(site, inv):
     """The lines an Invoke names; none named means every line of the site."""
     named = [i.text() for i in inv.items("lines") if i.text()]
@@ -102,6 +130,7 @@ def supervise(ctx, op):
     if s is None:
         return [("superviseResult", {"status": status(BAD_SESSION)})]
     lines = invoke_lines(ctx.site, inv)
+    s["allLines"] = not any(i.text() for i in inv.items("lines"))
     s["supervised"] = (s.get("supervised") or set()) | lines
     s.setdefault("changed", set()).update(lines)      # the first synchronize gives their states
     return [("superviseResult", {"status": status(OK)})]
@@ -123,9 +152,12 @@ def synchronize(ctx, op):
         return [("synchronizeResult", {"status": status(BAD_SESSION)})]
     if not s.get("supervised"):
         return [("synchronizeResult", {"status": status(BAD_PARAMETER)})]
-    numbers = s.pop("changed", set())
+    numbers, devices = s.pop("changed", set()), s.pop("devices", [])
     users = [u for u in watched(ctx.site, s) if u.get("number") in numbers]
-    return [("synchronizeResult", {"status": status(OK), "supervisions": records(ctx.site, users)})]
+    res = {"status": status(OK), "supervisions": records(ctx.site, users)}
+    if op.child("invoke").bool("devStatus"):
+        res["Devices"] = Arr("Device", [{"number": n, "status": st} for n, st in devices])
+    return [("synchronizeResult", res)]
 
 
 class ServerFault:
@@ -149,7 +181,7 @@ def subscribe(ctx, op):
         return [("status", status(BAD_SESSION))]
     if inv.int("subscribeId", -1) not in events.STREAMS:
         return [("status", status(BAD_PARAMETER))]
-    s["supervisionStream"] = inv.int("subscribeId")
+    s["supervisionStream"], s["allLines"] = inv.int("subscribeId"), True
     s["supervised"] = {u.get("number") for u in ctx.site.users if u.get("number")}
     return [("status", status(OK))]
 

@@ -164,6 +164,20 @@ Public Class SupervisionTests
     End Sub
 
     <Fact>
+    Public Sub AUserRenumberedByTheAdministratorLeavesTheSiteAndComesBackUnderTheNewNumber()
+        Dim carol = NewSession("carol", "3333", True)
+        carol.Supervision.Connect(True)
+        Dim hq = SiteOf(carol, "Headquarters")
+        WaitFor(Function() hq.ConnectionStatus = ConnectionStatus.InService, "Headquarters in service")
+
+        Dim admin = NewSession("alice", "1111", False).CentralServices
+        Assert.Equal(0, admin.LoginAdmin("admin", "pbxadmin"))
+        Assert.Equal(0, admin.WriteUserPropertyString(JalteVio.CSUserData.USER_MAIN_NUMBER, "104"))
+        Assert.Equal(0, admin.CommitUserProperties())
+        WaitFor(Function() hq.Devices.Cast(Of Device).Select(Function(d) d.Number).SequenceEqual({"102", "103", "104"}), "101 gone, 104 added")
+    End Sub
+
+    <Fact>
     Public Sub SitesWithoutEventSupervisionArePolled()
         StopPbx()
         File.WriteAllText(Data, File.ReadAllText(Data).Replace("""siteType"":", """supervisionEvents"": false, ""siteType"":"))
