@@ -164,16 +164,16 @@ Public Class SupervisionTests
     End Sub
 
     <Fact>
-    Public Sub AUserRenumberedByTheAdministratorLeavesTheSiteAndComesBackUnderTheNewNumber()
+    Public Sub AUserRenumberedWithTheAdministratorsRightsLeavesTheSiteAndComesBackUnderTheNewNumber()
         Dim carol = NewSession("carol", "3333", True)
         carol.Supervision.Connect(True)
         Dim hq = SiteOf(carol, "Headquarters")
         WaitFor(Function() hq.ConnectionStatus = ConnectionStatus.InService, "Headquarters in service")
 
-        Dim admin = NewSession("alice", "1111", False).CentralServices
-        Assert.Equal(0, admin.LoginAdmin("admin", "pbxadmin"))
-        Assert.Equal(0, admin.WriteUserPropertyString(JalteVio.CSUserData.USER_MAIN_NUMBER, "104"))
-        Assert.Equal(0, admin.CommitUserProperties())
+        Dim alice = NewSession("alice", "1111", False).CentralServices
+        Assert.Equal(0, alice.LoginAdmin("admin", "pbxadmin"))
+        Assert.Equal(0, alice.WriteUserPropertyString(JalteVio.CSUserData.USER_MAIN_NUMBER, "104"))
+        Assert.Equal(0, alice.CommitUserProperties())
         WaitFor(Function() hq.Devices.Cast(Of Device).Select(Function(d) d.Number).SequenceEqual({"102", "103", "104"}), "101 gone, 104 added")
     End Sub
 
@@ -193,6 +193,11 @@ Public Class SupervisionTests
         Dim bob = NewSession("bob", "2222", True)
         bob.ExtensionItems(1).CallItems.MakeCall("103")
         WaitFor(Function() carolDevice.State = (DeviceStates.Internal Or DeviceStates.Incoming), "carol ringing, polled")
+
+        ' Disconnecting unsupervises the sites and logs the remote site's session out.
+        Dim branch = SiteOf(carol, "Branch")
+        carol.Supervision.Disconnect()
+        WaitFor(Function() branch.ConnectionStatus = ConnectionStatus.OutOfService, "Branch disconnected")
     End Sub
 
     <Fact>
