@@ -35,9 +35,12 @@ namespace Microsoft.Practices.EnterpriseLibrary.Logging
             }
             string line = string.Format("{0:yyyy-MM-dd HH:mm:ss.fff} | {1} | {2} | {3} | {4}",
                 DateTime.Now, entry.Title, entry.Severity, entry.Category, entry.Message);
+            // Several processes (the start, plug-in hosts, test runs) append to the same file.
             lock (_lock)
+            using (FileStream file = new FileStream(LogFile, FileMode.Append, FileAccess.Write, FileShare.ReadWrite))
+            using (StreamWriter writer = new StreamWriter(file))
             {
-                File.AppendAllText(LogFile, line + Environment.NewLine);
+                writer.WriteLine(line);
             }
         }
     }

@@ -59,10 +59,13 @@ Public Class TelephonyJobsTests
         Return line
     End Function
 
-    ''' <summary>A line added and monitored (T2), with what it and its calls raise.</summary>
+    ''' <summary>
+    ''' A line added and monitored (T2), with what it and its calls raise; its first static state
+    ''' (the text forward it reports) has come, so it can't overwrite what a test sets next.
+    ''' </summary>
     Private Function Monitored(login As String, password As String) As Watcher
         Dim w As New Watcher(AddLine(login, password))
-        WaitFor(Function() w.Has("monitoring") AndAlso w.Line.ConnectionState = ExtensionItem.aocExtensionStates.StateInService, login & " monitored")
+        WaitFor(Function() w.Has("monitoring") AndAlso w.Has("PropOnTextForward") AndAlso w.Line.ConnectionState = ExtensionItem.aocExtensionStates.StateInService, login & " monitored")
         Return w
     End Function
 
