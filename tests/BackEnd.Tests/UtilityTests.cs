@@ -22,7 +22,12 @@ namespace BackEnd.Tests
             log.Add(TorviRen.Assembly.aocUtils, Severity.Error, Category.settings, dropped);
             log.SetVerbosity(TorviRen.Assembly.aocUtils, Verbosity.Verbose);
 
-            string text = File.ReadAllText(Logger.LogFile);
+            string text;
+            // Shared, as the log stand-in opens it: other tests append to it meanwhile.
+            using (StreamReader reader = new StreamReader(new FileStream(Logger.LogFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)))
+            {
+                text = reader.ReadToEnd();
+            }
             Assert.Contains("aocUtils | Info | settings | request  | [n] label : " + kept, text);
             Assert.DoesNotContain(dropped, text);
         }
