@@ -1,9 +1,6 @@
 using System;
-using System.Diagnostics;
 using System.IO;
 using System.Linq;
-using System.Net;
-using System.Net.Sockets;
 using System.Threading;
 using System.Windows.Forms;
 using Microsoft.Win32;
@@ -76,50 +73,13 @@ namespace BackEnd.Tests
             return form.FindUserFromEdn(number, site.GUID);
         }
 
-        /// <summary>
-        /// The PBX stand-in (stubs/pbx) on a free loopback port, with its data file.
-        /// </summary>
-        private sealed class Pbx : IDisposable
+        /// <summary>Central services logged in as alice (101, Headquarters) on the PBX stand-in.</summary>
+        private static CaocCentralServices Login(PbxStandIn pbx)
         {
-            public readonly int Port;
-            private readonly Process process;
-
-            public Pbx()
-            {
-                TcpListener listener = new TcpListener(IPAddress.Loopback, 0);
-                listener.Start();
-                Port = ((IPEndPoint)listener.LocalEndpoint).Port;
-                listener.Stop();
-                string root = AppDomain.CurrentDomain.BaseDirectory;
-                while (!File.Exists(Path.Combine(root, "stubs", "pbx", "pbx.py")))
-                {
-                    root = Path.GetDirectoryName(root.TrimEnd(Path.DirectorySeparatorChar));
-                }
-                string pbx = Path.Combine(root, "stubs", "pbx");
-                ProcessStartInfo start = new ProcessStartInfo("python3", "pbx.py --data pbx.json --host 127.0.0.1 --port " + Port);
-                start.WorkingDirectory = pbx;
-                start.UseShellExecute = false;
-                start.RedirectStandardOutput = true;
-                process = Process.Start(start);
-                while (process.StandardOutput.ReadLine() != "pbx: ready")
-                {
-                }
-            }
-
-            /// <summary>Central services logged in as alice (101, Headquarters).</summary>
-            public CaocCentralServices Login()
-            {
-                CaocCentralServices cs = new CaocCentralServices();
-                Assert.Equal(0, cs.SetConnectionParameters2("127.0.0.1", Port, false, 5000));
-                Assert.Equal(0, cs.LoginUser("alice", "1111"));
-                return cs;
-            }
-
-            public void Dispose()
-            {
-                process.Kill();
-                process.WaitForExit();
-            }
+            CaocCentralServices cs = new CaocCentralServices();
+            Assert.Equal(0, cs.SetConnectionParameters2(pbx.Block + "1", pbx.Port, false, 5000));
+            Assert.Equal(0, cs.LoginUser("alice", "1111"));
+            return cs;
         }
 
         /// <summary>Waits up to 20 s, running the messages of the windows this thread opened.</summary>
@@ -142,9 +102,9 @@ namespace BackEnd.Tests
         [Fact]
         public void WindowOpensWithACardForEveryUserOfTheNetwork()
         {
-            using (Pbx pbx = new Pbx())
+            using (PbxStandIn pbx = new PbxStandIn())
             {
-                CaocCentralServices cs = pbx.Login();
+                CaocCentralServices cs = Login(pbx);
                 ValtaZa.Session session = new ValtaZa.Session();
                 session.CentralServices = cs;
                 BlfForm form = new BlfForm();
@@ -202,9 +162,9 @@ namespace BackEnd.Tests
         [Fact]
         public void OperatorAddsASiteWhoseUsersThenShowAndRemovesIt()
         {
-            using (Pbx pbx = new Pbx())
+            using (PbxStandIn pbx = new PbxStandIn())
             {
-                CaocCentralServices cs = pbx.Login();
+                CaocCentralServices cs = Login(pbx);
                 ValtaZa.Session session = new ValtaZa.Session();
                 session.CentralServices = cs;
                 BlfForm form = new BlfForm();
@@ -220,7 +180,7 @@ namespace BackEnd.Tests
                     SiteFilterControl sites = Filter<SiteFilterControl>(form, "tabPageSites");
                     sites.ContextMenu.MenuItems[2].PerformClick();
                     AddSiteForm addSite = System.Windows.Forms.Application.OpenForms.OfType<AddSiteForm>().Single();
-                    addSite.txtIPLANAdd.Text = "127.0.0.3";
+                    addSite.txtIPLANAdd.Text = pbx.Block + "3";
                     addSite.Controls.OfType<ComboBox>().Single().Text = "8080";
                     using (AnswerAdminLogin("admin", "pbxadmin"))
                     {
@@ -249,9 +209,9 @@ namespace BackEnd.Tests
         [Fact]
         public void OperatorRenamesASiteAfterTheAdministratorLoggedIn()
         {
-            using (Pbx pbx = new Pbx())
+            using (PbxStandIn pbx = new PbxStandIn())
             {
-                CaocCentralServices cs = pbx.Login();
+                CaocCentralServices cs = Login(pbx);
                 ValtaZa.Session session = new ValtaZa.Session();
                 session.CentralServices = cs;
                 Site headquarters = new Site(null, session.Supervision.PbxList);

@@ -1,8 +1,4 @@
 using System;
-using System.Diagnostics;
-using System.IO;
-using System.Net;
-using System.Net.Sockets;
 using JalteVio;
 using Xunit;
 
@@ -21,43 +17,11 @@ namespace BackEnd.Tests
         const string Branch = "6f1c2a40-0002-4c1e-9a51-0000000000b2";
         const string Annex = "6f1c2a40-0003-4c1e-9a51-0000000000c3";
 
-        private readonly string block;
-        private readonly int port;
-        private readonly string data;
-        private readonly Process pbx;
-
-        public CentralJobsTests()
-        {
-            Random random = new Random(Guid.NewGuid().GetHashCode());
-            block = "127." + random.Next(10, 250) + "." + random.Next(1, 250) + ".";
-            TcpListener listener = new TcpListener(IPAddress.Parse(block + "1"), 0);
-            listener.Start();
-            port = ((IPEndPoint)listener.LocalEndpoint).Port;
-            listener.Stop();
-
-            string root = AppDomain.CurrentDomain.BaseDirectory;
-            while (!File.Exists(Path.Combine(root, "stubs", "pbx", "pbx.py")))
-            {
-                root = Path.GetDirectoryName(root.TrimEnd(Path.DirectorySeparatorChar));
-            }
-            string dir = Path.Combine(root, "stubs", "pbx");
-            data = Path.GetTempFileName();
-            File.WriteAllText(data, File.ReadAllText(Path.Combine(dir, "pbx.json")).Replace("\"127.0.0.", "\"" + block));
-            ProcessStartInfo start = new ProcessStartInfo("python3", "pbx.py --data " + data + " --port " + port);
-            start.WorkingDirectory = dir;
-            start.UseShellExecute = false;
-            start.RedirectStandardOutput = true;
-            pbx = Process.Start(start);
-            while (pbx.StandardOutput.ReadLine() != "pbx: ready")
-            {
-            }
-        }
+        private readonly PbxStandIn pbx = new PbxStandIn();
 
         public void Dispose()
         {
-            pbx.Kill();
-            pbx.WaitForExit();
-            File.Delete(data);
+            pbx.Dispose();
         }
 
         /// <summary>
@@ -67,7 +31,7 @@ namespace BackEnd.Tests
         private CaocCentralServices Login(string user = "alice", string password = "1111", bool management = false)
         {
             CaocCentralServices cs = new CaocCentralServices();
-            Assert.Equal(0, cs.SetConnectionParameters2(block + "1", management ? 80 : port, false, 10000));
+            Assert.Equal(0, cs.SetConnectionParameters2(pbx.Block + "1", management ? 80 : pbx.Port, false, 10000));
             Assert.Equal(0, cs.LoginUser(user, password));
             return cs;
         }
@@ -84,12 +48,12 @@ namespace BackEnd.Tests
         {
             string version;
             CaocCentralServices cs = new CaocCentralServices();
-            Assert.Equal(0, cs.SetConnectionParameters2(block + "1", port, false, 10000));
-            Assert.Equal(0, cs.TestConnectionParameters(port, false, out version));
+            Assert.Equal(0, cs.SetConnectionParameters2(pbx.Block + "1", pbx.Port, false, 10000));
+            Assert.Equal(0, cs.TestConnectionParameters(pbx.Port, false, out version));
             Assert.Equal("2.0", version);
 
             CaocCentralServices old = new CaocCentralServices();
-            Assert.Equal(0, old.SetConnectionParameters2(block + "4", 8892, false, 10000));
+            Assert.Equal(0, old.SetConnectionParameters2(pbx.Block + "4", 8892, false, 10000));
             Assert.Equal(0, old.TestConnectionParameters(8892, false, out version));
             Assert.Equal("1.0", version);
             Assert.Equal(0, old.LoginUser("frank", "6666"));
@@ -109,7 +73,7 @@ namespace BackEnd.Tests
             Assert.Equal(0, cs.LogoutUser());
 
             CaocCentralServices other = new CaocCentralServices();
-            Assert.Equal(0, other.SetConnectionParameters2(block + "1", port, false, 10000));
+            Assert.Equal(0, other.SetConnectionParameters2(pbx.Block + "1", pbx.Port, false, 10000));
             Assert.Equal(GallaRen.RallarexError.REJ_INCORRECT_PASSWORD, other.LoginUser("alice", "1111"));
             Assert.Equal(GallaRen.RallarexError.REJ_UNKNOWN_USER, other.LoginUser("nobody", "1111"));
             Assert.Equal(0, other.LoginUser("alice", "2468"));
@@ -268,7 +232,7 @@ namespace BackEnd.Tests
             Assert.Equal(0, network.getNodes(out nodes));
             Assert.Equal(2, nodes.Length);
 
-            Assert.Equal(0, cs.AddNode(block + "3", 8080, false));
+            Assert.Equal(0, cs.AddNode(pbx.Block + "3", 8080, false));
             Assert.Equal(Annex, added);
             Assert.Equal(0, cs.GetNetworkGlobalProperties(false, out network));
             Assert.Equal(0, network.getNodes(out nodes));

@@ -1,4 +1,3 @@
-Imports System.Diagnostics
 Imports ValtaZa
 Imports ValtaZa.Supervision
 
@@ -12,44 +11,10 @@ Imports ValtaZa.Supervision
 Public Class SupervisionTests
     Implements IDisposable
 
-    Private Pbx As Process
-    Private ReadOnly Block As String
-    Private ReadOnly Port As Integer
-    Private ReadOnly Data As String
-    Private ReadOnly Dir As String
-
-    Public Sub New()
-        Dim random As New Random(Guid.NewGuid().GetHashCode())
-        Block = "127." & random.Next(10, 250) & "." & random.Next(1, 250) & "."
-        Port = SlapdServer.FreePort()
-        Dir = AppDomain.CurrentDomain.BaseDirectory
-        While Not File.Exists(Path.Combine(Dir, "stubs", "pbx", "pbx.py"))
-            Dir = Path.GetDirectoryName(Dir.TrimEnd(Path.DirectorySeparatorChar))
-        End While
-        Dir = Path.Combine(Dir, "stubs", "pbx")
-        Data = Path.GetTempFileName()
-        File.WriteAllText(Data, File.ReadAllText(Path.Combine(Dir, "pbx.json")).Replace("""127.0.0.", """" & Block))
-        StartPbx()
-    End Sub
-
-    Private Sub StartPbx()
-        Dim start As New ProcessStartInfo("python3", "pbx.py --data " & Data & " --port " & Port)
-        start.WorkingDirectory = Dir
-        start.UseShellExecute = False
-        start.RedirectStandardOutput = True
-        Pbx = Process.Start(start)
-        While Pbx.StandardOutput.ReadLine() <> "pbx: ready"
-        End While
-    End Sub
-
-    Private Sub StopPbx()
-        If Not Pbx.HasExited Then Pbx.Kill()
-        Pbx.WaitForExit()
-    End Sub
+    Private ReadOnly Pbx As New PbxStandIn
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        StopPbx()
-        File.Delete(Data)
+        Pbx.Dispose()
     End Sub
 
     ''' <summary>A session on the central services logged in as the user, with the user's line added and
@@ -57,12 +22,12 @@ Public Class SupervisionTests
     Private Function NewSession(login As String, password As String, withLine As Boolean) As Session
         Dim session As New Session
         session.CentralServices = New JalteVio.CaocCentralServices
-        Assert.Equal(0, session.CentralServices.SetConnectionParameters2(Block & "1", Port, False, 10000))
+        Assert.Equal(0, session.CentralServices.SetConnectionParameters2(Pbx.Block & "1", Pbx.Port, False, 10000))
         Assert.Equal(0, session.CentralServices.LoginUser(login, password))
         If withLine Then
             Dim lines = session.ExtensionItems
-            lines.Hostname = Block & "1"
-            lines.Port = Port.ToString()
+            lines.Hostname = Pbx.Block & "1"
+            lines.Port = Pbx.Port.ToString()
             lines.EvtPort = lines.Port
             Dim line As ExtensionItem = Nothing
             Dim code = lines.Add(login, password, line)
@@ -146,7 +111,7 @@ Public Class SupervisionTests
         Assert.True(session.Supervision.Connect(False))
         Dim branch = SiteOf(session, "Branch")
         Assert.Equal(SiteLocation.Remote, branch.Location)
-        Assert.Equal(Block & "2", branch.IPAddress)
+        Assert.Equal(Pbx.Block & "2", branch.IPAddress)
         WaitFor(Function() branch.ConnectionStatus = ConnectionStatus.InService, "Branch in service")
         Dim dave = DeviceOf(session, "Branch", "201")
         WaitFor(Function() dave.ForwardState = (DeviceForwardStates.OnBusy Or DeviceForwardStates.VoiceMail), "dave's forward on busy to voice mail")
@@ -154,7 +119,7 @@ Public Class SupervisionTests
 
         ' dave's own line, on his site, turns do-not-disturb on: the remote site's stream brings it.
         Dim own As New Session
-        own.ExtensionItems.Hostname = Block & "2"
+        own.ExtensionItems.Hostname = Pbx.Block & "2"
         own.ExtensionItems.Port = "8080"
         own.ExtensionItems.EvtPort = "8080"
         Dim line As ExtensionItem = Nothing
@@ -179,9 +144,9 @@ Public Class SupervisionTests
 
     <Fact>
     Public Sub SitesWithoutEventSupervisionArePolled()
-        StopPbx()
-        File.WriteAllText(Data, File.ReadAllText(Data).Replace("""siteType"":", """supervisionEvents"": false, ""siteType"":"))
-        StartPbx()
+        Pbx.Stop()
+        File.WriteAllText(Pbx.Data, File.ReadAllText(Pbx.Data).Replace("""siteType"":", """supervisionEvents"": false, ""siteType"":"))
+        Pbx.Start()
         Dim carol = NewSession("carol", "3333", True)
         carol.Supervision.Connect(False)
         Dim carolDevice = DeviceOf(carol, "Headquarters", "103")
@@ -207,9 +172,9 @@ Public Class SupervisionTests
         Dim branch = SiteOf(session, "Branch")
         WaitFor(Function() branch.ConnectionStatus = ConnectionStatus.InService, "Branch in service")
 
-        StopPbx()
+        Pbx.Stop()
         WaitFor(Function() branch.ConnectionStatus = ConnectionStatus.OutOfService, "Branch out of service")
-        StartPbx()
+        Pbx.Start()
         ' The site's listener tries its event stream again 30 s after the link went down.
         WaitFor(Function() branch.ConnectionStatus = ConnectionStatus.InService, "Branch back in service", 45)
         WaitFor(Function() DeviceOf(session, "Branch", "201").ForwardState = (DeviceForwardStates.OnBusy Or DeviceForwardStates.VoiceMail), "dave's state again")

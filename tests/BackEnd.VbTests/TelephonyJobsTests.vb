@@ -10,39 +10,10 @@ Imports ValtaZa
 Public Class TelephonyJobsTests
     Implements IDisposable
 
-    Private ReadOnly Pbx As Process
-    Private ReadOnly Host As String
-    Private ReadOnly Port As Integer
-    Private ReadOnly Data As String
-
-    Public Sub New()
-        Dim random As New Random(Guid.NewGuid().GetHashCode())
-        Dim block = "127." & random.Next(10, 250) & "." & random.Next(1, 250) & "."
-        Host = block & "1"
-        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Parse(Host), 0)
-        listener.Start()
-        Port = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
-        listener.Stop()
-        Dim dir = AppDomain.CurrentDomain.BaseDirectory
-        While Not File.Exists(Path.Combine(dir, "stubs", "pbx", "pbx.py"))
-            dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
-        End While
-        dir = Path.Combine(dir, "stubs", "pbx")
-        Data = Path.GetTempFileName()
-        File.WriteAllText(Data, File.ReadAllText(Path.Combine(dir, "pbx.json")).Replace("""127.0.0.", """" & block))
-        Dim start As New ProcessStartInfo("python3", "pbx.py --data " & Data & " --port " & Port)
-        start.WorkingDirectory = dir
-        start.UseShellExecute = False
-        start.RedirectStandardOutput = True
-        Pbx = Process.Start(start)
-        While Pbx.StandardOutput.ReadLine() <> "pbx: ready"
-        End While
-    End Sub
+    Private ReadOnly Pbx As New PbxStandIn
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Not Pbx.HasExited Then Pbx.Kill()
-        Pbx.WaitForExit()
-        File.Delete(Data)
+        Pbx.Dispose()
     End Sub
 
     ''' <summary>A line added to a session of its own on the stand-in (T1), on its first site unless another is
@@ -51,8 +22,8 @@ Public Class TelephonyJobsTests
         Dim session As New Session
         session.CentralServices = New JalteVio.CaocCentralServices
         Dim lines = session.ExtensionItems
-        lines.Hostname = If(siteHost, Host)
-        lines.Port = If(siteHost Is Nothing, Port, sitePort).ToString()
+        lines.Hostname = If(siteHost, Pbx.Block & "1")
+        lines.Port = If(siteHost Is Nothing, Pbx.Port, sitePort).ToString()
         lines.EvtPort = lines.Port
         Dim line As ExtensionItem = Nothing
         code = lines.Add(login, password, line)
@@ -160,7 +131,7 @@ Public Class TelephonyJobsTests
         Dim alice = Monitored("alice", "1111")
         WaitFor(Function() alice.Line.UncondForward = "102", "alice's forward from the PBX")
 
-        Pbx.Kill()
+        Pbx.Stop()
         WaitFor(Function() alice.Has("monitoring stopped"), "the lost stream")
         Assert.Equal(ExtensionItem.aocExtensionStates.StateOutOfService, alice.Line.ConnectionState)
     End Sub
@@ -275,7 +246,7 @@ Public Class TelephonyJobsTests
         ' A login no other test adds, the user of the data file's third site (port 8080 of the block's
         ' third address): the IP set starts (UASig stand-in, attached at that address) before the
         ' line logs in.
-        Dim annex = Host.Remove(Host.LastIndexOf("."c)) & ".3"
+        Dim annex = Pbx.Block & "3"
         settings.SaveSetting("Provider", "EdnIP", "gina")
         settings.SaveSetting("Provider", "IpAddress", annex)
         Try
