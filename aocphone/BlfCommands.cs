@@ -29,15 +29,15 @@ namespace aocphone
         {
             // blf [PROFILE]: PROFILE 0 Basic .. 3 Operator (default 3), after connect and login.
             // The window connects the start's session's supervision and shows itself once Connected reports success;
-            // later blf commands show it again, or open a new one once it was closed.
+            // later blf commands show it again, or open a new one once it was closed or never connected.
             Commands["blf"] = words =>
             {
                 if (Blf != null && !Blf.IsDisposed)
                 {
-                    Blf.DisplayBlf(true);
+                    Blf.Invoke(new Action<bool>(Blf.DisplayBlf), true);
                     return;
                 }
-                Blf = new vellaTra.BlfForm();
+                vellaTra.BlfForm form = Blf = new vellaTra.BlfForm();
                 Blf.CentralServices = Central;
                 Blf.Session = Session;
                 Blf.Profile = words.Length > 1 ? int.Parse(words[1]) : 3;
@@ -49,6 +49,10 @@ namespace aocphone
                     {
                         Blf.DisplayBlf(true);
                     }
+                    else if (Blf == form)
+                    {
+                        Blf = null;
+                    }
                 };
                 Blf.BlfClosing += (ref bool bCloseAllowed) => Console.WriteLine("blf BlfClosing");
                 Blf.CallTransferred += (caller, called) => Console.WriteLine("blf CallTransferred " + caller + " " + called);
@@ -56,7 +60,8 @@ namespace aocphone
                 Blf.FormActivated += () => Console.WriteLine("blf FormActivated");
                 Console.WriteLine("Connect=" + Blf.Connect());
             };
-            Commands["blfhide"] = words => Blf.DisplayBlf(false);
+            // blfhide, and blf on a shown window, go through the window's own thread, as blfclose does.
+            Commands["blfhide"] = words => Blf.Invoke(new Action<bool>(Blf.DisplayBlf), false);
             // blfclose: closes the window (its thread ends), as the host does when it quits.
             Commands["blfclose"] = words => Blf.Invoke(new Action(((vellaTra.IBlfForm)Blf).Close));
             // blfsearch [TEXT]: the cards whose "Last First" starts with TEXT; none given ends the search.

@@ -53,6 +53,11 @@ namespace aocphone
                     Console.WriteLine("error: " + e.GetType().Name + ": " + e.Message);
                 }
             }
+            // Closes what the commands opened, as the client does when it closes.
+            if (session != null)
+            {
+                session.Dispose();
+            }
             return 0;
         }
 

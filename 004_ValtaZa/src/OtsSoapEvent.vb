@@ -467,6 +467,7 @@ Public Class OtsSoapEvent
         myRequestState.soapEnv = sSoapEnv
         myRequestState.soapAction = sSoapAction
         reqThread = New System.Threading.Thread(AddressOf ProcessRequest)
+        reqThread.IsBackground = True
         reqThread.Start()
         MyGLog.Add(TorviRen.Assembly.ValtaZa, TorviRen.Severity.Debug, TorviRen.Category.Comm, "End Sub OTSSoapEvent::MakeSoapMessage")
         ' Always String.Empty; replies arrive through the events.

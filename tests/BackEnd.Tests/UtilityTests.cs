@@ -15,12 +15,18 @@ namespace BackEnd.Tests
             Log log = new Log();
             string kept = "kept " + Guid.NewGuid();
             string dropped = "dropped " + Guid.NewGuid();
+            string other = "other " + Guid.NewGuid();
+            string again = "again " + Guid.NewGuid();
 
+            // As the start's log command sets them: one component silent, another still writes.
             log.SetVerbosity(TorviRen.Assembly.aocUtils, Verbosity.Verbose);
             log.AddParameter(TorviRen.Assembly.aocUtils, Severity.Info, Category.settings, Context.Request, "n", "label", kept);
             log.SetVerbosity(TorviRen.Assembly.aocUtils, Verbosity.Silent);
+            Assert.Equal(Verbosity.Silent, log.GetVerbosity(TorviRen.Assembly.aocUtils));
             log.Add(TorviRen.Assembly.aocUtils, Severity.Error, Category.settings, dropped);
+            log.Add(TorviRen.Assembly.torviRen, Severity.Error, Category.settings, other);
             log.SetVerbosity(TorviRen.Assembly.aocUtils, Verbosity.Verbose);
+            log.Add(TorviRen.Assembly.aocUtils, Severity.Error, Category.settings, again);
 
             string text;
             // Shared, as the log stand-in opens it: other tests append to it meanwhile.
@@ -30,6 +36,8 @@ namespace BackEnd.Tests
             }
             Assert.Contains("aocUtils | Info | settings | request  | [n] label : " + kept, text);
             Assert.DoesNotContain(dropped, text);
+            Assert.Contains("torviRen | Error | settings | " + other, text);
+            Assert.Contains("aocUtils | Error | settings | " + again, text);
         }
 
         [Fact]
