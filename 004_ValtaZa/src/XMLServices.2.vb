@@ -1787,7 +1787,7 @@ Partial Public Class XMLServices
 
                     ' If the subscribe id has not arrived yet, MessagingSubscription makes no
                     ' server call and the done flag stays False.
-                    If m_MessagingEventSubscriptionDone = False Then
+                    If m_MessagingEventSubscriptionDone = False AndAlso Me.m_VMSessionID.Length <> 0 Then
                         MessagingSubscription(Me.m_VMSessionID)
                     End If
                 Catch ex As Exception

@@ -280,8 +280,7 @@ Friend Class TapiSingleton
             End Try
             If bUseWin32 Then
                 ' use win32
-                Dim CLSID_ActTllExtItem As Guid = New Guid("37629137-5F51-11D2-ABC1-00600872ED86")
-                ObjActX = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(CLSID_ActTllExtItem)), RensaNo.ExtensionItem)
+                ObjActX = New RensaNo.ExtensionItem()
 
                 If Not ObjActX Is Nothing Then
                     ObjActX.SetCountryCode(_CountryCode)
@@ -309,6 +308,8 @@ Friend Class TapiSingleton
                 Case Else
                     MyGLog.Add(Assembly.framework, Severity.ERR, Category.call, "IsCountryCode TAPI Error: " & exLineOpen.Message)
             End Select
+        Catch ex As Exception
+            MyGLog.Add(Assembly.framework, Severity.ERR, Category.call, "IsCountryCode Error: " & ex.Message)
         End Try
 
         Return bIsCountryCode_TAPI

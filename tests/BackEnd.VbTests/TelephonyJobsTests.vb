@@ -202,13 +202,15 @@ Public Class TelephonyJobsTests
     <Fact>
     Public Sub T5_NationalInternationalAndInternalNumbers()
         Dim line = AddLine("carol", "3333")
-        Dim national As New Address, international As New Address, internal As New Address
-        line.TranslateAddress("0145000001", national)
-        line.TranslateAddress("+44 20 7946 0000", international)
-        line.TranslateAddress("103", internal)
-        Assert.Equal({"+33  145000001", "0145000001"}, {national.CanonicalNumber, national.DialableNumber})
-        Assert.Equal({"+44  20 7946 0000", "000442079460000"}, {international.CanonicalNumber, international.DialableNumber})
-        Assert.Equal({"103", "103"}, {internal.CanonicalNumber, internal.DialableNumber})
+        ' a country code's longer probes (3314, 4420, 331, 442; "33 1" reads 331) are refused
+        Dim forms = {"0145000001", "+33145000001", "0044207946000", "+44 20 7946 0000", "+1 (212) 5550100", "103"}.Select(
+            Function(number)
+                Dim address As New Address
+                line.TranslateAddress(number, address)
+                Return address.CanonicalNumber & ", " & address.DialableNumber
+            End Function)
+        Assert.Equal({"+33 145000001, 0145000001", "+33 145000001, 0145000001", "+44 207946000, 00044207946000",
+                      "+44 20 7946 0000, 000442079460000", "+1 (212) 5550100, 00012125550100", "103, 103"}, forms)
     End Sub
 
     <Fact>
@@ -223,6 +225,9 @@ Public Class TelephonyJobsTests
         alice.Calls(0).Clear()
 
         Dim box = carol.Line.MessagesManager
+        ' a refused login returns with no mailbox session; the right password then logs in
+        Assert.True(Threading.Tasks.Task.Run(Sub() box.Login("9999", "carol")).Wait(10000), "the refused login returned")
+        Assert.Equal("", carol.Line.session.VMSessionID)
         box.Login("3333", "carol")
         Dim items = box.MailBoxItems
         items.UpdateMailBoxItemList()
