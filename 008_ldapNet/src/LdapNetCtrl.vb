@@ -158,6 +158,7 @@ Public Class LdapNetCtrl
             While m_RestartRequest
                 ' check length of the filter
                 If (Len(m_LdapFilter) <= m_LdapMinRequest) Then
+                    m_SearchResult = Nothing
                     m_RequestFinished = True
                     m_LdapResultFound = False
                     Exit Sub

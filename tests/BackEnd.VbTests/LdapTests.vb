@@ -73,8 +73,11 @@ Public Class LdapTests
             ldap.findNext()
         Next
         Assert.Equal({"cn:Zoe Marchand", "cn:Anne Martin", "cn:Paul Martin"}, names)
-        ' a filter the server refuses finds nothing, not the previous search's people
-        Assert.Equal(0, Search(ldap, "(sn=Mar*"))
+        ' a filter the server refuses, or one too short to search, finds nothing, not the previous search's people
+        For Each fruitless In {"(sn=Mar*", "x"}
+            Assert.Equal(3, Search(ldap, "(sn=Mar*)"))
+            Assert.Equal(0, Search(ldap, fruitless))
+        Next
     End Sub
 
     <Fact>
