@@ -446,6 +446,9 @@ namespace vellaTra
                 // here reparents it.
                 if (CurrentControl.Parent != currentPanel)
                 {
+                    // Shown first: under Mono a card that has a window, added to the hidden strip,
+                    // keeps its window out of the strip when the strip shows.
+                    currentPanel.Visible = true;
                     currentPanel.Controls.Add(CurrentControl);
                 }
 

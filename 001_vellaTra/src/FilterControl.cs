@@ -378,6 +378,7 @@ namespace vellaTra
 				listFilter.Items.Remove(szOld);
 				AddToList(szNew, true);
 				RenameItem(szOld, szNew);
+				ApplyFilter();
 			}
 		}
 

@@ -237,9 +237,12 @@ def getAPIVersion(ctx, op):
 
 
 def network(ctx):
-    """The site's network view; the local bit marks the node of the site that answers."""
+    """The site's network view, with the sites' names as they are now; the local bit marks the
+    node of the site that answers."""
     site = ctx.site
-    nodes = [dict(n, siteType=(int(n.get("siteType", 0)) & ~LOCAL_SITE) | (LOCAL_SITE if n.get("guid") == site.guid else 0))
+    names = {s.guid: s.name for s in ctx.state.sites}
+    nodes = [dict(n, siteType=(int(n.get("siteType", 0)) & ~LOCAL_SITE) | (LOCAL_SITE if n.get("guid") == site.guid else 0),
+                  name=names.get(n.get("guid"), n.get("name")))
              for n in site.network]
     return {"topology": site.topology, "api_version": site.api, "oxoNodes": nodes}
 

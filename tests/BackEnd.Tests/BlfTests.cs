@@ -1,6 +1,7 @@
 using System;
 using System.IO;
 using System.Linq;
+using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
 using Microsoft.Win32;
@@ -244,6 +245,13 @@ namespace BackEnd.Tests
                     Assert.Equal(0, cs.GetGlobalProperties());
                     cs.ReadGlobalPropertyString(CSGlobalData.NAME, out name, out available);
                     Assert.Equal("Head office", name);
+                    // The network view, which a reopened window reads, names it so too.
+                    CSNetwork network;
+                    CSNode[] nodes;
+                    Assert.Equal(0, cs.GetNetworkGlobalProperties(false, out network));
+                    Assert.Equal(0, network.getNodes(out nodes));
+                    Assert.Equal(0, nodes[0].ReadPropertyString(CSGlobalData.NAME, out name, out available));
+                    Assert.Equal("Head office", name);
                 }
                 finally
                 {
@@ -330,6 +338,13 @@ namespace BackEnd.Tests
                 form.ChangeTeam(bob, "Sales");
                 form.ChangeTeam(marc, "Sales");
                 groups.SelectedItem = "Sales";
+                Assert.Equal(new[] { bob, marc }, shown());
+                // Renamed from its menu (Enter ends the edit), the team still shows its cards.
+                groups.ContextMenu.MenuItems[1].PerformClick();
+                TextBox edit = groups.Controls.OfType<TextBox>().Single();
+                edit.Text = "Export";
+                typeof(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(edit, new object[] { new KeyEventArgs(Keys.Enter) });
+                Assert.Equal("Export", groups.SelectedItem);
                 Assert.Equal(new[] { bob, marc }, shown());
 
                 // No item selected shows every card; a search keeps its own choice.
