@@ -1604,15 +1604,15 @@ Imports System.Runtime.InteropServices
                         iCallItem.Session() = CType(CallItems.Attachment.Parent, ExtensionItem).session
                         iCallItem.ExtensionEntryID = mvarExtensionEntryID
                         iCallItem.Attachment().Parent = CallItems  'Pour indiquer au Dial quel callitems est reponsable
-                        ' Linked before dialling. The link is dropped again if Dial does not
-                        ' return 0, and the back link to this call is set only on success.
+                        ' Linked both ways before dialling, as the leg's first events can come
+                        ' before Dial returns. The link is dropped again if Dial does not return 0.
                         m_AssociatedConsultationCall = iCallItem
+                        iCallItem.AssociatedReferenceCall = Me
                         Result = iCallItem.Dial(DialableAddress)
                         If Result <> 0 Then
                             m_AssociatedConsultationCall = Nothing
                         End If
                         If Not m_AssociatedConsultationCall Is Nothing Then
-                            m_AssociatedConsultationCall.AssociatedReferenceCall = Me
                             ConsultationAddress.DialableNumber = DialableAddress
                         End If
                     End If

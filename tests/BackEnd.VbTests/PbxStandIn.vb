@@ -45,7 +45,22 @@ Public Class PbxStandIn
         Pbx.WaitForExit()
     End Sub
 
+    ''' <summary>
+    ''' The sessions a test opened on the stand-in. Dispose ends their sites' supervision and their lines
+    ''' first, as a client leaving does: a line or site left to reconnect to a stopped stand-in waits
+    ''' 30 s between tries on a thread of Mono's pool, and enough of them starve the next tests.
+    ''' </summary>
+    Public ReadOnly Sessions As New List(Of ValtaZa.Session)
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each session In Sessions
+            For Each site In session.Supervision.PbxList.Cast(Of ValtaZa.Supervision.Site)().ToArray()
+                session.Supervision.Disconnect(site.Name)
+            Next
+            For Each line As ValtaZa.ExtensionItem In session.ExtensionItems
+                line.MonitorStop()
+            Next
+        Next
         [Stop]()
         File.Delete(Data)
     End Sub

@@ -21,6 +21,7 @@ Public Class SupervisionTests
     ''' monitored when <paramref name="withLine"/>.</summary>
     Private Function NewSession(login As String, password As String, withLine As Boolean) As Session
         Dim session As New Session
+        Pbx.Sessions.Add(session)
         session.CentralServices = New JalteVio.CaocCentralServices
         Assert.Equal(0, session.CentralServices.SetConnectionParameters2(Pbx.Block & "1", Pbx.Port, False, 10000))
         Assert.Equal(0, session.CentralServices.LoginUser(login, password))
@@ -119,6 +120,7 @@ Public Class SupervisionTests
 
         ' dave's own line, on his site, turns do-not-disturb on: the remote site's stream brings it.
         Dim own As New Session
+        Pbx.Sessions.Add(own)
         own.ExtensionItems.Hostname = Pbx.Block & "2"
         own.ExtensionItems.Port = "8080"
         own.ExtensionItems.EvtPort = "8080"

@@ -20,6 +20,7 @@ Public Class TelephonyJobsTests
     ''' given, Nothing when Add refused it.</summary>
     Private Function AddLine(login As String, password As String, Optional ByRef code As Integer = 0, Optional siteHost As String = Nothing, Optional sitePort As Integer = 0) As ExtensionItem
         Dim session As New Session
+        Pbx.Sessions.Add(session)
         session.CentralServices = New JalteVio.CaocCentralServices
         Dim lines = session.ExtensionItems
         lines.Hostname = If(siteHost, Pbx.Block & "1")
@@ -166,7 +167,7 @@ Public Class TelephonyJobsTests
         carol.Calls(0).Clear()
         WaitFor(Function() bob.Calls.Length = 0 AndAlso carol.Calls.Length = 0, "the call cleared")
         Assert.Equal({"dialing", "alerting", "connected", "on hold", "reconnected", "on hold for consultation",
-                      "consultation connected", "consultation cleared", "releasing", "cleared"}, alice.CallEvents())
+                      "consultation alerting", "consultation connected", "consultation cleared", "releasing", "cleared"}, alice.CallEvents())
         Assert.Equal({"offering", "connected", "on hold", "reconnected", "on hold", "reconnected", "new party",
                       "releasing", "cleared"}, carol.CallEvents())
         Assert.Equal({"offering", "connected", "releasing", "cleared"}, bob.CallEvents())
