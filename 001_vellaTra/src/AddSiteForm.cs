@@ -451,12 +451,16 @@ namespace vellaTra
 			string [] Node = null ;
 			string delimStr = " ;" ;
 			char [] delimiter = delimStr.ToCharArray() ;
-			Node = this.txtIPLANAdd.Text.Split( delimiter, StringSplitOptions.RemoveEmptyEntries );
-
-			this.Cursor = System.Windows.Forms.Cursors.WaitCursor;
-			this.btnVoIpDetect.Enabled = false;
-			this.btnCancel.Enabled = false;
-			this.btnOk.Enabled = false;
+			string sNodes = string.Empty;
+			this.Invoke( (System.Windows.Forms.MethodInvoker)delegate
+			{
+				sNodes = this.txtIPLANAdd.Text;
+				this.Cursor = System.Windows.Forms.Cursors.WaitCursor;
+				this.btnVoIpDetect.Enabled = false;
+				this.btnCancel.Enabled = false;
+				this.btnOk.Enabled = false;
+			} );
+			Node = sNodes.Split( delimiter, StringSplitOptions.RemoveEmptyEntries );
 			foreach (string IPAddr in Node)
 			{
 				BlfForm.m_GLog.Add(Assembly.vellaTra,Severity.Information,Category.Application,this.ToString() + " Adding site " +  IPAddr);
@@ -465,23 +469,29 @@ namespace vellaTra
 				// The first failure shows a message and stops. Sites added before it stay added.
 				if ( iResultAddNode != 0 )
 				{
-					Message msgObj = new Message(cErrorMessage.GetErrorMessageFromCode( iResultAddNode ) ,cLocalizeBlf.Localizer.GetString("2006=Unable to add site:") + " " + IPAddr ) ;
-					msgObj.ShowDialog();
+					this.Invoke( (System.Windows.Forms.MethodInvoker)delegate
+					{
+						Message msgObj = new Message(cErrorMessage.GetErrorMessageFromCode( iResultAddNode ) ,cLocalizeBlf.Localizer.GetString("2006=Unable to add site:") + " " + IPAddr ) ;
+						msgObj.ShowDialog();
+					} );
 					BlfForm.m_GLog.Add(Assembly.vellaTra,Severity.Error,Category.Application,this.ToString() + " Unable to add site: " + IPAddr);
 					break;
 				}
 			}
 			// The administrator is logged out whether or not every add succeeded.
 			BlfForm.m_CentralServices.LogoutAdmin();
-			this.btnVoIpDetect.Enabled = true;
-			this.btnCancel.Enabled = true;
-			this.btnOk.Enabled = true;
-			this.Cursor = System.Windows.Forms.Cursors.Default;
-			// The form closes only when no add failed. An empty list of sites also closes it.
-			if ( iResultAddNode == 0 )
+			this.Invoke( (System.Windows.Forms.MethodInvoker)delegate
 			{
-				this.Close();
-			}
+				this.btnVoIpDetect.Enabled = true;
+				this.btnCancel.Enabled = true;
+				this.btnOk.Enabled = true;
+				this.Cursor = System.Windows.Forms.Cursors.Default;
+				// The form closes only when no add failed. An empty list of sites also closes it.
+				if ( iResultAddNode == 0 )
+				{
+					this.Close();
+				}
+			} );
 		
 		}
 		#endregion
