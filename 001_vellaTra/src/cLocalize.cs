@@ -70,7 +70,7 @@ using System.Globalization;
 				}
 				else if ( item.Text != "-" )
 				{
-					item.Text = GetString( item.Text );				
+					item.Text = GetString( item.Text ) ?? item.Text;				
 				}
 			}
 		}
@@ -89,7 +89,7 @@ using System.Globalization;
 
 				if ( myControl.Text != string.Empty )
 				{
-					myControl.Text = GetString( myControl.Text ) ;
+					myControl.Text = GetString( myControl.Text ) ?? myControl.Text ;
 				}
 			}
 		}
@@ -101,7 +101,7 @@ using System.Globalization;
 		public void LocalizeForm( Form frmForm )
 		{
 			// This does the same walk as LocalizeControl, plus the form's own caption.
-			frmForm.Text = GetString( frmForm.Text ) ;
+			frmForm.Text = GetString( frmForm.Text ) ?? frmForm.Text ;
 
 			foreach(Control myControl in frmForm.Controls )
 			{
@@ -109,7 +109,7 @@ using System.Globalization;
 
 				if ( myControl.Text != string.Empty )
 				{
-					myControl.Text = GetString( myControl.Text ) ;
+					myControl.Text = GetString( myControl.Text ) ?? myControl.Text ;
 				}
 			}
 
@@ -163,7 +163,7 @@ using System.Globalization;
                         // instances.
                         if ((sValue = (string)m_StringCache[sKeyValue]) == null)
                         {
-                            sValue = rm.GetString(sKeyValue);
+                            sValue = rm.GetString(sKeyValue, ci);
                             if (sValue != null)
                                 m_StringCache.Add(sKeyValue, sValue);
                         }
