@@ -275,16 +275,18 @@ namespace JalteVio
 					if((m_pbkGlobal != null ) && (m_pbkGlobal.Count > 0) )
 					{
 						// This is integer division. For example, 120 entries in batches of 50 give
-						// 2, so the loop runs 3 times for ranges 0-50, 50-100 and 100-120. A batch
-						// size of 0 throws here, and the catch turns it into an error code.
-						int iTotalLoop = m_pbkGlobal.Count/nbEntryInPbk;
+						// 2, so the loop runs 3 times for ranges 0-50, 50-100 and 100-120; 100
+						// entries give 1, for ranges 0-50 and 50-100. A batch size of 0 throws
+						// here, and the catch turns it into an error code.
+						int iTotalLoop = (m_pbkGlobal.Count-1)/nbEntryInPbk;
 						int iIndex = 0;
 						int iIndexTo = 0;
+						int iRetFailed = ErrorCodes.ECODE_OK;
 						RaiseSiteStatusEvent("Send Updated PhoneBook, Total Size = "+m_pbkGlobal.Count);
 						for (int i=0; i < iTotalLoop+1; i++)
 						{
 							iIndex = i*nbEntryInPbk;
-							if( ((i+1)*nbEntryInPbk) < m_pbkGlobal.Count )
+							if( ((i+1)*nbEntryInPbk) <= m_pbkGlobal.Count )
 							{
 								iIndexTo = iIndex + nbEntryInPbk;
 							}
@@ -306,10 +308,15 @@ namespace JalteVio
 
 								iRet = CSTypeMapping.ConvertStatus(rallarexSetPbkRet.Status);
 							}
+							if(iRet != ErrorCodes.ECODE_OK)
+							{
+								iRetFailed = iRet;
+							}
 						}
+						iRet = iRetFailed;
 					}
 
-					// The final status follows iRet as the last batch left it.
+					// The final status is OK only when every batch succeeded.
 					if(iRet == ErrorCodes.ECODE_OK)
 					{
 						m_Status = STATUS_SYNCHRONIZE_OK;
