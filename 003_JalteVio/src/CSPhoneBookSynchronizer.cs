@@ -245,7 +245,11 @@ namespace JalteVio
 
 			// check if the phone book has been successfully sent and forwarded to all external sites
 			if(!m_RefNodeWorker.IsWritingOK())
-				return result;
+			{
+				RaiseGlobalStatusEvent(GlobalSynchroEventArgs.SynchroStatus.Synchro_Failed,
+					"Sending Updated Phonebook to ref site : Failed");
+				return (int)GallaRen.RallarexError.E_Code.E_PBSYNCHRO;
+			}
 			
 			RaiseGlobalStatusEvent("Sending Updated Phonebook to ref site : Done");
 			RaiseGlobalStatusEvent("Sending Collective Speed Dial to the other sites");
@@ -356,26 +360,26 @@ namespace JalteVio
 				if(result == GallaRen.RallarexError.E_OK)
 				{
 					result = MergePhoneBooks();
-					if(result == GallaRen.RallarexError.E_OK)
-					{
-						// Cloned so that dropping the first entry leaves the merged list intact,
-						// e.g. 5 merged entries give 4 returned. phoneBook stays null when only
-						// one entry remains.
-						ArrayList pb = (ArrayList)m_pbkGlobalPhoneBook.Clone();
-						pb.RemoveAt(0);// remove the reference site number
-						if(pb.Count != 0)
-						{
-							CSPhoneBookEntry entry = new CSPhoneBookEntry();
-							// The entry instance only supplies the element type, so ToArray
-							// returns a typed CSPhoneBookEntry[].
-							phoneBook = (CSPhoneBookEntry[])pb.ToArray(entry.GetType());
-							RaiseGlobalStatusEvent("GetGlobalPhoneBook OK : "+phoneBook.Length+"entrie(s)");
-						}
-					}
 				}
 				else
 				{
 					RaiseGlobalStatusEvent("GetGlobalPhoneBook Failed, code = "+result);
+				}
+			}
+			if(result == GallaRen.RallarexError.E_OK)
+			{
+				// Cloned so that dropping the first entry leaves the merged list intact,
+				// e.g. 5 merged entries give 4 returned. phoneBook stays null when only
+				// one entry remains.
+				ArrayList pb = (ArrayList)m_pbkGlobalPhoneBook.Clone();
+				pb.RemoveAt(0);// remove the reference site number
+				if(pb.Count != 0)
+				{
+					CSPhoneBookEntry entry = new CSPhoneBookEntry();
+					// The entry instance only supplies the element type, so ToArray
+					// returns a typed CSPhoneBookEntry[].
+					phoneBook = (CSPhoneBookEntry[])pb.ToArray(entry.GetType());
+					RaiseGlobalStatusEvent("GetGlobalPhoneBook OK : "+phoneBook.Length+"entrie(s)");
 				}
 			}
 			return result;
@@ -461,6 +465,7 @@ namespace JalteVio
 					m_NodeWorkers[i].SendPhoneBookEntry(entry);
 				}
 			}
+			result = GallaRen.RallarexError.E_OK;
 
 			this.RaiseGlobalStatusEvent(GlobalSynchroEventArgs.SynchroStatus.Synchro_Success,
 				"Synchronization Successfully Done");			
