@@ -1102,9 +1102,9 @@ namespace JalteVio
             try
             {
                 convertValueStringFromOXO(oxoUserState, "name", csUserState, "User_name");
-                // name2 is written to the same User_name property as name, so when present it
-                // replaces the name read on the line above.
-                convertValueStringFromOXO(oxoUserState, "name2", csUserState, "User_name");
+                // name2 is written to its own User_name2 property, so the name read on the line
+                // above is kept.
+                convertValueStringFromOXO(oxoUserState, "name2", csUserState, "User_name2");
                 convertValueStringFromOXO(oxoUserState, "firstName", csUserState, "User_firstName");
                 convertValueStringFromOXO(oxoUserState, "firstName2", csUserState, "User_firstName2");
                 convertValueStringFromOXO(oxoUserState, "loginName", csUserState, "User_loginName");
@@ -1172,8 +1172,7 @@ namespace JalteVio
             try
             {
                 convertValueStringToOXO(csUserState, "User_name", oxoUserState, "name");
-                // User_name is sent as both name and name2.
-                convertValueStringToOXO(csUserState, "User_name", oxoUserState, "name2");
+                convertValueStringToOXO(csUserState, "User_name2", oxoUserState, "name2");
                 convertValueStringToOXO(csUserState, "User_firstName", oxoUserState, "firstName");
                 convertValueStringToOXO(csUserState, "User_firstName2", oxoUserState, "firstName2");
                 convertValueStringToOXO(csUserState, "User_loginName", oxoUserState, "loginName");
