@@ -7,7 +7,7 @@ namespace JalteVio
   public class CSUserStateData : CSData
   {
     public const string USER_NAME = "User_name";
-    public const string USER_NAME2 = "User_name";
+    public const string USER_NAME2 = "User_name2";
     public const string USER_FIRST_NAME = "User_firstName";
     public const string USER_FIRST_NAME2 = "User_firstName2";
     public const string USER_LOGIN_NAME = "User_loginName";
@@ -112,7 +112,7 @@ namespace JalteVio
     public CSUserStateData()
     {
         this.Properties[USER_NAME] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT );
-        this.Properties[USER_NAME] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT );
+        this.Properties[USER_NAME2] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT );
         this.Properties[USER_FIRST_NAME] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT );
         this.Properties[USER_FIRST_NAME2] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT );
         this.Properties[USER_LOGIN_NAME] = new CSPropertyString(" ", MDR.WRITE_PRIVILEGE_ADMINISTRATOR );
