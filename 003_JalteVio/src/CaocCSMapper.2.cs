@@ -217,7 +217,7 @@ namespace JalteVio
         m_xmlOxoService.Timeout = m_iTimeOut;
 
         //update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
           m_xmlOxoService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
           if ((m_strProxyLogin != null) && (m_strProxyLogin.Length != 0))
@@ -254,7 +254,7 @@ namespace JalteVio
         m_xmlPhoneService.Timeout = m_iTimeOut;
 
         //update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
           //needs a new proxy
           m_xmlPhoneService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
@@ -277,7 +277,7 @@ namespace JalteVio
         m_icsUdaService.Timeout = m_iTimeOut;
 
         //update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
           // needs a new proxy
           m_icsUdaService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
@@ -300,7 +300,7 @@ namespace JalteVio
         m_xmlAppService.Timeout = m_iTimeOut;
           
         // update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
           // needs a new proxy
           m_xmlAppService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
@@ -320,7 +320,7 @@ namespace JalteVio
         m_xmlAdminService.Timeout = m_iTimeOut;
 
         // update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
           // needs a new proxy
           m_xmlAdminService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
@@ -344,7 +344,7 @@ namespace JalteVio
         nodeAccess.mgtSrvService.Timeout = m_iTimeOut;
         
         // update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
           // needs a new proxy
           nodeAccess.mgtSrvService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
@@ -799,7 +799,7 @@ namespace JalteVio
         nodeAccess.xmlOxoService.Timeout = m_iTimeOut;
 
         //update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
           //needs a new proxy
           nodeAccess.xmlOxoService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
@@ -827,7 +827,7 @@ namespace JalteVio
         nodeAccess.xmlPhoneService.Timeout = m_iTimeOut;
 
         //update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
           //needs a new proxy
           nodeAccess.xmlPhoneService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
@@ -842,7 +842,7 @@ namespace JalteVio
         nodeAccess.icsUdaService.Timeout = m_iTimeOut;
 
         //update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
           //needs a new proxy
           nodeAccess.icsUdaService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
@@ -857,7 +857,7 @@ namespace JalteVio
         nodeAccess.xmlAdminService.Timeout = m_iTimeOut;
 
         // update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
           // needs a new proxy
           nodeAccess.xmlAdminService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
@@ -872,7 +872,7 @@ namespace JalteVio
         nodeAccess.mgtSrvService.Timeout = m_iTimeOut;
 
         // update the proxy attributes if needed
-        if ((m_strProxyAddress.Length != 0) && (m_iPort != 0))
+        if ((m_strProxyAddress.Length != 0) && (m_iProxyPort != 0))
         {
             // needs a new proxy
             nodeAccess.mgtSrvService.Proxy = new WebProxy(m_strProxyAddress, m_iProxyPort);
