@@ -807,10 +807,9 @@ namespace JalteVio
 						m_vPhoneBook.Clear();
 						PhoneBookElt[] out_pb_phoneBook = out_PB.getContent();
 
-						// The loop trusts total to match the returned content. If total were
-						// larger than the content array, indexing would throw and the catch would
-						// return an error.
-						for (int i = 0; i < num; i++)
+						// The loop stops at the end of the returned content, which may hold fewer
+						// entries than total.
+						for (int i = 0; i < num && i < out_pb_phoneBook.Length; i++)
 						{
 							PhoneBookElt out_pb = out_pb_phoneBook[i];
 							CSPhoneBook pb = new CSPhoneBook();
