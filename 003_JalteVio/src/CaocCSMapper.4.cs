@@ -392,6 +392,7 @@ namespace JalteVio
                                             if ((siteType & (CSSiteType.Administration | CSSiteType.Communications)) == 0)
                                             {
                                                 siteType = CSSiteType.Administration;
+                                                csNode.setIntPropertyByName(CSPropertyNames.CSProperty_SiteType, siteType);
                                             }
 
                                             NodeId node = NodeId.FromCSGlobalData(csNode);
@@ -949,6 +950,7 @@ namespace JalteVio
                     // Received RALLAREX_NOT_ADMINISTRATOR, but the session may have timed out
                     // Re-login as admin and retry
                     ReLoginAdmin();
+                    oglPropertiesInvoke.sessionId = m_strAdminSessionId;
                     result = m_xmlOxoService.setOXOGlobalProperties(oglPropertiesInvoke);
                 }
 
