@@ -665,7 +665,7 @@ namespace JalteVio
 				int l_Value;
 				iError = ReadGlobalPropertyString("OXO_release", out property, out l_Value);
 //R5.6 and R6.6
-				Regex l_reg = new Regex(@"^[^/]*[A-Za-z](\d+)/");
+				Regex l_reg = new Regex(@"^[^/]*?[A-Za-z](\d+)");
 				Match l_Match = l_reg.Match(property);
 				if (l_Match.Success)
 				{
