@@ -2373,7 +2373,9 @@ namespace JalteVio
       // registered with RallarexTrace, which holds its own reference.
       m_AocCSGLog = null;
       RallarexTrace.Trace("CaocCentralServices Destruction");
-      m_JalteVioMapper.Dispose();
+      if (m_JalteVioMapper != null)
+        m_JalteVioMapper.Dispose();
+      GC.SuppressFinalize(this);
     }
     #endregion // IDisposable Members
 
