@@ -75,9 +75,12 @@ namespace JalteVio.UdaServiceWrapper
             if (results != null)
             {
                 len = results.Length;
-                // The array is typed after the first element's proxy class so that SetValue
-                // accepts it for the field. All elements must share that class.
-                Object[] objResults = (Object[])Array.CreateInstance(results[0].m_inner.GetType(), len);
+                // The array is typed after the first element's proxy class (or the field's element
+                // type when empty) so that SetValue accepts it for the field. All elements must share that class.
+                Object[] objResults = (Object[])Array.CreateInstance(len > 0 ? results[0].m_inner.GetType() :
+                    m_inner.GetType().GetField(RESULTS,
+                    System.Reflection.BindingFlags.Instance |
+                    System.Reflection.BindingFlags.NonPublic).FieldType.GetElementType(), len);
 
                 for (int i = 0; i < len; i++)
                 {
