@@ -1130,12 +1130,16 @@ namespace JalteVio
                     csUserState.setIntPropertyByName("campOnActivated", Convert.ToInt32(staticState.campOnActivated),true);
                     csUserState.setIntPropertyByName("doNotDisturbActivated", Convert.ToInt32(staticState.doNotDisturbActivated),true);
                     RallarexForwardState forwardState = staticState.forwardState;
-                    csUserState.setIntPropertyByName("forwardDuration", Convert.ToInt32(forwardState.duration),true);
-                    csUserState.setStringPropertyByName("forwardFirstName", forwardState.firstName,true);
-                    csUserState.setStringPropertyByName("forwardName", forwardState.name,true);
-                    csUserState.setStringPropertyByName("forwardTargetNumber", forwardState.targetNumber,true);
-                    csUserState.setIntPropertyByName("forwardTargetType", Convert.ToInt32(forwardState.targetType),true);
-                    csUserState.setIntPropertyByName("forwardType", Convert.ToInt32(forwardState.type),true);
+                    // No forward state (forwarding off) keeps the forward properties' defaults.
+                    if (forwardState != null)
+                    {
+                        csUserState.setIntPropertyByName("forwardDuration", Convert.ToInt32(forwardState.duration),true);
+                        csUserState.setStringPropertyByName("forwardFirstName", forwardState.firstName,true);
+                        csUserState.setStringPropertyByName("forwardName", forwardState.name,true);
+                        csUserState.setStringPropertyByName("forwardTargetNumber", forwardState.targetNumber,true);
+                        csUserState.setIntPropertyByName("forwardTargetType", Convert.ToInt32(forwardState.targetType),true);
+                        csUserState.setIntPropertyByName("forwardType", Convert.ToInt32(forwardState.type),true);
+                    }
                     csUserState.setIntPropertyByName("locked", Convert.ToInt32(staticState.locked),true);
                 }
                 catch (FieldNotPresentException)

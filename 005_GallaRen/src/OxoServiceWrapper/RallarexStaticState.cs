@@ -91,9 +91,10 @@ namespace GallaRen.OxoServiceWrapper
         {
             get
             {
-                // The reply may hold no forward state when forwarding is off; a wrapper is still
-                // returned here and it fails only when one of its fields is read.
-                return new RallarexForwardState(m_inner.GetType().GetProperty(FORWARD_STATE).GetValue(m_inner, null), version);
+                // The reply may hold no forward state when forwarding is off; null is then
+                // returned.
+                object inner = m_inner.GetType().GetProperty(FORWARD_STATE).GetValue(m_inner, null);
+                return inner == null ? null : new RallarexForwardState(inner, version);
             }
             set
             {
