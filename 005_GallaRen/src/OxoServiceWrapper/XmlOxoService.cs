@@ -114,10 +114,10 @@ public class XmlOxoService : ServiceWrapper
                 {
                     dateInnerObject = DateTime.Parse(remoteTime);
                 } else {                    
-                    // DateTime.Parse yields local or unspecified kind. ToUniversalTime treats an
-                    // unspecified value as local, so "2020-01-01 12:00" in a UTC+1 zone is sent as
-                    // 11:00 UTC.
-                    dateInnerObject = DateTime.Parse(remoteTime).ToUniversalTime();
+                    // A value without a zone marker is taken as UTC. A value with a zone marker is
+                    // converted to UTC.
+                    dateInnerObject = DateTime.Parse(remoteTime, System.Globalization.CultureInfo.CurrentCulture,
+                        System.Globalization.DateTimeStyles.AssumeUniversal | System.Globalization.DateTimeStyles.AdjustToUniversal);
                 }
             } catch(System.FormatException) {
                // An unparsable string does not throw. The local current time is sent instead, so
