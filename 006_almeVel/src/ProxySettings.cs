@@ -74,7 +74,7 @@ namespace almeVel
                     {
                         if (proxyAddress.Length != 0)
                         {
-                            if (proxyPort > -1)
+                            if (proxyPort > 0)
                             {
                                 string proxyUri = "http://" + proxyAddress + ":" + proxyPort.ToString() + "/";
                                 this.m_Proxy = new WebProxy(proxyUri, bypassLocal);
