@@ -192,9 +192,9 @@ namespace almeVel
                     buffer = new byte[1025];
                     long bytesRead = 0L;
                     long bytesSinceStep = 0L;
-                    // Starts at 1 and is incremented before each report, so the first progress
-                    // event carries 2 × StepPercentage, e.g. 20 with the default 10.
-                    int stepCount = 1;
+                    // Starts at 0 and is incremented before each report, so the first progress
+                    // event carries StepPercentage, e.g. 10 with the default 10.
+                    int stepCount = 0;
                     this.mDownloadState = dlState.dlRunning;
                     do
                     {
