@@ -76,7 +76,7 @@ namespace rensano
 			{
 				// Size is taken before anything is removed, so the check below sees the count as
 				// it stood when this removal began.
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -141,7 +141,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -191,7 +191,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -241,7 +241,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -291,7 +291,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -341,7 +341,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -391,7 +391,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -441,7 +441,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -491,7 +491,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -541,7 +541,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -591,7 +591,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -641,7 +641,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -691,7 +691,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -741,7 +741,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -791,7 +791,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -841,7 +841,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
@@ -891,7 +891,7 @@ namespace rensano
 		{
 			lock( this )
 			{
-				int Size = m_aEventSinkHelpers.Count;
+				int Size = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 
 				for ( int it = 0; it < Size; it++ )
 				{
