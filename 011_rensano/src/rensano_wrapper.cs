@@ -93,7 +93,7 @@ namespace rensano
             try
             {
                 // The count is taken before any removal. A count of zero skips the loop.
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 int tmp = 0;
                 if ((tmp < tmpCount))
                 {
@@ -166,7 +166,7 @@ namespace rensano
             System.Threading.Monitor.Enter(this);
             try
             {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 int tmp = 0;
                 if ((tmp < tmpCount))
                 {
@@ -228,7 +228,7 @@ namespace rensano
             System.Threading.Monitor.Enter(this);
             try
             {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 int tmp = 0;
                 if ((tmp < tmpCount))
                 {
@@ -290,7 +290,7 @@ namespace rensano
             System.Threading.Monitor.Enter(this);
             try
             {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 int tmp = 0;
                 if ((tmp < tmpCount))
                 {
@@ -352,7 +352,7 @@ namespace rensano
             System.Threading.Monitor.Enter(this);
             try
             {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 int tmp = 0;
                 if ((tmp < tmpCount))
                 {
@@ -414,7 +414,7 @@ namespace rensano
             System.Threading.Monitor.Enter(this);
             try
             {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 int tmp = 0;
                 if ((tmp < tmpCount))
                 {
@@ -532,7 +532,7 @@ namespace rensano
             System.Threading.Monitor.Enter(this);
             try
             {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 int tmp = 0;
                 if ((tmp < tmpCount))
                 {
@@ -648,7 +648,7 @@ namespace rensano
             System.Threading.Monitor.Enter(this);
             try
             {
-                int tmpCount = m_aEventSinkHelpers.Count;
+                int tmpCount = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 int tmp = 0;
                 if ((tmp < tmpCount))
                 {
