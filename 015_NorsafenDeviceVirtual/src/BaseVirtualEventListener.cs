@@ -105,10 +105,13 @@ namespace Norsafen.Device.Virtual
             set
             {
                 // Writes go through IHostCommandExt.SetHeadsetMute while reads use
-                // HostCommand.Mute, so this setter needs the host command to implement
-                // IHostCommandExt.
+                // HostCommand.Mute, so this setter only takes effect when the host command
+                // implements IHostCommandExt.
                 IHostCommandExt hostCommandExt = this._device.HostCommand as IHostCommandExt;
-                hostCommandExt.SetHeadsetMute(value);
+                if (hostCommandExt != null)
+                {
+                    hostCommandExt.SetHeadsetMute(value);
+                }
             }
         }
 
