@@ -820,6 +820,7 @@ namespace Norsafen.Device.Virtual
                 {
 
                     //  define a loop count...    let's try 10
+                    lock (_responseLock)
                     foreach (DevicePipeMessage messageResponse in hostResponseMessages)
                     {
                         // Responses are matched only on messageId, so each outstanding query needs
