@@ -257,6 +257,8 @@ namespace BackEnd.Tests
             CaocCentralServices cs = Login();
             Assert.Equal(0, cs.GetNetworkGlobalProperties(false, out network));
             Assert.Equal(0, cs.GetUserState("dave", Branch, out state));
+            Assert.Equal(0, state.ReadPropertyString(CSUserStateData.USER_NAME, out text, out rights));
+            Assert.Equal("Roux", text);
             Assert.Equal(0, state.ReadPropertyInt(CSUserStateData.FORWARD_TYPE, out value, out rights));
             Assert.Equal(CSUserStateData.FORWARD_TYPE_ON_BUSY, value);
             Assert.Equal(0, state.ReadPropertyInt(CSUserStateData.FORWARD_TARGET_TYPE, out value, out rights));
@@ -295,6 +297,30 @@ namespace BackEnd.Tests
             Assert.Equal(0, cs.GetPhoneBook(Branch, out book));
             Assert.Equal(8, book.Length);
             Assert.Contains(book, entry => entry.directoryNumber == "0145000001");
+        }
+
+        [Fact]
+        public void SynchronisationSendsAPhoneBookOfWholeBatches()
+        {
+            CSNetwork network;
+            CSPhoneBookSynchronizer synchronizer;
+            CSPhoneBookEntry[] book;
+            CaocCentralServices cs = Admin(management: true);
+            Assert.Equal(0, cs.GetNetworkGlobalProperties(false, out network));
+            // Branch's 2 and 42 more, with Headquarters' 6: 50 entries, one whole batch.
+            CSPhoneBookEntry[] added = new CSPhoneBookEntry[42];
+            for (int i = 0; i < added.Length; i++)
+            {
+                added[i] = new CSPhoneBookEntry();
+                added[i].annuName = "Name" + i;
+                added[i].directoryNumber = "01560001" + i.ToString("00");
+                added[i].subscriberType = CSPhoneBookEntry.SUBSCRIBER_TYPE_EXTERNAL;
+            }
+            Assert.Equal(0, cs.SetPhoneBook(Branch, added, false));
+            Assert.Equal(0, cs.GetPhoneBookSynchronizer(out synchronizer));
+            Assert.Equal(0, synchronizer.FullSynchronization());
+            Assert.Equal(0, cs.GetPhoneBook(Branch, out book));
+            Assert.Equal(50, book.Length);
         }
 
         [Fact]
