@@ -1,5 +1,5 @@
 // The generated SOAP types, enums, delegates and EventArgs of the v2 XmlOxo proxy that OXOservice.cs lacks:
-// the C# twin of 004_ValtaZa/src/OxoService (Reference.2.vb, Reference.4.vb, oxo.vb), in this assembly because
+// the C# twin of 004_ValtaZa/src/OxoService (Reference.NetworkAndUserStateTypes.vb, Reference.CompletedEventArgs.vb, oxo.vb), in this assembly because
 // OxoServiceFactory finds the types by namespace in its own assembly.
 namespace GallaRen.OxoService {
 
