@@ -255,7 +255,7 @@ namespace JalteVio
         /// </summary>
         public static int ConvertUserData_OxoProfile(CSUserData cs_user, ref OXOuserProfile oxo_profile, OxoServiceFactory factory)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             RallarexTrace.Trace("ConvertUserData_OxoProfile ");
             try
             {
@@ -477,7 +477,7 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
 
             return e;
@@ -489,7 +489,7 @@ namespace JalteVio
         /// </summary>
         public static int ConvertOxoProfile_UserData(OXOuserProfile oxo_profile, out CSUserData cs_user)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             RallarexTrace.Trace("ConvertOxoProfile_UserData ");
             // cs_user is always a new object, even when -38 is returned, and may then hold only
             // part of the fields.
@@ -612,7 +612,7 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
 
             return e;
@@ -632,7 +632,7 @@ namespace JalteVio
         /// </summary>
         public static int ConvertOxoGlobal_GlobalData(OXOGlobalProperties oxo_global, CSGlobalData cs_global, bool readMembersOfOXONode)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             RallarexTrace.Trace("ConvertOxoGlobal_GlobalData ");
             try
             {               
@@ -746,14 +746,14 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
 
             return e;
         }
         public static int ConvertGlobalData_OxoGlobal(CSGlobalData cs_global, ref OXOGlobalProperties oxo_global)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             RallarexTrace.Trace("ConvertGlobalData_OxoGlobal ");
             try
             {
@@ -812,7 +812,7 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
 
             return e;
@@ -824,7 +824,7 @@ namespace JalteVio
         /// </summary>
         public static int ConvertNetworkNode_OxoGlobal(CSGlobalData csGlobal, OXOGlobalProperties oxoGlobal)
         {
-            int iError = -38;
+            int iError = RallarexError.REJ_CS_INTERNAL_ERROR;
             RallarexTrace.Trace("ConvertNetworkNode_OxoGlobalData");
             try
             {
@@ -844,7 +844,7 @@ namespace JalteVio
             catch (Exception Err)
             {
                 RallarexTrace.Trace(Err.ToString());
-                iError = -38;
+                iError = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
 
             return iError;
@@ -856,7 +856,7 @@ namespace JalteVio
         /// </summary>
         public static int ConvertOxoGlobalData_NetworkNode(OXOGlobalProperties oxo_global, CSGlobalData cs_global)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             RallarexTrace.Trace("ConvertNetworkNodeProfile_FromOxoService ");
             try
             {
@@ -912,7 +912,7 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
 
             return e;
@@ -920,7 +920,7 @@ namespace JalteVio
 
         public static int ConvertOxoNode_GlobalData(OXONode oxoNode, out CSGlobalData csGlobalData)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             csGlobalData = new CSGlobalData();
             try
             {            
@@ -944,7 +944,7 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
 
             return e;
@@ -952,7 +952,7 @@ namespace JalteVio
 
         public static int ConvertNetworkGlobalData_FromOxoService(NetworkGlobalProperties oxoNetwork, out CSNetworkGlobalData csNetwork)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             RallarexTrace.Trace("ConvertGlobalData_FromOxoService ");
             csNetwork = new CSNetworkGlobalData();
             try
@@ -984,7 +984,7 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
             return e;
         }
@@ -1012,14 +1012,14 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
             return e;
         }
 
         public static int ConvertNetworkGlobalData_ToOxoService(CSNetworkGlobalData csNetwork, out NetworkGlobalProperties oxoNetwork, OxoServiceFactory oxoServiceFactory)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
        
             // The factory call is outside the try: if it throws, the exception reaches the caller
             // instead of becoming -38.
@@ -1056,7 +1056,7 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
 
             return e;
@@ -1089,7 +1089,7 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
 
             return e;
@@ -1097,7 +1097,7 @@ namespace JalteVio
 
         public static int ConvertOxoUserState_UserStateData(OXOUserState oxoUserState, out CSUserStateData csUserState)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             csUserState = new CSUserStateData();
             try
             {
@@ -1161,7 +1161,7 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
 
             return e;
@@ -1172,7 +1172,7 @@ namespace JalteVio
         /// </summary>
         public static int ConvertUserStateData_OxoUserState(CSUserStateData csUserState, ref OXOUserState oxoUserState, OxoServiceFactory factory)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             try
             {
                 convertValueStringToOXO(csUserState, "User_name", oxoUserState, "name");
@@ -1228,7 +1228,7 @@ namespace JalteVio
             catch (Exception err)
             {
                 RallarexTrace.Trace(err.ToString());
-                e = -38;
+                e = RallarexError.REJ_CS_INTERNAL_ERROR;
             }
             return e;
             
@@ -1237,7 +1237,7 @@ namespace JalteVio
 
         public static int ConvertPhoneBook_FromOXO(RallarexPhoneBookDescription[] oxoPhoneBook, out CSPhoneBookEntry[] csPhoneBook)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             csPhoneBook = null;
             CSPhoneBookEntry[] phoneBookCS = null;
             CSPhoneBookEntry entryCS = null;
@@ -1263,7 +1263,7 @@ namespace JalteVio
                                 entryCS = new CSPhoneBookEntry();
                                 if (entryCS == null)
                                 {
-                                    e = -38;
+                                    e = RallarexError.REJ_CS_INTERNAL_ERROR;
                                     break;
                                 }
 
@@ -1311,7 +1311,7 @@ namespace JalteVio
         /// </summary>
         public static int ConvertPhoneBook_ToOXO(CSPhoneBookEntry[] csPhoneBook, out RallarexPhoneBookDescription[] oxoPhoneBook)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             oxoPhoneBook = null;
             RallarexPhoneBookDescription[] phoneBookOXO = null;
             RallarexPhoneBookDescription entryOxo = null;
@@ -1335,7 +1335,7 @@ namespace JalteVio
                                 entryOxo = new RallarexPhoneBookDescription();
                                 if (entryOxo == null)
                                 {
-                                    e = -38;
+                                    e = RallarexError.REJ_CS_INTERNAL_ERROR;
                                     break;
                                 }
 
@@ -1378,7 +1378,7 @@ namespace JalteVio
         /// </summary>
         public static int ConvertExternalSubscribers_FromOXO(RallarexCollectiveSpeedDialDescription[] collectiveSpeedDialDescriptions, out CSExternalSubscriber[] csExternalSubscribers)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             csExternalSubscribers = null;
             CSExternalSubscriber[] csExternalSubscribersTmp = null;
             CSExternalSubscriber csExternalSubscriberTmp = null;
@@ -1402,7 +1402,7 @@ namespace JalteVio
                                 csExternalSubscriberTmp = new CSExternalSubscriber();
                                 if (csExternalSubscriberTmp == null)
                                 {
-                                    e = -38;
+                                    e = RallarexError.REJ_CS_INTERNAL_ERROR;
                                     break;
                                 }
 
@@ -1446,7 +1446,7 @@ namespace JalteVio
         /// </summary>
         public static int ConvertExternalSubscribers_ToOXO(CSExternalSubscriber[] csExternalSubscribers, out RallarexCollectiveSpeedDialDescription[] collectiveSpeedDialDescriptions)
         {
-            int e = -38;
+            int e = RallarexError.REJ_CS_INTERNAL_ERROR;
             collectiveSpeedDialDescriptions = null;
             RallarexCollectiveSpeedDialDescription[] csExternalSubscribersOXO = null;
             RallarexCollectiveSpeedDialDescription externalSubscriberOXO = null;
@@ -1470,7 +1470,7 @@ namespace JalteVio
                                 externalSubscriberOXO = new RallarexCollectiveSpeedDialDescription();
                                 if (externalSubscriberOXO == null)
                                 {
-                                    e = -38;
+                                    e = RallarexError.REJ_CS_INTERNAL_ERROR;
                                     break;
                                 }
 
@@ -1513,7 +1513,7 @@ namespace JalteVio
         /// </summary>
         public static int ConvertStatus(Status status)
         {
-            int errNb = -38;
+            int errNb = RallarexError.REJ_CS_INTERNAL_ERROR;
 
             switch (status)
             {

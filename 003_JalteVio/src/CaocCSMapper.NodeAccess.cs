@@ -220,7 +220,7 @@ namespace JalteVio
 		public int SearchByFullName(String strName)
 		{
 			#region implementation
-			int iError = -38;
+			int iError = RallarexError.REJ_CS_INTERNAL_ERROR;
 			try
 			{
 				RallarexTrace.Trace("SearchByFullName - SearchString:" + strName);
@@ -312,7 +312,7 @@ namespace JalteVio
 		public int GetNextResults(out int searchStatus, out CSUdaContact[] csUdaContacts)
 		{
 			#region implementation
-			int iError = -38;
+			int iError = RallarexError.REJ_CS_INTERNAL_ERROR;
 			csUdaContacts = null;
 			searchStatus = -1;
 			try
@@ -457,7 +457,7 @@ namespace JalteVio
 		public int StopSearch(out bool stopped)
 		{
 			#region implementation
-			int iError = -38;
+			int iError = RallarexError.REJ_CS_INTERNAL_ERROR;
 			stopped = false;
 			try
 			{
@@ -515,7 +515,7 @@ namespace JalteVio
 		/// </summary>
 		public int GetExternalSubscribers(NodeId nodeId, out CSExternalSubscriber[] csExternalSubscribers)
 		{
-			int iError = -38;
+			int iError = RallarexError.REJ_CS_INTERNAL_ERROR;
 			csExternalSubscribers = null;
 
 			try
@@ -534,7 +534,7 @@ namespace JalteVio
 				if (access == null)
 				{
 					RallarexTrace.Trace(3, "NodeAccess was null");
-					iError = -38;
+					iError = RallarexError.REJ_CS_INTERNAL_ERROR;
 					return iError;
 				}
 
@@ -593,7 +593,7 @@ namespace JalteVio
 		/// </summary>
 		public int SetExternalSubscribers(NodeId nodeId, CSExternalSubscriber[] csExternalSubscribers)
 		{
-			int iError = -38;
+			int iError = RallarexError.REJ_CS_INTERNAL_ERROR;
 			try
 			{
 				if (nodeId == null)
@@ -610,7 +610,7 @@ namespace JalteVio
 				if (access == null)
 				{
 					RallarexTrace.Trace(3, "NodeAccess was null");
-					iError = -38;
+					iError = RallarexError.REJ_CS_INTERNAL_ERROR;
 					return iError;
 				}
 
@@ -657,7 +657,7 @@ namespace JalteVio
 		public int GetOxoRelease(out int iRelease)
 		{
 			// "@#version R5.6%SMB.VS/3.0-00"
-			int iError = -38;
+			int iError = RallarexError.REJ_CS_INTERNAL_ERROR;
 			iRelease = 0;
 			try
 			{	
@@ -693,7 +693,7 @@ namespace JalteVio
         public int GetOxoTarget(out string iTarget)
 		{
 			// "@#bulid R5.6%SMB.VS/3.0-00"
-			int iError = -38;
+			int iError = RallarexError.REJ_CS_INTERNAL_ERROR;
 			iTarget = String.Empty;
 			
 			try

@@ -37,7 +37,7 @@ namespace JalteVio
 		///
 		public int GetUserProperties()
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 
 			try
 			{
@@ -105,7 +105,7 @@ namespace JalteVio
 		///
 		public int ReadUserProperty(string strPropertyName, out CSProperty property)
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 
 			property = null;
 			try
@@ -160,7 +160,7 @@ namespace JalteVio
 		///
 		public int ReadUserPropertyString(string strPropertyName, out string strValue, out int iAvailable)
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 			strValue = string.Empty;
 			iAvailable = 0;
 
@@ -225,7 +225,7 @@ namespace JalteVio
 		///
 		public int ReadUserPropertyInt(string strPropertyName, out int iValue, out int iAvailable)
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 			iValue = 0;
 			iAvailable = 0;
 			try
@@ -285,7 +285,7 @@ namespace JalteVio
 		///
 		public int WriteUserProperty(string strPropertyName, CSProperty property)
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 			try
 			{
 				RallarexTrace.Trace(("WriteUserProperty " + strPropertyName));
@@ -344,7 +344,7 @@ namespace JalteVio
 		///
 		public int WriteUserPropertyString(string strPropertyName, string strValue)
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 			try
 			{
 				RallarexTrace.Trace ("WriteUserPropertyString " + strPropertyName + ", " + strValue);
@@ -409,7 +409,7 @@ namespace JalteVio
 		///
 		public int WriteUserPropertyInt(string strPropertyName, int iValue)
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 			try
 			{
 				RallarexTrace.Trace ("WriteUserPropertyInt " + strPropertyName + ", " + iValue);
@@ -474,7 +474,7 @@ namespace JalteVio
 		///
 		public int CommitUserProperties()
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 			try
 			{
 				RallarexTrace.Trace ("CommitUserProperties");
@@ -567,7 +567,7 @@ namespace JalteVio
 		/// <returns></returns>
 		public int GetCallLog(out int num)
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 			// The cached count is cleared before the server call, so a failed call leaves the
 			// count at zero. The next ReadCallLogAt(0) then retries GetCallLog.
 			m_iNumCallLogEntries = num = 0;
@@ -641,7 +641,7 @@ namespace JalteVio
 		{
 			callLog = null;
 			// Common status
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 	
 			try
 			{
@@ -775,7 +775,7 @@ namespace JalteVio
 		///
 		public int GetPhoneBookByName(string strName, out int num)
 		{
-			int Res =  -38;
+			int Res =  RallarexError.REJ_CS_INTERNAL_ERROR;
 			num = 0;
 
 			try
@@ -851,7 +851,7 @@ namespace JalteVio
 		///
 		public int ReadPhoneBookAt(int index, out CSPhoneBook phonebook)
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 
 			try
 			{
@@ -904,7 +904,7 @@ namespace JalteVio
 			out int         Expiration)  
 		{
 
-			int Status = -38;
+			int Status = RallarexError.REJ_CS_INTERNAL_ERROR;
 			SoftWareRelease = 0;
 			// 65535 marks a licence field as unknown until the service answers.
 			LicObtained = 65535;
@@ -1047,7 +1047,7 @@ namespace JalteVio
 		public int FreeAppLicense()
 		{
 
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 
 			try
 			{
@@ -1102,7 +1102,7 @@ namespace JalteVio
 			out int			licAppValidity)
 		{
 
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 
 			licAppConsumed = 65535;
 			licAppTotal = 65535;
@@ -1167,7 +1167,7 @@ namespace JalteVio
 			string				strPassword)
 		{
 
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 			
 			try
 			{
@@ -1227,7 +1227,7 @@ namespace JalteVio
 		///
 		public int LogoutAdmin()
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 
 			try
 			{
@@ -1279,7 +1279,7 @@ namespace JalteVio
 		/// </summary>
 		public int LoginMgtSrvRemote(NodeId nodeId)
 		{
-			int Res = -38;
+			int Res = RallarexError.REJ_CS_INTERNAL_ERROR;
 			if (m_nodeAccess.ContainsKey (nodeId))
 			{
 				CaocCSMapper.NodeAccess nodeAccess = m_nodeAccess[nodeId];

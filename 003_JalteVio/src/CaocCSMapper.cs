@@ -270,7 +270,7 @@ namespace JalteVio
 
         private int ConfigProxy(NodeAccess nodeAccess)
         {
-            int i32Ret = -38;
+            int i32Ret = RallarexError.REJ_CS_INTERNAL_ERROR;
             try
             {
                 // The config file is read at most once per instance. The flag is set even when
@@ -398,7 +398,7 @@ namespace JalteVio
         /// </summary>
         private int GetNodeAccess(NodeId nodeId, Boolean connect, out NodeAccess nodeAccess)
         {
-            int i32Ret = -38;
+            int i32Ret = RallarexError.REJ_CS_INTERNAL_ERROR;
             nodeAccess = null;
             if (m_NetworkGlobalData != null)
             {
