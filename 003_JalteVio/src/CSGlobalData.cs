@@ -176,9 +176,7 @@ namespace JalteVio
             tmp = new CSPropertyLong(0 ,(int)eCSPropertyAvailability.PROPERTY_READ_WRITE);
             Properties[USER_VMAIL_NOTIF_OPTION] = tmp;
             Properties[DEFAULT_VMAIL_NOTIF_OPTIONS] = tmp;
-            // Availability is given as a raw number, not an eCSPropertyAvailability member;
-            // getPropertyAvailabilityByName returns it as is.
-            Properties[DEFAULT_CALL_NOTIF_OPTIONS] = new CSPropertyLong(0 ,2);
+            Properties[DEFAULT_CALL_NOTIF_OPTIONS] = new CSPropertyLong(0 ,CSProperty.PROPERTY_WRITE_USER);
 
             Properties[OXO_CUSTOMER_ID_NAME] = new CSPropertyString(" ",(int) eCSPropertyAvailability.PROPERTY_READ_ONLY);
             Properties[OXO_CUSTOMER_ID_ADDRESS] = new CSPropertyString(" ",(int) eCSPropertyAvailability.PROPERTY_READ_ONLY);
@@ -188,10 +186,9 @@ namespace JalteVio
 
             Properties[VOIP_BOARD_ADDRESS] = new CSPropertyString(" ",(int) eCSPropertyAvailability.PROPERTY_READ_ONLY);
 
-            // The three extensions also use a raw availability number.
-            Properties[EXTENSION1] = new CSPropertyString(" ", 42);
-            Properties[EXTENSION2] = new CSPropertyString(" ", 42);
-            Properties[EXTENSION3] = new CSPropertyString(" ", 42);
+            Properties[EXTENSION1] = new CSPropertyString(" ", (int)eCSPropertyAvailability.PROPERTY_READ_WRITE);
+            Properties[EXTENSION2] = new CSPropertyString(" ", (int)eCSPropertyAvailability.PROPERTY_READ_WRITE);
+            Properties[EXTENSION3] = new CSPropertyString(" ", (int)eCSPropertyAvailability.PROPERTY_READ_WRITE);
         }
         
         public void clearAvailableLanguages()

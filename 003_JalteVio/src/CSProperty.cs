@@ -38,7 +38,7 @@ namespace JalteVio
 
 		public const int	PROPERTY_READ_NETWORK			=	PROPERTY_READ << (PRIVILAGE_NETWORK * 2);
 		public const int	PROPERTY_WRITE_NETWORK			=	PROPERTY_WRITE << (PRIVILAGE_NETWORK * 2);
-		private const int	ACCESS_MASK_NETWORK				=	50;
+		private const int	ACCESS_MASK_NETWORK				=	PROPERTY_READ_NETWORK | PROPERTY_WRITE_NETWORK;
 		private const int	ACCESS_SHIFT_NETWORK			=	PRIVILAGE_NETWORK * 2;
 
 		/// <summary>

@@ -26,9 +26,7 @@ namespace JalteVio
             Properties[USER_LOGIN_NAME] = new CSPropertyString(" ", MDR.WRITE_PRIVILEGE_ADMINISTRATOR);
             Properties[USER_MAIN_NUMBER] = new CSPropertyString(" ", MDR.WRITE_PRIVILEGE_ADMINISTRATOR);
             Properties[USER_SITE] = new CSPropertyString(" ", MDR.WRITE_PRIVILEGE_ADMINISTRATOR);
-            // Uses a numeric access level rather than an MDR constant, as USER_STATE does. It is
-            // passed to CSPropertyLong the same way.
-            Properties[USER_PWD_STATUS] = new CSPropertyLong(0, 41);
+            Properties[USER_PWD_STATUS] = new CSPropertyLong(0, MDR.WRITE_PRIVILEGE_ADMINISTRATOR);
             Properties[USER_DIR_NUMBER] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT);
             Properties[USER_EMAIL_ADDRESS] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT);
             Properties[USER_VMAIL_NOTIF_OPT] = new CSPropertyLong(0, MDR.READ_PRIVILEGE_DEFAULT);
@@ -54,7 +52,7 @@ namespace JalteVio
             Properties[PIMPHONY_CURRENT_VERSION] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_USER);
             Properties[PIMPHONY_STATE] = new CSPropertyLong(0, MDR.READ_PRIVILEGE_USER);
             Properties[USER_TWIN_NUMBER] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT);
-            Properties[USER_STATE] = new CSPropertyLong(USER_STATE_DEFAULT, 41);
+            Properties[USER_STATE] = new CSPropertyLong(USER_STATE_DEFAULT, MDR.WRITE_PRIVILEGE_ADMINISTRATOR);
             Properties[USER_MOBILE_PHONE_NUMBER] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT);
             Properties[USER_HOME_PHONE_NUMBER] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT);
             Properties[USER_OTHER_PHONE_NUMBER] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT);

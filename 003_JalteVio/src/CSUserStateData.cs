@@ -117,7 +117,7 @@ namespace JalteVio
         this.Properties[USER_FIRST_NAME2] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT );
         this.Properties[USER_LOGIN_NAME] = new CSPropertyString(" ", MDR.WRITE_PRIVILEGE_ADMINISTRATOR );
         this.Properties[USER_MAIN_NUMBER] = new CSPropertyString(" ", MDR.WRITE_PRIVILEGE_ADMINISTRATOR );
-        this.Properties[USER_PWD_STATUS] = new CSPropertyLong(USER_PWD_STATUS_OK, 41 );
+        this.Properties[USER_PWD_STATUS] = new CSPropertyLong(USER_PWD_STATUS_OK, MDR.WRITE_PRIVILEGE_ADMINISTRATOR );
         this.Properties[PIMPHONY_STATE] = new CSPropertyLong(0, MDR.READ_PRIVILEGE_USER );
         this.Properties[PIMPHONY_RUNNING_PROFIL] = new CSPropertyLong(PIMPHONY_RUNNING_PROFIL_BASIC, MDR.READ_PRIVILEGE_DEFAULT );
         this.Properties[ONLINE_UPDATE_TO_BE_UPDATED] = new CSPropertyLong(0, MDR.READ_PRIVILEGE_DEFAULT );
@@ -134,7 +134,7 @@ namespace JalteVio
         this.Properties[FORWARD_NAME] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT );
         this.Properties[FORWARD_TARGET_TYPE] = new CSPropertyLong(FORWARD_TARGET_TYPE_NONE, MDR.READ_PRIVILEGE_DEFAULT );
         this.Properties[LOCKED] = new CSPropertyLong(0, MDR.READ_PRIVILEGE_DEFAULT );
-        this.Properties[BARRING] = new CSPropertyLong(0, 41 );
+        this.Properties[BARRING] = new CSPropertyLong(0, MDR.WRITE_PRIVILEGE_ADMINISTRATOR );
         this.Properties[NOMADIC_MODE] = new CSPropertyLong(0, MDR.READ_PRIVILEGE_DEFAULT );
         this.Properties[NOMADIC_HOME_NUMBER] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT );
         this.Properties[EXTENSION1] = new CSPropertyString(" ", MDR.READ_PRIVILEGE_DEFAULT );
