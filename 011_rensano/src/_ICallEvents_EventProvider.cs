@@ -86,7 +86,7 @@ namespace rensano
 					// events are skipped. Delegate.Equals compares target and method, so an equal
 					// delegate built separately also matches.
 					if( EvHelper.m_ConsultationClearedDelegate != null && 
-						(bool)( EvHelper.m_ConsultationClearedDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ConsultationClearedDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						// This cookie is the one Advise returned for this sink. Unadvise therefore
@@ -148,7 +148,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_ReCallingDelegate != null && 
-						(bool)( EvHelper.m_ReCallingDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ReCallingDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -198,7 +198,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_ReOfferingDelegate != null && 
-						(bool)( EvHelper.m_ReOfferingDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ReOfferingDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -248,7 +248,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_NewConnectedDelegate != null && 
-						(bool)( EvHelper.m_NewConnectedDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_NewConnectedDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -298,7 +298,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_ConferencedDelegate != null && 
-						(bool)( EvHelper.m_ConferencedDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ConferencedDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -348,7 +348,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_ConsultationOnHoldDelegate != null && 
-						(bool)( EvHelper.m_ConsultationOnHoldDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ConsultationOnHoldDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -398,7 +398,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_ConsultationConnectedDelegate != null && 
-						(bool)( EvHelper.m_ConsultationConnectedDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ConsultationConnectedDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -448,7 +448,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_ConsultationAlertingDelegate != null && 
-						(bool)( EvHelper.m_ConsultationAlertingDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ConsultationAlertingDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -498,7 +498,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_ReconnectedDelegate != null && 
-						(bool)( EvHelper.m_ReconnectedDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ReconnectedDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -548,7 +548,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_OnHoldForConsultationDelegate != null && 
-						(bool)( EvHelper.m_OnHoldForConsultationDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_OnHoldForConsultationDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -598,7 +598,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_PropertyChangeDelegate != null && 
-						(bool)( EvHelper.m_PropertyChangeDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_PropertyChangeDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -648,7 +648,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_OnHoldDelegate != null && 
-						(bool)( EvHelper.m_OnHoldDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_OnHoldDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -698,7 +698,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_ReplyDelegate != null && 
-						(bool)( EvHelper.m_ReplyDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ReplyDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -748,7 +748,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_ConnectedDelegate != null && 
-						(bool)( EvHelper.m_ConnectedDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ConnectedDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -798,7 +798,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_ClearedDelegate != null && 
-						(bool)( EvHelper.m_ClearedDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_ClearedDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -848,7 +848,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_AlertingDelegate != null && 
-						(bool)( EvHelper.m_AlertingDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_AlertingDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );
@@ -898,7 +898,7 @@ namespace rensano
 					_ICallEvents_SinkHelper EvHelper = (_ICallEvents_SinkHelper)m_aEventSinkHelpers[it];
 					
 					if( EvHelper.m_OfferingDelegate != null && 
-						(bool)( EvHelper.m_OfferingDelegate.Equals( OldDelegate ) ) )
+						EvHelper.m_OfferingDelegate.Equals( OldDelegate ) )
 					{
 						m_aEventSinkHelpers.RemoveAt( it );
 						m_ConnectionPoint.Unadvise( EvHelper.m_dwCookie );

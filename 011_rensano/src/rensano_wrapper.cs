@@ -102,7 +102,7 @@ namespace rensano
                         _IExtensionItemEvents_SinkHelper tmpSink = ((_IExtensionItemEvents_SinkHelper)(m_aEventSinkHelpers[tmp]));
                         // Sinks created for other events leave this delegate null, so they never
                         // match and are skipped.
-                        if (((tmpSink.m_ConnectionErrorDelegate != null) && (tmpSink.m_ConnectionErrorDelegate.Equals(handler) != false)))
+                        if (((tmpSink.m_ConnectionErrorDelegate != null) && tmpSink.m_ConnectionErrorDelegate.Equals(handler)))
                         {
                             // The sink leaves the list before Unadvise runs. If Unadvise throws,
                             // the sink is already gone from the list.
@@ -173,7 +173,7 @@ namespace rensano
                     do
                     {
                         _IExtensionItemEvents_SinkHelper tmpSink = ((_IExtensionItemEvents_SinkHelper)(m_aEventSinkHelpers[tmp]));
-                        if (((tmpSink.m_PropertyChangeDelegate != null) && (tmpSink.m_PropertyChangeDelegate.Equals(handler) != false)))
+                        if (((tmpSink.m_PropertyChangeDelegate != null) && tmpSink.m_PropertyChangeDelegate.Equals(handler)))
                         {
                             m_aEventSinkHelpers.RemoveAt(tmp);
                             m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
@@ -235,7 +235,7 @@ namespace rensano
                     do
                     {
                         _IExtensionItemEvents_SinkHelper tmpSink = ((_IExtensionItemEvents_SinkHelper)(m_aEventSinkHelpers[tmp]));
-                        if (((tmpSink.m_NewCallDelegate != null) && (tmpSink.m_NewCallDelegate.Equals(handler) != false)))
+                        if (((tmpSink.m_NewCallDelegate != null) && tmpSink.m_NewCallDelegate.Equals(handler)))
                         {
                             m_aEventSinkHelpers.RemoveAt(tmp);
                             m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
@@ -297,7 +297,7 @@ namespace rensano
                     do
                     {
                         _IExtensionItemEvents_SinkHelper tmpSink = ((_IExtensionItemEvents_SinkHelper)(m_aEventSinkHelpers[tmp]));
-                        if (((tmpSink.m_ReplyDelegate != null) && (tmpSink.m_ReplyDelegate.Equals(handler) != false)))
+                        if (((tmpSink.m_ReplyDelegate != null) && tmpSink.m_ReplyDelegate.Equals(handler)))
                         {
                             m_aEventSinkHelpers.RemoveAt(tmp);
                             m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
@@ -359,7 +359,7 @@ namespace rensano
                     do
                     {
                         _IExtensionItemEvents_SinkHelper tmpSink = ((_IExtensionItemEvents_SinkHelper)(m_aEventSinkHelpers[tmp]));
-                        if (((tmpSink.m_MonitoringStopDelegate != null) && (tmpSink.m_MonitoringStopDelegate.Equals(handler) != false)))
+                        if (((tmpSink.m_MonitoringStopDelegate != null) && tmpSink.m_MonitoringStopDelegate.Equals(handler)))
                         {
                             m_aEventSinkHelpers.RemoveAt(tmp);
                             m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
@@ -421,7 +421,7 @@ namespace rensano
                     do
                     {
                         _IExtensionItemEvents_SinkHelper tmpSink = ((_IExtensionItemEvents_SinkHelper)(m_aEventSinkHelpers[tmp]));
-                        if (((tmpSink.m_MonitoringDelegate != null) && (tmpSink.m_MonitoringDelegate.Equals(handler) != false)))
+                        if (((tmpSink.m_MonitoringDelegate != null) && tmpSink.m_MonitoringDelegate.Equals(handler)))
                         {
                             m_aEventSinkHelpers.RemoveAt(tmp);
                             m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
@@ -539,7 +539,7 @@ namespace rensano
                     do
                     {
                         _IACTEvents_SinkHelper tmpSink = ((_IACTEvents_SinkHelper)(m_aEventSinkHelpers[tmp]));
-                        if (((tmpSink.m_PropertyChangeDelegate != null) && (tmpSink.m_PropertyChangeDelegate.Equals(handler) != false)))
+                        if (((tmpSink.m_PropertyChangeDelegate != null) && tmpSink.m_PropertyChangeDelegate.Equals(handler)))
                         {
                             m_aEventSinkHelpers.RemoveAt(tmp);
                             m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
@@ -655,7 +655,7 @@ namespace rensano
                     do
                     {
                         _IDeviceEvents_SinkHelper tmpSink = ((_IDeviceEvents_SinkHelper)(m_aEventSinkHelpers[tmp]));
-                        if (((tmpSink.m_StateChangeDelegate != null) && (tmpSink.m_StateChangeDelegate.Equals(handler) != false)))
+                        if (((tmpSink.m_StateChangeDelegate != null) && tmpSink.m_StateChangeDelegate.Equals(handler)))
                         {
                             m_aEventSinkHelpers.RemoveAt(tmp);
                             m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
