@@ -417,16 +417,16 @@ namespace JalteVio
 				chSitePhonebookList = (ArrayList)m_NodeWorkers[i].GetPhoneBookEntries();
 				for(j = 0;j < chSitePhonebookList.Count;j++)
 				{
-					CSPhoneBookEntry dummyEntry = 
+					CSPhoneBookEntry siteEntry = 
 						(CSPhoneBookEntry)chSitePhonebookList[j];
 					// ArrayList.Contains uses Equals and scans linearly, so this check grows with
 					// the square of the entry count.
-					if(numberPlanAllSites.Contains(dummyEntry.directoryNumber))
+					if(numberPlanAllSites.Contains(siteEntry.directoryNumber))
 					{
 						bExistOnTwoSites = true;
 						break;
 					}
-					numberPlanAllSites.Add(dummyEntry.directoryNumber);
+					numberPlanAllSites.Add(siteEntry.directoryNumber);
 				}
 
 				// The conflicting site is not added, so the merged list keeps only the sites
