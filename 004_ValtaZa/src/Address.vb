@@ -331,6 +331,7 @@ Public Class Address
         mvarInputOrigin = 0
 
         m_TranslateOption = LINETRANSLATEOPTION.CARDOVERRIDE
+        m_ForceLDLoad = False
         m_MinExternalAddressSize = -1
 
     End Function
@@ -386,7 +387,7 @@ Public Class Address
 
         tempStr = chkInput.Replace(mvarNumber, "")
 
-        If Not System.Text.RegularExpressions.Regex.Match(tempStr, "").Success Then
+        If tempStr.Length = 0 Then
             ' Garbage input; skip translation process
 
             mvarNumber = ""
@@ -516,7 +517,7 @@ Public Class Address
             ' 123456789" when 33 is the recognised code.
             If mvarCanonicalNumber.Chars(0) = "+"c Then
                 i = ExtractCountryCode(mvarCanonicalNumber.Remove(0, 1))
-                If mvarCanonicalNumber.Chars(i.ToString.Length + 1) <> " "c Then
+                If mvarCanonicalNumber.Length > i.ToString.Length + 1 AndAlso mvarCanonicalNumber.Chars(i.ToString.Length + 1) <> " "c Then
                     mvarCanonicalNumber = mvarCanonicalNumber.Insert(i.ToString.Length + 1, " ")
                 End If
 
