@@ -358,16 +358,16 @@ Imports System.Runtime.InteropServices
         Get
             _Origin = 0
             If mvarOrigin And aocCallOrigin.OriginInternal Then
-                _Origin = _Origin And 2
+                _Origin = _Origin Or 2
             End If
             If mvarOrigin And aocCallOrigin.OriginExternal Then
-                _Origin = _Origin And 4
+                _Origin = _Origin Or 4
             End If
-            If mvarOrigin And aocCallOrigin.OriginInbound Then
-                _Origin = _Origin And 128
+            If (mvarOrigin And aocCallOrigin.OriginOutbound) = 0 Then
+                _Origin = _Origin Or 128
             End If
             If mvarOrigin And aocCallOrigin.OriginOutbound Then
-                _Origin = _Origin And 1
+                _Origin = _Origin Or 1
             End If
         End Get
         Set(ByVal value As Integer)
@@ -661,7 +661,7 @@ Imports System.Runtime.InteropServices
         Dim Result As Integer = -1
         Try
             If mvarState = aocCallStates.CallStateConferenced Then
-                Conference()
+                Result = Conference()
             End If
         Catch ex As Exception
             MyGLog.Add(TorviRen.Assembly.ValtaZa, _
@@ -1232,6 +1232,7 @@ Imports System.Runtime.InteropServices
                         TorviRen.Severity.Information, _
                         TorviRen.Category.Runtime, _
                         "End Function Reconnect")
+        Return Result
 
     End Function
     ''' <summary>
@@ -1491,15 +1492,17 @@ Imports System.Runtime.InteropServices
          TorviRen.Category.Exception, _
          "getCallRecordCapabilities exception occur: " & ex.ToString)
         End Try
-        MyGLog.Add(TorviRen.Assembly.ValtaZa, _
-         TorviRen.Severity.Information, _
-         TorviRen.Category.Runtime, _
-         "Output Argument: CallRecordCapabilities: " & _
-                " startRecord: " & CallRecordCapabilities.startRecord.ToString & _
-                " stopRecord: " & CallRecordCapabilities.stopRecord.ToString & _
-                " pauseRecord: " & CallRecordCapabilities.pauseRecord.ToString & _
-                " continueRecord: " & CallRecordCapabilities.continueRecord.ToString & _
-                " getRecordState: " & CallRecordCapabilities.getRecordState.ToString)
+        If CallRecordCapabilities IsNot Nothing Then
+            MyGLog.Add(TorviRen.Assembly.ValtaZa, _
+             TorviRen.Severity.Information, _
+             TorviRen.Category.Runtime, _
+             "Output Argument: CallRecordCapabilities: " & _
+                    " startRecord: " & CallRecordCapabilities.startRecord.ToString & _
+                    " stopRecord: " & CallRecordCapabilities.stopRecord.ToString & _
+                    " pauseRecord: " & CallRecordCapabilities.pauseRecord.ToString & _
+                    " continueRecord: " & CallRecordCapabilities.continueRecord.ToString & _
+                    " getRecordState: " & CallRecordCapabilities.getRecordState.ToString)
+        End If
         MyGLog.Add(TorviRen.Assembly.ValtaZa, _
           TorviRen.Severity.Information, _
           TorviRen.Category.Runtime, _
@@ -1632,6 +1635,7 @@ Imports System.Runtime.InteropServices
                  TorviRen.Severity.Information, _
                  TorviRen.Category.Runtime, _
                  "End Function ConsultationCall")
+        Return Result
 
 
     End Function
@@ -1836,8 +1840,8 @@ Imports System.Runtime.InteropServices
                     TorviRen.Category.Runtime, _
                     "Begin Sub OnCallChange - CallID: " & CallID.ToString)
 
-        ' A COMException anywhere in this block is swallowed without a log entry; other exceptions
-        ' are logged. Neither reaches the caller.
+        ' A COMException anywhere in this block is logged, as are other exceptions. Neither reaches
+        ' the caller.
         Try
             ' Every bit up to 2048 is set here, so the tests on flags 1, 4, 16 and 1024 below
             ' always pass. Each event is therefore handled as a full change of numbers, state and
@@ -2630,6 +2634,10 @@ Imports System.Runtime.InteropServices
                 End If
             End If
         Catch ex As System.Runtime.InteropServices.COMException
+            MyGLog.Add(TorviRen.Assembly.ValtaZa, _
+               TorviRen.Severity.Exclamation, _
+               TorviRen.Category.Exception, _
+               "OnCallChange COM exception occur: " & ex.ToString)
         Catch ex As Exception
             MyGLog.Add(TorviRen.Assembly.ValtaZa, _
                TorviRen.Severity.Exclamation, _
