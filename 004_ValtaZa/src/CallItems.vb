@@ -74,7 +74,7 @@ Public Class CallItems
             Item = Nothing
 
             ' Replace spaces in key
-            If vntIndexKey.GetType() Is GetType(String) Then
+            If TypeOf vntIndexKey Is String Then
                 vntIndexKey = CStr(vntIndexKey).Replace(" ", "")
             End If
 
@@ -220,6 +220,7 @@ Public Class CallItems
 
         objCallItem = Me.Item(vntIndexKey)
         If Not objCallItem Is Nothing Then
+            If TypeOf vntIndexKey Is String Then vntIndexKey = CStr(vntIndexKey).Replace(" ", "")
             mCol.Remove(vntIndexKey)
             ' Read only to raise PropCount for the removal.
             nbrCalls = Me.Count()
