@@ -58,11 +58,12 @@ Public Class AssemblySettings
       sCurrentDir = System.IO.Path.Combine(System.IO.Directory.GetCurrentDirectory, "valtaZa.dll.config")
 
       Dim xd As New XmlDocument
-      Dim xr As New XmlTextReader(sCurrentDir)
-      ' With no resolver the reader does not fetch external DTDs or entities that the file refers
-      ' to.
-      xr.XmlResolver = Nothing
-      xd.Load(xr)
+      Using xr As New XmlTextReader(sCurrentDir)
+        ' With no resolver the reader does not fetch external DTDs or entities that the file refers
+        ' to.
+        xr.XmlResolver = Nothing
+        xd.Load(xr)
+      End Using
 
       Dim nodeList As XmlNodeList = xd.GetElementsByTagName(ASM_SETTINGS)
 
