@@ -66,7 +66,7 @@ Public Class ProxySettings
             MyGLog.AddSeparatorEnd(GProductId, Severity.Debug, trace)
             ' The default proxy wins over the customized one when both options are on.
             If bAUTOPD Then
-                Dim defaultProxy As New WebProxy()
+                Dim defaultProxy As WebProxy = WebProxy.GetDefaultProxy()
 
                 m_Proxy = New WebProxy(defaultProxy.Address, bByPassLocal)
             ElseIf bProxy Then
@@ -74,7 +74,7 @@ Public Class ProxySettings
                 If strProxyAddress.Length = 0 Then
                     'internet connection without proxy
                 Else
-                    If iProxyPort > -1 Then
+                    If iProxyPort > 0 Then
                         strProxyFull = "http://" & strProxyAddress & ":" & iProxyPort & "/"
                         m_Proxy = New WebProxy(strProxyFull, bByPassLocal)
                     Else
@@ -132,6 +132,7 @@ Public Class ProxySettings
 
                 RaiseEvent ProxyChange(Me, New EventArgs())
             End If
+            Return True
 
         Catch exp As System.Exception
             MyGLog.Add(GProductId, Severity.Warning, ConstError, "Exception thown setting proxy configuration:")
