@@ -277,7 +277,7 @@ Public Class ExtensionItem
         Get
             ' Falls back to LineName while no address has been set. OnUserInformation replaces it
             ' with the number reported by the server.
-            If mvarAddress.Length = 0 Then
+            If String.IsNullOrEmpty(mvarAddress) Then
                 Address = mvarLineName
             Else
                 Address = mvarAddress
@@ -517,7 +517,7 @@ Public Property SwitchEvtPortType() As Integer
         Get
             ' The voice mail number is looked up from the OXO profile only while no number is
             ' known; once a non-empty number is found it is cached.
-            If mvarVMNumber.Length = 0 Then
+            If String.IsNullOrEmpty(mvarVMNumber) Then
                 mvarVMNumber = OxoUserProfile.vmailNumber
             End If
             VMNumber = mvarVMNumber
@@ -1781,6 +1781,7 @@ Public Property ExpectServiceStateNotification() As Boolean
                         Select Case staticstate.forwardState.type
                             Case PhoneService.RallarexForwardType.IMMEDIATE
                                 strOnUncondForwardNewNumber = staticstate.forwardState.targetNumber
+                                RaiseEvent PropertyChange(aocExtensionProperties.PropUncondForward, strOnUncondForwardNewNumber)
                             Case PhoneService.RallarexForwardType.ON_BUSY
                                 strOnBusyForwardNewNumber = staticstate.forwardState.targetNumber
                                 RaiseEvent PropertyChange(aocExtensionProperties.PropOnBusyForward, strOnBusyForwardNewNumber)
