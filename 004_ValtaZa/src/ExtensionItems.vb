@@ -128,6 +128,7 @@ Public Class ExtensionItems
           ' line added gets "3". The collection key is the login, not this value.
           Ext_It.EntryID = CStr(mCol.Count)
         Else
+          Ext_It.Terminate()
           Ext_It = Nothing
         End If
       End If
@@ -235,7 +236,7 @@ Public Class ExtensionItems
     Set(ByVal Value As String)
       ' Val turns the text into a number, so the check is by position. For example, "2" checks
       ' the second line.
-      If Not (mCol.Item(Val(Value)) Is Nothing) Then
+      If Not (Me.Item(Val(Value)) Is Nothing) Then
         mvarPreferredEntryID = Value
       End If
     End Set
@@ -249,7 +250,7 @@ Public Class ExtensionItems
     End Get
     Set(ByVal Value As String)
       ' The string is passed unchanged, so the check is by collection key, which is the login.
-      If Not (mCol.Item(Value) Is Nothing) Then
+      If Not (Me.Item(Value) Is Nothing) Then
         mvarAssociatedEntryID = Value
       End If
     End Set
@@ -306,7 +307,7 @@ Public Class ExtensionItems
     For Each ObjectExtensionItem In mCol
       ' Only the first line with this login is removed.
       If ObjectExtensionItem.UserLogin = UserLogin Then
-        mCol.Remove(ObjectExtensionItem.EntryID)
+        mCol.Remove(ObjectExtensionItem.UserLogin)
         ObjectExtensionItem = Nothing
         Exit Sub
       End If
@@ -317,7 +318,7 @@ Public Class ExtensionItems
   Sub Remove(ByRef ext_it As ExtensionItem)
     ' Nothing is ignored. Otherwise the caller's reference is cleared after removal.
     If Not (ext_it Is Nothing) Then
-      mCol.Remove(ext_it.EntryID)
+      mCol.Remove(ext_it.UserLogin)
       ext_it = Nothing
     End If
   End Sub
