@@ -59,7 +59,7 @@ Public Class IpApi
 
     ' Win32 functions to access the registry and libraries
     Declare Sub CloseTSCIP Lib "UASig.dll" ()
-    Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Long) As Long
+    Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Integer) As Integer
     Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Declare Function InitTSCIP Lib "UASig.dll" (ByVal lMode As Integer, ByVal lCodec As Integer, ByVal spIpAddress As String, ByRef lpSegmentSize As Integer, ByVal hwnd As Integer) As Integer
     Declare Sub LoadAudioProperties Lib "UASig.dll" (ByVal lpAudioFileName As String)
@@ -68,7 +68,7 @@ Public Class IpApi
 
     Declare Sub ReceiveUAMessage Lib "UASig.dll" (ByRef ThreadData2 As Byte, ByRef lThreadLong2 As Integer)
     Declare Function RegCloseKey Lib "advapi32.dll" (ByVal hKey As Integer) As Integer
-    Declare Function RegOpenKeyEx Lib "advapi32.dll" Alias "RegOpenKeyExA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByVal ulOptions As Integer, ByVal samDesired As Integer, ByVal phkResult As Integer) As Integer
+    Declare Function RegOpenKeyEx Lib "advapi32.dll" Alias "RegOpenKeyExA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByVal ulOptions As Integer, ByVal samDesired As Integer, ByRef phkResult As Integer) As Integer
     Declare Function SetStack Lib "UASig.dll" (ByVal lModeStack As Integer) As Integer
     Declare Function TestWave Lib "UASig.dll" (ByVal lWave As Integer) As Integer
     Declare Function VTAIdle Lib "UASig.dll" () As Integer
@@ -396,14 +396,19 @@ Public Class IpApi
 
             If m_bEdnIp Then    ' IP Set
                 ' Initialize the handset
-                m_MyHandset = New brimefen.HandSet
-                ' A nonzero result from Installed(-1) turns the external handset on. Otherwise
-                ' ExtHandSetEnable keeps its current value.
-                iRet = m_MyHandset.Installed(-1)
-                If iRet <> 0 Then
-                    ExtHandSetEnable = True
-                End If
-                If Err.Number = 0 Then
+                Try
+                    m_MyHandset = New brimefen.HandSet
+                    ' A nonzero result from Installed(-1) turns the external handset on. Otherwise
+                    ' ExtHandSetEnable keeps its current value.
+                    iRet = m_MyHandset.Installed(-1)
+                    If iRet <> 0 Then
+                        ExtHandSetEnable = True
+                    End If
+                Catch exHandset As Exception
+                    Log_const.MyGLog.Add(Assembly.IFDial, Severity.Error, Category.CommunicationToLink, "IPSetInit handset exception occurs : " & exHandset.ToString)
+                    m_MyHandset = Nothing
+                End Try
+                If Err.Number = 0 AndAlso m_MyHandset IsNot Nothing Then
                     m_MyHandSetPort = 0
                     ' Start  listening
                     SetExtHandset(ExtHandSetEnable)
@@ -447,7 +452,11 @@ Public Class IpApi
                 ' The poll is unregistered before CloseTSCIP so that no new poll calls
                 ' ReceiveUAMessage on a closed library.
                 If m_IpAPITimerProcHandle IsNot Nothing Then
-                    m_IpAPITimerProcHandle.Unregister(CType(Nothing, Threading.WaitHandle))
+                    Using l_unregistered As New ManualResetEvent(False)
+                        If m_IpAPITimerProcHandle.Unregister(l_unregistered) Then
+                            l_unregistered.WaitOne()
+                        End If
+                    End Using
                     m_IpAPITimerProcHandle = Nothing
                 End If
                 'IP Api close
@@ -465,6 +474,7 @@ Public Class IpApi
                 m_MyHandset = Nothing
             End If
 
+            Return True
         Catch ex As Exception
             Log_const.MyGLog.Add(Assembly.IFDial, Severity.Error, Category.CommunicationToLink, "IPSetClose exception occurs : " & ex.ToString)
         End Try
@@ -785,7 +795,7 @@ Public Class IpApi
             Log_const.MyGLog.Add(Assembly.IFDial, Severity.Error, Category.CommunicationToLink, "Error report : " & theErrReport)
             Log_const.MyGLog.Add(Assembly.IFDial, Severity.Error, Category.CommunicationToLink, "Line         : " & m_Extension.UserLogin)
             Log_const.MyGLog.AddSeparatorEnd(Assembly.IFDial, Severity.Error, Category.CommunicationToLink)
-            MessageBox.Show(theErrDetail & vbCrLf & "  " & theErrReport & " - 0x" & Hex(msgErr) & "  (" & theErrType.ToString() & ")", "Line " & m_Extension.UserLogin, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(theErrDetail & vbCrLf & "  " & theErrReport & " - 0x" & Hex(theErr) & "  (" & theErrType.ToString() & ")", "Line " & m_Extension.UserLogin, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
             Log_const.MyGLog.Add(Assembly.IFDial, Severity.Error, Category.CommunicationToLink, "DisplayError exception occurs : " & ex.ToString())
         End Try
@@ -884,7 +894,7 @@ Public Class IpApi
                     ElseIf (l_call.Capabilities And CallItem.aocCallCapabilities.CallReconnect) <> 0 Then
                         ' this session is held, so call can be retrieved
                         m_bHooKbyHandset = True
-                        l_call.Answer()
+                        l_call.Reconnect()
                         Exit Sub
                     Else ' or else make it available again
                         MyHandset.OnHookHandset()
