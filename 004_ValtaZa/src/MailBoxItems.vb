@@ -26,6 +26,7 @@ Public Class MailBoxItems
     Private mCol As Collection
     Private mvarCount As Int32
     Private mvarAttachment As Attachment
+    Private mGetMessagesFailed As Boolean
 
     <System.Runtime.InteropServices.ComVisible(False)> Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
         Return mCol.GetEnumerator
@@ -246,9 +247,11 @@ Public Class MailBoxItems
     Private Function getMessages() As MessagingService.IMMsgHeader()
         Dim ret As MessagingService.IMMsgHeader() = Nothing
         ' Any failure is logged and yields Nothing.
+        mGetMessagesFailed = False
         Try
             ret = m_Session.getMessages(0, 1000)
         Catch ex As System.Exception
+            mGetMessagesFailed = True
             MyGLog.Add(CType(Assembly.ActMgr, Assembly), CType(Severity.MAJOR, Severity), CType(Category.INTD, Category), _
                        "getMessages exception occur: " & ex.ToString())
         End Try
@@ -256,8 +259,8 @@ Public Class MailBoxItems
     End Function
 
     Public Function UpdateMailBoxItemList()
-        ' Nothing from getMessages, including after a failed call, is treated as an empty mailbox
-        ' and every local entry is removed.
+        ' Nothing from getMessages is treated as an empty mailbox and every local entry is
+        ' removed, unless the call failed, in which case the local list is kept.
         Dim inboxCol As MessagingService.IMMsgHeader() = getMessages()
         Dim inboxTemp As MessagingService.IMMsgHeader = Nothing
         Dim item As MailBoxItem = Nothing
@@ -287,7 +290,7 @@ Public Class MailBoxItems
                     Remove(item.MsgId)
                 End If
             Next item
-        Else
+        ElseIf Not mGetMessagesFailed Then
 
             For Each item In Me
                 Remove(item.MsgId)
@@ -302,7 +305,7 @@ Public Class MailBoxItems
         Try
             ' Only asks the server. The local list changes on the next sync, not here.
             If MsgId IsNot Nothing Then
-                Dim msgToRemove(1) As String
+                Dim msgToRemove(0) As String
                 msgToRemove(0) = String.Copy(MsgId)
 
                 m_Session.deleteMessages(msgToRemove)
@@ -334,9 +337,9 @@ Public Class MailBoxItems
 
     Public Function DeleteAllMessages()
         Try
-            ' Holds Count + 1 slots filled from the top down. With Count = 3, slots 2, 1, 0 get
-            ' the ids in enumeration order and slot 3 stays Nothing.
-            Dim msgToRemove(0 To Count) As String
+            ' Holds Count slots filled from the top down. With Count = 3, slots 2, 1, 0 get
+            ' the ids in enumeration order.
+            Dim msgToRemove(0 To Count - 1) As String
             Dim CurrIdx As Integer = (Count - 1)
             Dim currItem As MailBoxItem
             For Each currItem In Me
