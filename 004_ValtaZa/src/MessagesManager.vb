@@ -95,7 +95,7 @@ Public Class MessagesManager
         ' the last Login call.
         If m_connectionStatus = True Then
             Logout()
-            m_connectionStatus = CBool(Login(m_VMPassword, m_VMNumber))
+            Login(m_VMPassword, m_VMNumber)
         End If
     End Sub
 
