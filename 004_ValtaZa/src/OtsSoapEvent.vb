@@ -518,9 +518,10 @@ Public Class OtsSoapEvent
                 soapEnvelope.Body.RemoveChild(bodyElP)
 
                 'Recopie des elements (tous les fils Xml du element parent) dans le body du message.
-                For Each bodyElC In bodyElP.ChildNodes
+                While bodyElP.FirstChild IsNot Nothing
+                    bodyElC = bodyElP.FirstChild
                     soapEnvelope.Body.AppendChild(bodyElC)
-                Next
+                End While
 
                 MyGLog.Add(TorviRen.Assembly.ValtaZa, TorviRen.Severity.Debug, TorviRen.Category.Comm, Strings_Name)
 
@@ -691,7 +692,7 @@ Public Class OtsSoapEvent
             ' Raised before the abort, so subscribers hear of the drop even with no request open;
             ' the aborted read raises it again.
             SoapEventLinkDown()
-            If Me.myRequestState.request IsNot Nothing Then
+            If Me.myRequestState IsNot Nothing AndAlso Me.myRequestState.request IsNot Nothing Then
                 Me.myRequestState.request.Abort()
             End If
             ' The handler returns only after 5000 ms.
