@@ -1066,7 +1066,7 @@ Namespace PhoneService
         <System.Xml.Serialization.SoapElementAttribute(IsNullable:=true)>  _
         Public Property duration() As Integer
             Get
-                Return CType(Me.durationField,Integer)
+                Return Me.durationField.GetValueOrDefault()
             End Get
             Set
                 Me.durationField = value
