@@ -85,6 +85,7 @@ Imports TorviRen
                 mvarExtensionItems.RemoveAll()
                 mvarExtensionItems = Nothing
             End If
+            oResult = True
         Catch ex As Exception
             MyGLog.Add(Assembly.ValtaZa, Severity.Error, Category.Failure, ex.ToString)
         End Try
