@@ -308,6 +308,7 @@ Namespace Supervision
                             Me.NomadDestination = supervision.Ext1
                         End If
                     Case Else
+                        NewForwardState = NewForwardState And Not DeviceForwardStates.Nomad
                         NewForwardState = NewForwardState And Not DeviceForwardStates.TFO
                 End Select
             Else
