@@ -110,7 +110,7 @@ Namespace Supervision
         ''' The array is new, but the Device objects in it are shared with the collection.
         ''' </summary>
         Public Function GetDevices() As Device()
-            Dim DummyList(m_Device.Count) As Device
+            Dim DummyList(m_Device.Count - 1) As Device
             m_Device.CopyTo(DummyList, 0)
             Return DummyList
         End Function

@@ -100,7 +100,7 @@ Namespace Supervision.Listeners
 					If Not m_site Is Nothing AndAlso Not m_site.Devices Is Nothing Then
 						' The first device's number is the login line. When that device is absent
 						' the list is refreshed and "100" is kept.
-						If Not m_site.Devices.GetDevices()(0) Is Nothing Then
+						If m_site.Devices.Count > 0 Then
 							appLogin.lineNumber = m_site.Devices.GetDevices()(0).Number
 						Else
 							m_site.UpdateDeviceList()
