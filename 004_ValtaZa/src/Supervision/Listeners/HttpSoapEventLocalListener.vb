@@ -42,6 +42,12 @@ Namespace Supervision.Listeners
         ' IDisposable
         Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
             If Not m_disposed Then
+                If disposing Then
+                    If Me.m_bIsConnected Then
+                        UnSubscribe()
+                    End If
+                    service = Nothing
+                End If
                 ' Add code here to release the unmanaged resource.
             End If
             Me.m_disposed = True
@@ -61,6 +67,7 @@ Namespace Supervision.Listeners
             Snapshot()
 
             MyGLog.Add(TorviRen.Assembly.AFBL, TorviRen.Severity.sInfo, TorviRen.Category.cConnection, "Snapshot done for Local Site " & Me.m_site.GUID)
+            Return Me.m_bIsConnected
         End Function
 
 #End Region
@@ -161,6 +168,7 @@ Namespace Supervision.Listeners
 
         Public Function Disconnect() As Boolean Implements IListener.Disconnect
             UnSubscribe()
+            Return Not Me.m_bIsConnected
         End Function
 
         Public Overrides Sub UnSubscribe()
