@@ -166,8 +166,9 @@ Namespace Supervision.Listeners
 		End Sub
 
 		Public Function Disconnect() As Boolean Implements IListener.Disconnect
-			UnSubscribe()
 			EventStopSubscribe()
+			UnSubscribe()
+			Return Not m_bIsConnected
 		End Function
 
 
@@ -339,7 +340,7 @@ Namespace Supervision.Listeners
 						' WaitProc runs after 30000 ms (30 s), or earlier if
 						' m_MonitoringStopTriggerEvt is set. Either way it calls
 						' EventStartSubscribe.
-						monitorTask.Handle = Threading.ThreadPool.RegisterWaitForSingleObject(service.m_MonitoringStopTriggerEvt, AddressOf WaitProc, task, 30000, True)
+						monitorTask.Handle = Threading.ThreadPool.RegisterWaitForSingleObject(service.m_MonitoringStopTriggerEvt, AddressOf WaitProc, monitorTask, 30000, True)
 					End If
 					' EventStartSubscribe creates a channel only when m_soapEvent is Nothing, so
 					' clearing it here lets the reconnect proceed.
