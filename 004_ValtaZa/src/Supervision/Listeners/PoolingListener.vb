@@ -34,19 +34,28 @@ Namespace Supervision.Listeners
 		Public MustOverride Sub UnSupervise()
 
 		''' <summary>
-		''' Creates fresh delegates and unsignaled events on each call, replacing any earlier ones.
+		''' Creates fresh delegates on each call; creates the events once and resets them to unsignaled on later calls.
 		''' </summary>
 		Public Sub StartSynchonize()
 			m_DelegateThreadFinished = New DelegateThreadFinished(AddressOf ThreadFinished)
 			m_DelegateSynchronize = New DelegateSynchronize(AddressOf Synchronize)
 			m_DelegateSupervise = New DelegateSupervise(AddressOf Supervise)
 			m_DelegateUnSupervise = New DelegateUnSupervise(AddressOf UnSupervise)
-			m_EventStopThread = New Threading.ManualResetEvent(False)
-			m_EventThreadStopped = New Threading.ManualResetEvent(False)
-			m_EventConnect = New Threading.ManualResetEvent(False)
-			m_EventConnected = New Threading.ManualResetEvent(False)
-			m_EventDisconnect = New Threading.ManualResetEvent(False)
-			m_EventDisconnected = New Threading.ManualResetEvent(False)
+			If m_EventStopThread Is Nothing Then
+				m_EventStopThread = New Threading.ManualResetEvent(False)
+				m_EventThreadStopped = New Threading.ManualResetEvent(False)
+				m_EventConnect = New Threading.ManualResetEvent(False)
+				m_EventConnected = New Threading.ManualResetEvent(False)
+				m_EventDisconnect = New Threading.ManualResetEvent(False)
+				m_EventDisconnected = New Threading.ManualResetEvent(False)
+			Else
+				m_EventStopThread.Reset()
+				m_EventThreadStopped.Reset()
+				m_EventConnect.Reset()
+				m_EventConnected.Reset()
+				m_EventDisconnect.Reset()
+				m_EventDisconnected.Reset()
+			End If
 		End Sub
 
 		''' <summary>
