@@ -26,6 +26,7 @@ Public Class PoolingLocalListener
         m_site = site
         m_Hostname = m_site.IPAddress
         m_Port = m_site.Port
+        m_WebProxy = proxy
 
         m_supervision = m_site.Supervision
 
