@@ -171,7 +171,10 @@ Public Class PoolingRemoteListener
                                         RaiseEvent ConnectionStatusChangeEventHandler(Me, New ConnectionStatusEventArgs(ConnectionStatus.InService))
                                     Else
                                         Log_const.MyGLog.Add(Assembly.Supervision, Severity.High, Category.failure, "Supervision Listener Connect response error: Code " & SvRes.status.code.ToString & " - Label " & SvRes.status.label & " - Site Name:" & m_site.Name & "/ IP:" & m_site.IPAddress)
+                                        Me.m_xmlApp.logout(Me.m_SessionID)
                                     End If
+                                Else
+                                    Me.m_xmlApp.logout(Me.m_SessionID)
                                 End If
                             Case 5
                                 m_site.UpdateDeviceList()
@@ -258,7 +261,7 @@ Public Class PoolingRemoteListener
                             End If
                         End If
                     Else
-                        Log_const.MyGLog.Add(Assembly.Supervision, Severity.High, Category.failure, "Supervision Listener Disconnect response error: " & "Code " & uSvRes.status.code.ToString & " - Label " & uSvRes.status.label & " - Site Name:" & m_site.Name & "/ IP:" & m_site.IPAddress)
+                        Log_const.MyGLog.Add(Assembly.Supervision, Severity.High, Category.failure, "Supervision Listener Disconnect empty result status - Site Name:" & m_site.Name & "/ IP:" & m_site.IPAddress)
                         Me.m_SessionID = 0
                         m_EventDisconnected.Set()
                         m_EventDisconnect.Reset()
@@ -357,9 +360,11 @@ Public Class PoolingRemoteListener
                                         End If
                                     Next
                                     If bFound = False Then
-                                        ' An unknown number is added as a bare device, and this
-                                        ' entry's data is not applied to it.
-                                        Me.m_site.Devices.AddDevice(New Device("", "", svs.number, m_site))
+                                        ' An unknown number is added as a new device, and this
+                                        ' entry's data is applied to it.
+                                        Dim newSvDevice As New Device("", "", svs.number, m_site)
+                                        Me.m_site.Devices.AddDevice(newSvDevice)
+                                        newSvDevice.UpdateDevice(svs)
                                     End If
 
                                 Next
