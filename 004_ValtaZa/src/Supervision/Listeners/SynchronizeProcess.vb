@@ -34,10 +34,10 @@ Public Class SynchronizeProcess
     Public Sub Run()
 
         Dim bConnectedToServer As Boolean
-        Dim processStart As System.DateTime
+        Dim processStart As System.Diagnostics.Stopwatch
 
         While 1 = 1
-            processStart = DateTime.Now
+            processStart = System.Diagnostics.Stopwatch.StartNew()
 
             If m_EventStop.WaitOne(0, True) Then 'if received event to stop worker thread- reply and end loop.
                 m_EventStopped.Set()
@@ -66,11 +66,10 @@ Public Class SynchronizeProcess
             End If
 
             ' control the execution time (1 sec)
-            Dim processStop As DateTime = DateTime.Now
             ' Paces passes to one second: a 300 ms pass waits 700 ms more. m_EventTimer is never
             ' set, so the wait always runs its full time. A pass over 1000 ms is logged, and the
             ' next pass starts at once.
-            Dim processExecTime As Integer = CInt(processStop.Subtract(processStart).TotalMilliseconds)
+            Dim processExecTime As Integer = CInt(processStart.ElapsedMilliseconds)
 
             If processExecTime > 1000 Then
                 Log_const.MyGLog.Add(Assembly.Supervision, Severity.High, Category.failure, "Listener request done in " & processExecTime.ToString() & " milliseconds!")
