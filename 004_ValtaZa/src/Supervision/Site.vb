@@ -249,7 +249,7 @@ Namespace Supervision
         ''' Reloads the node profile and users, then merges them into the existing devices.
         ''' </summary>
         Public Function UpdateDeviceList() As Boolean
-            InitializeDeviceCollection(True)
+            Return InitializeDeviceCollection(True)
         End Function
 
         Public Property Supervision() As SupervisionManager
@@ -428,7 +428,7 @@ Namespace Supervision
 
                         Next
                     End If
-
+                    Return True
                 End If
 
             Else
@@ -460,57 +460,64 @@ Namespace Supervision
                     End If
                 End If
             End While
-            Select Case CnxMode
-                Case ConnectionMode.Pooling
-                    Select Case m_siteLocation
-                        Case SiteLocation.Local
-                            m_Listener = New PoolingLocalListener(Me, ProxySettings.Proxy)
-                        Case SiteLocation.Remote
-                            m_Listener = New PoolingRemoteListener(Me, ProxySettings.Proxy)
-                    End Select
+            SyncLock m_EventDisconnect
+                If m_EventDisconnect.WaitOne(0, False) Then
+                    ' Disconnect happen: Stop reconnection
+                    Exit Function
+                End If
+                Select Case CnxMode
+                    Case ConnectionMode.Pooling
+                        Select Case m_siteLocation
+                            Case SiteLocation.Local
+                                m_Listener = New PoolingLocalListener(Me, ProxySettings.Proxy)
+                            Case SiteLocation.Remote
+                                m_Listener = New PoolingRemoteListener(Me, ProxySettings.Proxy)
+                        End Select
 
-                Case ConnectionMode.HttpSoapEvent
-                    Select Case m_siteLocation
-                        Case SiteLocation.Local
-                            m_Listener = New HttpSoapEventLocalListener(Me, ProxySettings.Proxy)
-                        Case SiteLocation.Remote
-                            m_Listener = New HttpSoapEventRemoteListener(Me, ProxySettings.Proxy)
-                    End Select
+                    Case ConnectionMode.HttpSoapEvent
+                        Select Case m_siteLocation
+                            Case SiteLocation.Local
+                                m_Listener = New HttpSoapEventLocalListener(Me, ProxySettings.Proxy)
+                            Case SiteLocation.Remote
+                                m_Listener = New HttpSoapEventRemoteListener(Me, ProxySettings.Proxy)
+                        End Select
 
-                ' Simulation loads a test listener by reflection. Load, creation and cast errors
-                ' are only logged, leaving m_Listener Nothing for the fallback below.
-                Case ConnectionMode.Simulation
-                    Dim typ As System.Type = Nothing
-                    Try
-                        Dim myAssembly As System.Reflection.Assembly = System.Reflection.Assembly.Load("SupervisionTestListener, 6.0.1001.0, NEUTRAL, fa3eb569296d0a40")
+                    ' Simulation loads a test listener by reflection. Load, creation and cast errors
+                    ' are only logged, leaving m_Listener Nothing for the fallback below.
+                    Case ConnectionMode.Simulation
+                        Dim typ As System.Type = Nothing
+                        Try
+                            Dim myAssembly As System.Reflection.Assembly = System.Reflection.Assembly.Load("SupervisionTestListener, Version=6.0.1001.0, Culture=neutral, PublicKeyToken=fa3eb569296d0a40")
 
-                        If myAssembly IsNot Nothing Then
-                            typ = myAssembly.GetType("Lormevan.Telephony.Pimphony.SupervisionTestListener.TestListener")
-                        End If
-                    Catch ex As Exception
-                        MyGLog.Add(Assembly.jaltevio_, Severity.Error, Category.Communication, "ListenerConnection exception occur " & ex.ToString)
-                    End Try
-                    Try
-                        Dim retObject As Object
-                        If typ IsNot Nothing Then
-                            retObject = System.Activator.CreateInstance(typ)
-                            m_Listener = DirectCast(retObject, IListener)
-                        End If
-                    Catch ex As Exception
-                        MyGLog.Add(Assembly.jaltevio_, Severity.Error, Category.Communication, "ListenerConnection exception occur " & ex.ToString)
-                    End Try
+                            If myAssembly IsNot Nothing Then
+                                typ = myAssembly.GetType("Lormevan.Telephony.Pimphony.SupervisionTestListener.TestListener")
+                            End If
+                        Catch ex As Exception
+                            MyGLog.Add(Assembly.jaltevio_, Severity.Error, Category.Communication, "ListenerConnection exception occur " & ex.ToString)
+                        End Try
+                        Try
+                            Dim retObject As Object
+                            If typ IsNot Nothing Then
+                                retObject = System.Activator.CreateInstance(typ)
+                                m_Listener = DirectCast(retObject, IListener)
+                            End If
+                        Catch ex As Exception
+                            MyGLog.Add(Assembly.jaltevio_, Severity.Error, Category.Communication, "ListenerConnection exception occur " & ex.ToString)
+                        End Try
 
-                Case Else
-                    Connect = False
-            End Select
+                    Case Else
+                        Connect = False
+                End Select
 
 
-            ' If Listener could not be created create an default listener: Local pooling
-            If m_Listener Is Nothing Then
-                m_Listener = New PoolingLocalListener(Me, Nothing)
-            End If
+                ' If Listener could not be created create an default listener: Local pooling
+                If m_Listener Is Nothing Then
+                    m_Listener = New PoolingLocalListener(Me, Nothing)
+                End If
 
-            m_Listener.Connect()
+                m_Listener.Connect()
+                Return True
+            End SyncLock
         End Function
 
         ''' <summary>
@@ -520,11 +527,13 @@ Namespace Supervision
         ''' </summary>
         Public Function Disconnect() As Boolean
             m_EventDisconnect.Set()
-            If (m_Listener IsNot Nothing) Then
-                m_Listener.Disconnect()
-                m_Listener.Dispose()
-                m_Listener = Nothing
-            End If
+            SyncLock m_EventDisconnect
+                If (m_Listener IsNot Nothing) Then
+                    m_Listener.Disconnect()
+                    m_Listener.Dispose()
+                    m_Listener = Nothing
+                End If
+            End SyncLock
             Return True
         End Function
 
@@ -622,7 +631,7 @@ Namespace Supervision
         ''' </summary>
         Private Sub m_Listener_ConnectionStatus(ByVal sender As Object, ByVal CnxStatus As ConnectionStatusEventArgs) Handles m_Listener.ConnectionStatusChangeEventHandler
             ' Repeat the Connection Status Change Event from Locallistener
-            ConnectionStatus = CnxStatus.ConnectionStatus
+            m_CnxStatus = CnxStatus.ConnectionStatus
             RaiseEvent ConnectionStatusChangeEventHandler(Me, CnxStatus)
         End Sub
 
