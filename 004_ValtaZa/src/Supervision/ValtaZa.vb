@@ -69,9 +69,9 @@ Namespace Supervision
             RaiseEvent Deleted(Me, New SiteEventArgs(site.GUID))
         End Sub
         Public Function GetSites() As Site()
-            ' VB sizes an array by its upper bound, so with 3 sites this array has 4 slots and the
-            ' last one stays Nothing. Callers looping over the result meet a trailing Nothing.
-            Dim retArray(m_Site.Count) As Site
+            ' VB sizes an array by its upper bound, so the bound is Count - 1 to give exactly one
+            ' slot per site.
+            Dim retArray(m_Site.Count - 1) As Site
 
             'this copies the nodes to the array
             m_Site.CopyTo(retArray, 0)
@@ -153,8 +153,7 @@ Namespace Supervision
         End Function
 
         ''' <summary>
-        ''' Nothing assigns the return value, so callers always get False here. One pool task is
-        ''' queued per site, and the sites connect in parallel.
+        ''' Returns True once one pool task is queued per site, and the sites connect in parallel.
         ''' </summary>
         Public Function Connect(ByVal CnxMode As ConnectionMode) As Boolean
             For Each siteX As Site In Me
@@ -168,10 +167,11 @@ Namespace Supervision
                     0, _
                     True)
             Next
+            Return True
         End Function
 
         ''' <summary>
-        ''' Always returns False for the same reason. The Pooling mode is passed only to fill
+        ''' Returns True once the tasks are queued. The Pooling mode is passed only to fill
         ''' TaskInfo, because the Disconnect branch ignores cnxMode.
         ''' </summary>
         Public Function Disconnect() As Boolean
@@ -188,6 +188,7 @@ Namespace Supervision
                     0, _
                     True)
             Next
+            Return True
         End Function
 
         ' This is the task method. It connects or disconnects the selected site.
@@ -328,10 +329,9 @@ Namespace Supervision
         End Sub
 
         Private Sub m_JalteVio_nodeDeletedEventHandler(ByVal sender As Object, ByVal oxoNode As JalteVio.NodeEventArgs) Handles m_JalteVio.nodeDeletedEventHandler
-            ' This loop removes sites while enumerating. SiteEnumerator indexes the live list with
-            ' no version check, so nothing throws, but the site right after a removed one is not
-            ' visited.
-            For Each s As Object In Me
+            ' This loop enumerates a snapshot of the list, so removing a site does not skip the
+            ' one after it.
+            For Each s As Object In m_Site.ToArray()
                 Dim site As Site = CType(s, Site)
                 If (Not site Is Nothing) AndAlso site.GUID.Equals(oxoNode.m_nodeGuid) Then
                     Me.RemoveSite(site)
@@ -386,8 +386,8 @@ Namespace Supervision
 
         Public Function Connect(ByVal bLocalOnly As Boolean) As Boolean
             If Not m_JalteVio Is Nothing Then
-                ' Sites are appended without clearing first, so calling Connect again adds a
-                ' second Site for each node. If the read succeeds but returns no network, the
+                ' A node whose GUID is already in the list is skipped, so calling Connect again
+                ' adds no second Site for it. If the read succeeds but returns no network, the
                 ' method still goes on and returns True.
                 If m_JalteVio.GetNetworkGlobalProperties(bLocalOnly, m_CSNetwork) = CObjectReturnValue.RV_OK Then
                     If Not m_CSNetwork Is Nothing Then
@@ -397,7 +397,10 @@ Namespace Supervision
                             Dim beg As CSNode
                             For Each beg In retArray
                                 If Not beg Is Nothing Then
-                                    PbxList.AddSite(New Site(beg, PbxList))
+                                    Dim newSite As New Site(beg, PbxList)
+                                    If PbxList.GetSiteFromGuid(newSite.GUID) Is Nothing Then
+                                        PbxList.AddSite(newSite)
+                                    End If
                                 End If
                             Next beg
                         End If
@@ -456,6 +459,7 @@ Namespace Supervision
             ' Clears each site's devices and empties the list without raising Deleted, unlike
             ' RemoveSite.
             PbxList.ClearSites()
+            Return True
         End Function
 #End Region
 
