@@ -62,7 +62,7 @@ Public Class XMLServices
 	''' Holds the id delivered by OnStartSubscribeAppResponse; -1 means no application
 	''' subscription.
 	''' </summary>
-	Private m_EventSubscribeID As Long
+	Private m_EventSubscribeID As Long = -1
 
 	''' <summary>RallarexSubscriber Event: Subscribe and Unsubscribe Response</summary>
 	Private Event OnSubscription(ByVal SubscribeID As Long)
