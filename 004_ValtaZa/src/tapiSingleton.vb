@@ -141,7 +141,7 @@ Friend Class TapiSingleton
                             'Get the location:
                             If (m_oLocation.PermanentLocationID = currentID) Then
                                 'The access code for the 'outside line to use' :
-                                mvarOutsideAccess = m_oLocation.LongDistanceAccessCode.ToString
+                                mvarOutsideAccess = m_oLocation.LocalAccessCode.ToString
                                 m_TelephonyOutsideAccess = mvarOutsideAccess
                                 MyGLog.Add(Assembly.framework, Severity.DEBUG, Category.settings, "findTelephonySettings() OutsideAccess: " & mvarOutsideAccess)
 
@@ -160,6 +160,8 @@ Friend Class TapiSingleton
                             End If
                         Next
                     End If
+
+                    If bUseWin32 = False AndAlso mvarOutsideAccess Is Nothing Then Exit Sub
 
                     'Fetch (delete special chars) the LongDistance rule using the TAPI-Country code:
                     pcRemove10 = New Text.RegularExpressions.Regex("([^0-9])", Text.RegularExpressions.RegexOptions.Compiled)
@@ -274,7 +276,7 @@ Friend Class TapiSingleton
                 ' translates "+44 (0) 0". An invalid code surfaces as a COMException.
                 oTranslationInfo = m_oAddressTranslate.TranslateAddress("+" & _CountryCode & " (0) 0", 0, CInt(0))
                 bIsCountryCode_TAPI = True
-            Catch ex As Exception
+            Catch ex As Exception When Not (TypeOf ex Is COMException AndAlso m_oAddressTranslate IsNot Nothing)
                 MyGLog.Add(Assembly.framework, Severity.ERR, Category.call, "IsCountryCode - TAPI Error")
                 bUseWin32 = True
             End Try

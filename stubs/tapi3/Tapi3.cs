@@ -35,7 +35,7 @@ namespace tapi3lib
         public int CountryID { get; internal set; }
         public int CountryCode { get; internal set; }
         public string CityCode { get; internal set; }
-        internal string LocalAccessCode { get; set; }
+        public string LocalAccessCode { get; internal set; }
         public string LongDistanceAccessCode { get; internal set; }
     }
 
