@@ -13,11 +13,12 @@ Public Class Person : Implements IComparable
             Me.cn = _searchResult.Path
             Dim idx1 As Integer = Me.cn.IndexOf("=")
             Dim idx2 As Integer = Me.cn.IndexOf(",")
+            If idx2 <= idx1 Then idx2 = Me.cn.Length
             Dim tmpViewName As String = Me.cn.Substring(idx1 + 1, (idx2 - (idx1 + 1)))
 
             Dim idx3 As Integer = tmpViewName.IndexOf(" ")
             Me.LastName = tmpViewName.Substring(idx3 + 1, tmpViewName.Length - (idx3 + 1))
-            Me.FirstName = tmpViewName.Substring(0, idx3)
+            If idx3 >= 0 Then Me.FirstName = tmpViewName.Substring(0, idx3) Else Me.FirstName = String.Empty
 
         Catch e As Exception
             Trace.WriteLine("LDAPNET::Person::New() : " & e.ToString)
@@ -31,9 +32,9 @@ Public Class Person : Implements IComparable
     Public Function CompareTo(ByVal obj As Object) As Integer Implements System.IComparable.CompareTo
         Dim otherPerson As Person = CType(obj, Person)
         Dim value As Integer
-        value = Me.LastName.CompareTo(otherPerson.LastName)
+        value = String.Compare(Me.LastName, otherPerson.LastName)
         If (value = 0) Then
-            value = Me.FirstName.CompareTo(otherPerson.FirstName)
+            value = String.Compare(Me.FirstName, otherPerson.FirstName)
         End If
         Return value
     End Function
