@@ -441,7 +441,7 @@ Public Class cAppUpdater
                     RaiseEvent EvtUpdateTitle(sMsg1)
                     cUtile.SetValue("Software\Lormevan\4902\AOCPhone\Settings", "CSOnlineUpdateUpdated", "1")
                 Else
-                    cTrace.TraceError(cAppUpdaterException.APP_GENERAL_STRING + "oCheckTaskRes.iError: " + oCheckTaskRes.iError)
+                    cTrace.TraceError(cAppUpdaterException.APP_GENERAL_STRING & "oCheckTaskRes.iError: " & oCheckTaskRes.iError)
                     sMsg1 = cCustomPIMphony.localizer.GetString("1029=The Server is not able to return a valid result. Error response from the Server: {0}", oCheckTaskRes.iError)
                     oEventlog.Write(sMsg1, EventLogEntryType.Error)
 
