@@ -168,9 +168,8 @@ Public Class frmUpdManager
     Private Sub oUpdate_EvtDownloadInProgress(ByVal percent As Integer) Handles oUpdate.EvtDownloadInProgress
         ' Cancel asks for confirmation only after the first progress event has set this flag.
         bDownloadInprogress = True
-        ' Each event moves the bar by its Step, not by the percent value. With the default Step 10
-        ' and Maximum 100, the bar is full after ten events.
-        pbar.PerformStep()
+        ' The bar shows the reported percent value, kept within the bar's range.
+        pbar.Value = Math.Min(Math.Max(percent, pbar.Minimum), pbar.Maximum)
         cmdMulti.Visible = False
         lbQuestion.Text = ""
         If cmdUpdateFolder.Enabled = True Then
