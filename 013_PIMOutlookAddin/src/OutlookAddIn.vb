@@ -398,7 +398,7 @@ Partial Public NotInheritable Class OutlookAddIn
             ' After 16 contact folders it reaches 17, and every further call returns at once
             ' without scanning.
             If ContactFoldersNb > 16 Then
-                SetFolder = E
+                SetFolder = Index
                 Exit Function
             End If
 
