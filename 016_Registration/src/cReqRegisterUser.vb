@@ -120,7 +120,7 @@ Public Class cReqRegisterUser
             If Not tabparam(3) Is Nothing Then
                 CompanyCountry = tabparam(3).ToUpper
             Else
-                CompanyCountry = System.Windows.Forms.Application.CurrentCulture.TwoLetterISOLanguageName.ToUpper
+                CompanyCountry = System.Globalization.RegionInfo.CurrentRegion.TwoLetterISORegionName.ToUpper
             End If
         End If
         CompanyState = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", REG_COMP_STATE)
