@@ -113,6 +113,7 @@ Public Class cWebRegister
                     hr = CheckWebException.Response
 
                     If hr.StatusCode = HttpStatusCode.ProxyAuthenticationRequired Then
+                        hr.Close()
                         ' lookup into registry changes...
                         Dim lusr As String = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyUser")
                         Dim lpwd As String = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD")
@@ -172,6 +173,8 @@ Public Class cWebRegister
             cTrace.TraceInfo("End register user")
 
             cTrace.Terminate()
+
+            pwdForm.Dispose()
         End Try
 
     End Function
