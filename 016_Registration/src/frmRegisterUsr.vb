@@ -491,7 +491,7 @@ Public Class frmRegisterUsr
     End Sub
 
     Private Sub cmdSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSubmit.Click
-        ' The wait cursor is reset by RegisterTask on the register thread when it finishes.
+        ' The wait cursor is reset on the UI thread, at the request of RegisterTask when it finishes.
         Me.Cursor = Cursors.WaitCursor
         StartRegisterTask()
     End Sub
@@ -523,17 +523,23 @@ Public Class frmRegisterUsr
 
         If False = cReq.Init Then
             'register the user
-            LoadInfoFromUI()
+            Me.Invoke(New MethodInvoker(AddressOf LoadInfoFromUI))
             ' The request is saved to the registry before it is sent. The entered data therefore
             ' survives a failed send and is reloaded the next time the form opens.
             oRegisterUser.oReq.SaveAllInReg()
             If True = oRegisterUser.RegisterUser() Then
                 MessageBox.Show(cCustomPIMphony.localizer.GetString("1041=Registration operation completed successfully"), cCustomPIMphony.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Me.Close()
+                Me.Invoke(New MethodInvoker(AddressOf Me.Close))
             End If
         End If
         ' This runs on every path, because cmdSubmit_Click only sets the wait cursor and never
         ' restores it.
+        If Not Me.IsDisposed AndAlso Me.IsHandleCreated Then
+            Me.Invoke(New MethodInvoker(AddressOf ResetCursor))
+        End If
+    End Sub
+
+    Private Sub ResetCursor()
         Me.Cursor = Cursors.Default
     End Sub
 
