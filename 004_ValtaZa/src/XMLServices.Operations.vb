@@ -526,12 +526,11 @@ Partial Public Class XMLServices
                 Dim _newtask As TaskInfo = New TaskInfo()
                 _newtask.service = _task.service
                 ' Resubscribes after 30000 ms (30 s), or sooner if m_MonitoringStopTriggerEvt
-                ' is set. The state passed is _task, not _newtask, so WaitProc unregisters the
-                ' link-down handle. The new wait ends by itself because it runs only once.
+                ' is set. WaitProc then unregisters this wait.
                 _newtask.Handle = System.Threading.ThreadPool.RegisterWaitForSingleObject( _
                 _task.service.m_MonitoringStopTriggerEvt, _
                 New System.Threading.WaitOrTimerCallback(AddressOf WaitProc), _
-                _task, _
+                _newtask, _
                 30000, _
                  True)
             End If
