@@ -503,9 +503,9 @@ Public Class cAppUpdater
 
 
     Private Function CheckForUpdateInternal() As String
+        Dim oFrmPwd As New frmpwd
         Try
 
-            Dim oFrmPwd As New frmpwd
             Dim res As DialogResult
             Dim response As System.Net.HttpWebResponse
             Dim opResponse As String
@@ -554,6 +554,7 @@ Public Class cAppUpdater
                     response = CType(oWebEx.Response, System.Net.HttpWebResponse)
 
                     If response.StatusCode = HttpStatusCode.ProxyAuthenticationRequired Then
+                        response.Close()
                         cTrace.TraceVerbose("S -> C : Check Update - proxy authentification")
                         sUserLogin = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyUser")
                         sPassword = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD")
@@ -580,6 +581,8 @@ Public Class cAppUpdater
             Return opResponse
         Catch ex As Exception
             Throw
+        Finally
+            oFrmPwd.Dispose()
         End Try
     End Function
 
