@@ -63,21 +63,28 @@ Public Class LdapTests
         Return ldap.getNumberOfResultFound()
     End Function
 
+    ''' <summary>The names (cn) of the entries a search finds, in the order getOneEntry gives them.</summary>
+    Private Shared Function Names(ldap As ldapNet.LdapNetCtrl, filter As String) As String()
+        Dim found As New List(Of String)
+        For i = 1 To Search(ldap, filter)
+            found.Add(ldap.getOneEntry().Split({"#@$!&#"}, StringSplitOptions.RemoveEmptyEntries).Single(Function(p) p.StartsWith("cn:")))
+            ldap.findNext()
+        Next
+        Return found.ToArray()
+    End Function
+
     <Fact>
     Public Sub AnonymousSearchBySurnamePrefixReturnsOnlyPeopleWithATelephoneNumberSortedByLastThenFirstName()
         Dim ldap = Connect(Server.Port)
         Assert.Equal(0, ldap.testConnection())
-        Dim names As New List(Of String)
-        For i = 1 To Search(ldap, "(sn=Mar*)")
-            names.Add(ldap.getOneEntry().Split({"#@$!&#"}, StringSplitOptions.RemoveEmptyEntries).Single(Function(p) p.StartsWith("cn:")))
-            ldap.findNext()
-        Next
-        Assert.Equal({"cn:Zoe Marchand", "cn:Anne Martin", "cn:Paul Martin"}, names)
+        Assert.Equal({"cn:Zoe Marchand", "cn:Anne Martin", "cn:Paul Martin"}, Names(ldap, "(sn=Mar*)"))
         ' a filter the server refuses, or one too short to search, finds nothing, not the previous search's people
         For Each fruitless In {"(sn=Mar*", "x"}
             Assert.Equal(3, Search(ldap, "(sn=Mar*)"))
             Assert.Equal(0, Search(ldap, fruitless))
         Next
+        ' a one-word name has no first name, and sorts before the same last name with one
+        Assert.Equal({"cn:Dupont", "cn:Eve Dupont"}, Names(ldap, "(sn=Dup*)"))
     End Sub
 
     <Fact>

@@ -59,6 +59,8 @@ Public Class SupervisionTests
     Public Sub SupervisingTheLocalSiteShowsItsDevicesWithTheirStateAndForward()
         Dim session = NewSession("carol", "3333", True)
         Assert.True(session.Supervision.Connect(True))
+        ' Connecting again adds no site twice.
+        Assert.True(session.Supervision.Connect(True))
         Assert.Equal({"Headquarters", "Branch"}, session.Supervision.PbxList.Cast(Of Site).Select(Function(s) s.Name).ToArray())
         Dim hq = SiteOf(session, "Headquarters")
         Assert.Equal(SiteLocation.Local, hq.Location)

@@ -125,6 +125,11 @@ Public Class TelephonyJobsTests
         Threading.Thread.Sleep(2000)
         Assert.False(w.Has("monitoring"))
         Assert.Equal(ExtensionItem.aocExtensionStates.StateOutOfService, refused.ConnectionState)
+
+        ' Removed by its login, the line leaves the session's lines.
+        Dim lines = Pbx.Sessions(0).ExtensionItems
+        lines.Remove("carol")
+        Assert.Equal(0, lines.Count)
     End Sub
 
     <Fact>
@@ -150,6 +155,8 @@ Public Class TelephonyJobsTests
         Assert.Equal("101", carol.Calls(0).OriginalCallerAddress.DialableNumber)
         carol.Calls(0).Answer()
         WaitFor(Function() alice.Calls(0).State = CallItem.aocCallStates.CallStateConnected, "alice connected")
+        ' A call that is not held can't be reconnected.
+        Assert.Equal(-1, alice.Calls(0).Reconnect())
 
         alice.Calls(0).Hold()
         WaitFor(Function() alice.Calls(0).State = CallItem.aocCallStates.CallStateOnHold, "alice holding")
@@ -203,15 +210,16 @@ Public Class TelephonyJobsTests
     <Fact>
     Public Sub T5_NationalInternationalAndInternalNumbers()
         Dim line = AddLine("carol", "3333")
-        ' a country code's longer probes (3314, 4420, 331, 442; "33 1" reads 331) are refused
-        Dim forms = {"0145000001", "+33145000001", "0044207946000", "+44 20 7946 0000", "+1 (212) 5550100", "103"}.Select(
+        ' a country code's longer probes (3314, 4420, 331, 442; "33 1" reads 331) are refused; a number of
+        ' letters alone has nothing to dial
+        Dim forms = {"0145000001", "+33145000001", "0044207946000", "+44 20 7946 0000", "+1 (212) 5550100", "103", "+5", "xyz"}.Select(
             Function(number)
                 Dim address As New Address
                 line.TranslateAddress(number, address)
                 Return address.CanonicalNumber & ", " & address.DialableNumber
             End Function)
         Assert.Equal({"+33 145000001, 0145000001", "+33 145000001, 0145000001", "+44 207946000, 00044207946000",
-                      "+44 20 7946 0000, 000442079460000", "+1 (212) 5550100, 00012125550100", "103, 103"}, forms)
+                      "+44 20 7946 0000, 000442079460000", "+1 (212) 5550100, 00012125550100", "103, 103", "+5, 5", "xyz, "}, forms)
     End Sub
 
     <Fact>
