@@ -358,16 +358,16 @@ Imports System.Runtime.InteropServices
         Get
             _Origin = 0
             If mvarOrigin And aocCallOrigin.OriginInternal Then
-                _Origin = _Origin Or 2
+                _Origin = _Origin Or ValtaZa.Address.aocAddressCallOrigin.OriginInternal
             End If
             If mvarOrigin And aocCallOrigin.OriginExternal Then
-                _Origin = _Origin Or 4
+                _Origin = _Origin Or ValtaZa.Address.aocAddressCallOrigin.OriginExternal
             End If
             If (mvarOrigin And aocCallOrigin.OriginOutbound) = 0 Then
-                _Origin = _Origin Or 128
+                _Origin = _Origin Or ValtaZa.Address.aocAddressCallOrigin.OriginInbound
             End If
             If mvarOrigin And aocCallOrigin.OriginOutbound Then
-                _Origin = _Origin Or 1
+                _Origin = _Origin Or ValtaZa.Address.aocAddressCallOrigin.OriginOutbound
             End If
         End Get
         Set(ByVal value As Integer)
