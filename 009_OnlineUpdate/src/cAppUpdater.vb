@@ -441,7 +441,7 @@ Public Class cAppUpdater
                     RaiseEvent EvtUpdateTitle(sMsg1)
                     cUtile.SetValue("Software\Lormevan\4902\AOCPhone\Settings", "CSOnlineUpdateUpdated", "1")
                 Else
-                    cTrace.TraceError(cAppUpdaterException.APP_GENERAL_STRING + "oCheckTaskRes.iError: " + oCheckTaskRes.iError)
+                    cTrace.TraceError(cAppUpdaterException.APP_GENERAL_STRING & "oCheckTaskRes.iError: " & oCheckTaskRes.iError)
                     sMsg1 = cCustomPIMphony.localizer.GetString("1029=The Server is not able to return a valid result. Error response from the Server: {0}", oCheckTaskRes.iError)
                     oEventlog.Write(sMsg1, EventLogEntryType.Error)
 
@@ -503,9 +503,9 @@ Public Class cAppUpdater
 
 
     Private Function CheckForUpdateInternal() As String
+        Dim oFrmPwd As New frmpwd
         Try
 
-            Dim oFrmPwd As New frmpwd
             Dim res As DialogResult
             Dim response As System.Net.HttpWebResponse
             Dim opResponse As String
@@ -554,6 +554,7 @@ Public Class cAppUpdater
                     response = CType(oWebEx.Response, System.Net.HttpWebResponse)
 
                     If response.StatusCode = HttpStatusCode.ProxyAuthenticationRequired Then
+                        response.Close()
                         cTrace.TraceVerbose("S -> C : Check Update - proxy authentification")
                         sUserLogin = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyUser")
                         sPassword = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD")
@@ -580,6 +581,8 @@ Public Class cAppUpdater
             Return opResponse
         Catch ex As Exception
             Throw
+        Finally
+            oFrmPwd.Dispose()
         End Try
     End Function
 

@@ -100,7 +100,7 @@ Namespace Supervision.Listeners
 					If Not m_site Is Nothing AndAlso Not m_site.Devices Is Nothing Then
 						' The first device's number is the login line. When that device is absent
 						' the list is refreshed and "100" is kept.
-						If Not m_site.Devices.GetDevices()(0) Is Nothing Then
+						If m_site.Devices.Count > 0 Then
 							appLogin.lineNumber = m_site.Devices.GetDevices()(0).Number
 						Else
 							m_site.UpdateDeviceList()
@@ -166,8 +166,9 @@ Namespace Supervision.Listeners
 		End Sub
 
 		Public Function Disconnect() As Boolean Implements IListener.Disconnect
-			UnSubscribe()
 			EventStopSubscribe()
+			UnSubscribe()
+			Return Not m_bIsConnected
 		End Function
 
 
@@ -339,7 +340,7 @@ Namespace Supervision.Listeners
 						' WaitProc runs after 30000 ms (30 s), or earlier if
 						' m_MonitoringStopTriggerEvt is set. Either way it calls
 						' EventStartSubscribe.
-						monitorTask.Handle = Threading.ThreadPool.RegisterWaitForSingleObject(service.m_MonitoringStopTriggerEvt, AddressOf WaitProc, task, 30000, True)
+						monitorTask.Handle = Threading.ThreadPool.RegisterWaitForSingleObject(service.m_MonitoringStopTriggerEvt, AddressOf WaitProc, monitorTask, 30000, True)
 					End If
 					' EventStartSubscribe creates a channel only when m_soapEvent is Nothing, so
 					' clearing it here lets the reconnect proceed.
