@@ -397,9 +397,12 @@ Namespace Supervision
                             Dim beg As CSNode
                             For Each beg In retArray
                                 If Not beg Is Nothing Then
-                                    Dim newSite As New Site(beg, PbxList)
-                                    If PbxList.GetSiteFromGuid(newSite.GUID) Is Nothing Then
-                                        PbxList.AddSite(newSite)
+                                    ' The node's Guid is read as Site reads it, before a Site
+                                    ' (which loads the node's users) is made for a new node only.
+                                    Dim nodeGuid As String = String.Empty
+                                    Dim nRetcode As Integer
+                                    If beg.ReadPropertyString("Guid", nodeGuid, nRetcode) <> 0 OrElse nRetcode = 0 OrElse PbxList.GetSiteFromGuid(nodeGuid) Is Nothing Then
+                                        PbxList.AddSite(New Site(beg, PbxList))
                                     End If
                                 End If
                             Next beg
