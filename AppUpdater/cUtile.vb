@@ -15,6 +15,24 @@ Public Class cUtile
         Settings(parts).SaveSetting(parts(3), sName, sValue)
     End Sub
 
+    ''' <summary>
+    ''' A secret such as a password, stored encrypted for the current user (ProtectedData); a value
+    ''' that does not decrypt, such as one saved in plain text before, reads as "".
+    ''' </summary>
+    Public Shared Function GetProtectedValue(ByVal sKey As String, ByVal sName As String) As String
+        Try
+            Return System.Text.Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(GetValue(sKey, sName)), Nothing, DataProtectionScope.CurrentUser))
+        Catch ex As FormatException
+            Return ""
+        Catch ex As CryptographicException
+            Return ""
+        End Try
+    End Function
+
+    Public Shared Sub SetProtectedValue(ByVal sKey As String, ByVal sName As String, ByVal sValue As String)
+        SetValue(sKey, sName, Convert.ToBase64String(ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(sValue), Nothing, DataProtectionScope.CurrentUser)))
+    End Sub
+
     ' CRegSettings addresses MSubKey\Company\AppName\Section: the first three parts of the path
     ' and the rest.
     Private Shared Function Settings(ByVal parts() As String) As aocutils.CRegSettings

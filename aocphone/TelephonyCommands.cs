@@ -194,7 +194,7 @@ namespace aocphone
                 MessagesManager box = Line.MessagesManager;
                 MailBoxItems items = box.MailBoxItems;
                 Func<MailBoxItem> item = () => items.ItemByIndex(int.Parse(words[2]));
-                int position = 1;
+                int position = 0;
                 switch (words[1])
                 {
                     case "login":

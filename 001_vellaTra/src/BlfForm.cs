@@ -1020,11 +1020,15 @@ namespace vellaTra
 		}
 
 		/// <summary>
-		/// Unlike PbxList_Added this handler is not marshalled, so it runs on whatever thread
-		/// raises the event.
+		/// Like PbxList_Added this handler is marshalled to the window's thread.
 		/// </summary>
 		private void PbxList_Deleted(object sender, SiteEventArgs e)
 		{
+			if(this.InvokeRequired)
+			{
+				this.Invoke(new ValtaZa.Supervision.SiteCollection.DeletedEventHandler(this.PbxList_Deleted), new object[] { sender, e });
+				return;
+			}
 			m_GLog.Add(Assembly.AOC_BLF, Severity.Info, Category.VALIDATION, this.ToString() + " Event Removed pbx " + e.GUID);
 			Site site;
             

@@ -567,13 +567,14 @@ namespace JalteVio
                 {
                     ChangePassword cPassword = m_phoneServiceFactory.CreateChangePassword();
                     char cChar;
-                    // Only the old password is stripped of characters 0x00 through 0x20, the same
-                    // way LoginUser strips the password it sends. The new password is sent exactly
-                    // as given.
+                    // Both passwords are stripped of characters 0x00 through 0x20, the same way
+                    // LoginUser strips the password it sends, so the new one is the one a later
+                    // login sends.
                     for(int i=0x00;i<=0x20;i++)
                     {
                         cChar = System.Convert.ToChar(i);
                         strOldPassword = System.Text.RegularExpressions.Regex.Replace(strOldPassword, cChar.ToString(), "");
+                        strNewPassword = System.Text.RegularExpressions.Regex.Replace(strNewPassword, cChar.ToString(), "");
                     }
 
                     cPassword.sessionId = m_strSessionId;
@@ -585,6 +586,8 @@ namespace JalteVio
                     if (err == RallarexErrorCode.AOC_SUCCESS)
                     {
                         RallarexTrace.Trace(1, "Change Password OK");
+                        // ReLogin logs in again with the new password.
+                        m_strLoginPwd = strNewPassword;
                     }
                     else
                     {

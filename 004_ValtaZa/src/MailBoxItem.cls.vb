@@ -276,9 +276,8 @@ End Property
 End Property
 
 ''' <summary>
-''' Nothing for an Integer is 0, so the position is written back only when the caller passes a
-''' nonzero value. The returned State stays unchanged if the header is missing or the call
-''' fails.
+''' The position is written back to Position. The returned State stays unchanged if the header
+''' is missing or the call fails.
 ''' </summary>
 <ComVisible(True)> Public Function Play(Optional ByRef Position As Integer = Nothing) As MessagesManager.aocMessageItemState
     MyGLog.Add(Assembly.Internal, Severity.D_INFO, Category.General, "Begin Function Play")
@@ -292,9 +291,7 @@ End Property
                 ' Assigning through the property, not the field, raises StateChanged.
                 State = reponse.state
 
-                If Position <> Nothing Then
-                    Position = reponse.position
-                End If
+                Position = reponse.position
             End If
         End If
 
@@ -325,7 +322,7 @@ End Function
 End Function
 
 ''' <summary>
-''' The position is written back under the same nonzero rule as Play.
+''' The position is written back to Position, as in Play.
 ''' </summary>
 <ComVisible(True)> Public Function Pause(Optional ByRef Position As Integer = Nothing) As MessagesManager.aocMessageItemState
     Dim reponse As MessagingService.IMPauseResult = Nothing
@@ -334,9 +331,7 @@ End Function
         reponse = m_Session.pause()
         State = reponse.state
 
-        If Position <> Nothing Then
-            Position = reponse.position
-        End If
+        Position = reponse.position
 
     Catch ex As Exception
         MyGLog.Add(Assembly.Internal, Severity.D_WARNING, Category.Exception, "Pause exception occur: " + ex.ToString())
@@ -352,9 +347,7 @@ End Function
         reponse = m_Session.fastforward()
         State = reponse.state
 
-        If Position <> Nothing Then
-            Position = reponse.position
-        End If
+        Position = reponse.position
 
     Catch ex As Exception
         MyGLog.Add(Assembly.Internal, Severity.D_WARNING, Category.Exception, "Fastforward exception occur: " + ex.ToString())
@@ -370,9 +363,7 @@ End Function
         reponse = m_Session.fastbackward()
         State = reponse.state
 
-        If Position <> Nothing Then
-            Position = reponse.position
-        End If
+        Position = reponse.position
 
     Catch ex As Exception
         MyGLog.Add(Assembly.Internal, Severity.D_WARNING, Category.Exception, "Fastbackward exception occur: " + ex.ToString())

@@ -101,11 +101,7 @@ Imports TorviRen
             If Not Me.MsgHeader Is Nothing Then
                 IMPlayResult = m_Session.play("")
                 State = IMPlayResult.state
-                ' Position is an Integer, so Nothing means zero. Position is written back only
-                ' when the caller passed a nonzero value.
-                If Not Position = Nothing Then
-                    Position = IMPlayResult.position
-                End If
+                Position = IMPlayResult.position
             End If
         Catch ex As Exception
             MyGLog.Add(Assembly.ValtaZa, Severity.Error, Category.Failure, "Play exception occur: " + ex.ToString)
@@ -133,10 +129,7 @@ Imports TorviRen
 
             IMPauseResult = m_Session.pause()
             State = IMPauseResult.state
-            ' Same rule as Play: a zero or omitted Position is left untouched.
-            If Not Position = Nothing Then
-                Position = IMPauseResult.position
-            End If
+            Position = IMPauseResult.position
         Catch ex As Exception
             MyGLog.Add(Assembly.ValtaZa, Severity.Error, Category.Failure, "Pause exception occur: " + ex.ToString)
         End Try

@@ -30,8 +30,8 @@ namespace almeVel
         }
 
         /// <summary>
-        /// Returns an empty string when no config could be loaded, so callers can test Length or
-        /// Equals without first checking for a missing file.
+        /// Returns an empty string when no config could be loaded or the key is missing, so callers
+        /// can test Length or Equals without first checking for a missing file or key.
         /// </summary>
         public string this[string key]
         {
@@ -44,7 +44,7 @@ namespace almeVel
                 }
                 else
                 {
-                    result = Conversions.ToString(this.settings[key]);
+                    result = Conversions.ToString(this.settings[key]) ?? string.Empty;
                 }
                 return result;
             }

@@ -171,11 +171,11 @@ namespace almeVel
                     Double number = 100.0;
                     // Bytes per progress step. Example: ContentLength 50000 with StepPercentage 10
                     // gives 50000 / 100 × 10 = 5000 bytes. When the server sends no length,
-                    // ContentLength is -1, the step rounds to 0, and every read raises a progress
-                    // event.
+                    // ContentLength is -1 and no step can be worked out, so only the final
+                    // progress event is raised.
                     double rawStep = contentLength / number * stepPercentage;
                     double roundedStep = Math.Round(rawStep);
-                    stepBytes = (long)Math.Round(roundedStep);
+                    stepBytes = contentLength < 0 ? long.MaxValue : (long)Math.Round(roundedStep);
                     stream = httpWebResponse.GetResponseStream();
                     Random random = new Random();
                     string localFile = this.mstrLocalFile;

@@ -531,7 +531,7 @@ Public Class cAppUpdater
                         cTrace.TraceVerbose("Check Update : save proxy settings")
                         cUtile.SetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyRemind", "1")
                         cUtile.SetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyUser", oFrmPwd.txtlogin.Text)
-                        cUtile.SetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD", oFrmPwd.txtpwd.Text)
+                        cUtile.SetProtectedValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD", oFrmPwd.txtpwd.Text)
                     End If
 
                     Exit Do
@@ -557,7 +557,7 @@ Public Class cAppUpdater
                         response.Close()
                         cTrace.TraceVerbose("S -> C : Check Update - proxy authentification")
                         sUserLogin = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyUser")
-                        sPassword = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD")
+                        sPassword = cUtile.GetProtectedValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD")
                         sProxyRemind = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyRemind")
                         If sUserLogin = "" Or sPassword = "" Or Not sProxyRemind = "1" Or retry >= 2 Then
                             res = oFrmPwd.ShowDialog(oUpdateManager)

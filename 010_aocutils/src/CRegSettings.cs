@@ -82,9 +82,9 @@ namespace aocutils
             m_HKey = defHKey;
             m_MSubKey = defMSubKey;
             m_Company = defCompany;
-            // The application name defaults to the executing assembly's ProductName, so the path
-            // depends on the build's version resource.
-            m_AppName = FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly().Location).ProductName;
+            // The application name defaults to the host application's ProductName (this library's
+            // own where the host is not a .NET program), so the path depends on its version resource.
+            m_AppName = FileVersionInfo.GetVersionInfo((Assembly.GetEntryAssembly() ?? Assembly.GetExecutingAssembly()).Location).ProductName;
             SubKeyNew();
         }
 
@@ -180,7 +180,7 @@ namespace aocutils
                 }
                 else
                 {
-                    m_AppName = FileVersionInfo.GetVersionInfo(Assembly.GetExecutingAssembly().Location).ProductName;
+                    m_AppName = FileVersionInfo.GetVersionInfo((Assembly.GetEntryAssembly() ?? Assembly.GetExecutingAssembly()).Location).ProductName;
                 }
                 SubKeyNew();
             }
@@ -254,12 +254,12 @@ namespace aocutils
                 }
                 else
                 {
-                    // With no Key, Section is treated as a value name directly under the
-                    // application key, not as a subkey. No subkey is removed here.
+                    // With no Key, the Section subkey of the application key is removed with
+                    // all its values.
                     Microsoft.Win32.RegistryKey appKey = rKey.OpenSubKey(SubKey(""), true);
                     if (appKey != null)
                     {
-                        appKey.DeleteValue(Section);
+                        appKey.DeleteSubKeyTree(Section);
                         appKey.Close();
                     }
                 }
@@ -307,7 +307,7 @@ namespace aocutils
             else
             {
                 Microsoft.Win32.RegistryKey appKey = rKey.OpenSubKey(SubKey(""), true);
-                appKey.DeleteValue(Section);
+                appKey.DeleteSubKeyTree(Section);
                 appKey.Close();
 
             }
@@ -322,8 +322,8 @@ namespace aocutils
         {
             bool IsUserAdmin = false;
             Microsoft.Win32.RegistryKey rKey = null;
-            // This uses the current m_HKey; the hKey, AppName and Section parameters are not used.
-            convertWIN322NETRegistryKey((CST_HKEY)m_HKey, ref rKey);
+            // This checks the hive given by hKey; the AppName and Section parameters are not used.
+            convertWIN322NETRegistryKey((CST_HKEY)hKey, ref rKey);
             try
             {
 

@@ -192,7 +192,7 @@ namespace PIMPhony.ActPlugin
             }
 
             // If no contact was current when the state was saved, the saved value is empty. It
-            // fails to parse, nothing is restored, and the saved value is kept.
+            // fails to parse, nothing is restored, and the sequence ends.
             Guid newId = Guid.Empty;
             try {
                 newId = new Guid(prevContact);
@@ -202,6 +202,7 @@ namespace PIMPhony.ActPlugin
 
             if ((newId == Guid.Empty)) {
                 // no contact ID given, abort
+                prevContact = null;
                 return;
             }
 

@@ -76,7 +76,7 @@ Public Class cWebRegister
 
                         cUtile.SetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyRemind", "1")
                         cUtile.SetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyUser", pwdForm.txtlogin.Text)
-                        cUtile.SetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD", pwdForm.txtpwd.Text)
+                        cUtile.SetProtectedValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD", pwdForm.txtpwd.Text)
 
                     End If
 
@@ -116,7 +116,7 @@ Public Class cWebRegister
                         hr.Close()
                         ' lookup into registry changes...
                         Dim lusr As String = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyUser")
-                        Dim lpwd As String = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD")
+                        Dim lpwd As String = cUtile.GetProtectedValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyMPD")
                         Dim lrm As String = cUtile.GetValue("Software\Lormevan\4902\AOCPhone\Settings", "OnlineUpdateProxyRemind")
 
                         If Len(lusr) = 0 Or Len(lpwd) = 0 Or lrm <> "1" Or retryProxyAuth >= 2 Then

@@ -192,13 +192,17 @@ namespace BackEnd.Tests
                     Assert.Contains("Annex", sites.GetList().Cast<string>());
                     WaitFor(() => addSite.IsDisposed);
 
-                    // Removing it takes its cards away.
+                    // Removing it takes its cards away, on the thread of the window (created here, as when shown).
+                    Assert.NotEqual(IntPtr.Zero, form.Handle);
+                    int removedOn = 0;
+                    form.Controls.OfType<TabControl>().Single().VisibleChanged += (sender, e) => removedOn = Thread.CurrentThread.ManagedThreadId;
                     sites.SelectedItem = "Annex";
                     using (AnswerAdminLogin("admin", "pbxadmin"))
                     {
                         sites.ContextMenu.MenuItems[3].PerformClick();
                     }
                     WaitFor(() => form.FindUserFromEdn("401", "6f1c2a40-0003-4c1e-9a51-0000000000c3") == null);
+                    Assert.Equal(Thread.CurrentThread.ManagedThreadId, removedOn);
                 }
                 finally
                 {

@@ -69,14 +69,17 @@ namespace BackEnd.Tests
         public void PasswordChangeHoldsForTheNextLoginAndWrongPasswordsAreRefused()
         {
             CaocCentralServices cs = Login();
-            Assert.Equal(0, cs.ChangePassword("1111", "2468"));
+            // the space goes, as a login drops it; a session the PBX no longer knows is opened again with the new password
+            Assert.Equal(0, cs.ChangePassword("1111", "24 68"));
+            Assert.Equal(0, cs.SetSessionId("expired"));
+            Assert.Equal(0, cs.GetUserProperties());
             Assert.Equal(0, cs.LogoutUser());
 
             CaocCentralServices other = new CaocCentralServices();
             Assert.Equal(0, other.SetConnectionParameters2(pbx.Block + "1", pbx.Port, false, 10000));
             Assert.Equal(GallaRen.RallarexError.REJ_INCORRECT_PASSWORD, other.LoginUser("alice", "1111"));
             Assert.Equal(GallaRen.RallarexError.REJ_UNKNOWN_USER, other.LoginUser("nobody", "1111"));
-            Assert.Equal(0, other.LoginUser("alice", "2468"));
+            Assert.Equal(0, other.LoginUser("alice", "24 68"));
 
             CSAsyncLogin login = new CSAsyncLogin();
             login.Login(other, "bob", "2222");

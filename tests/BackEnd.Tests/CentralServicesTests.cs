@@ -10,7 +10,7 @@ namespace BackEnd.Tests
         /// <summary>
         /// A loopback port with nothing listening on it.
         /// </summary>
-        static int FreePort()
+        internal static int FreePort()
         {
             TcpListener listener = new TcpListener(IPAddress.Loopback, 0);
             listener.Start();

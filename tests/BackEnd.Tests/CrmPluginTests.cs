@@ -82,6 +82,25 @@ namespace BackEnd.Tests
         }
 
         [Fact]
+        public void CloseContactAfterAShowWithNoCurrentContactLetsTheNextShowBeUndone()
+        {
+            Contact selected;
+            using (ActApplication app = Host(out selected)) {
+                Contact other = app.ActFramework.Contacts.CreateContact();
+                other.Update();
+                string id = other.ID.ToString();
+                app.ApplicationState.CurrentContact = null;
+                Crm().ShowContact(ref id);
+                Crm().CloseContact(ref id);
+
+                app.ApplicationState.CurrentContact = selected;
+                Crm().ShowContact(ref id);
+                Crm().CloseContact(ref id);
+                Assert.Same(selected, app.ApplicationState.CurrentContact);
+            }
+        }
+
+        [Fact]
         public void ShowContactOfAnUnknownIdChangesNothing()
         {
             Contact selected;

@@ -1,5 +1,8 @@
 using System;
+using System.Collections.Concurrent;
 using System.IO;
+using System.Net;
+using System.Threading;
 using aocutils;
 using Microsoft.Practices.EnterpriseLibrary.Logging;
 using TorviRen;
@@ -68,6 +71,51 @@ namespace BackEnd.Tests
 
             settings.DeleteSetting(section, "Name");
             Assert.Equal("none", settings.GetSetting(section, "Name", "none"));
+
+            // no key: the whole section goes
+            settings.DeleteSetting(section);
+            Assert.Equal("none", settings.GetSetting(section, "Number", "none"));
+        }
+
+        [Fact]
+        public void DownloadWithoutALengthAndWithAProxySettingMissingCompletesWithinAHundredPercent()
+        {
+            // the server sends the body in chunks, with no length
+            string url = "http://127.0.0.1:" + CentralServicesTests.FreePort() + "/";
+            string config = Path.Combine(Directory.GetCurrentDirectory(), "almeVel.dll.config");
+            string file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"));
+            File.WriteAllText(config, "<configuration><assemblySettings><add key=\"usecustomizedproxy\" value=\"false\" /></assemblySettings></configuration>");
+            using (HttpListener server = new HttpListener())
+            {
+                server.Prefixes.Add(url);
+                server.Start();
+                server.BeginGetContext(request =>
+                {
+                    HttpListenerResponse response = server.EndGetContext(request).Response;
+                    response.SendChunked = true;
+                    response.OutputStream.Write(new byte[30000], 0, 30000);
+                    response.Close();
+                }, null);
+                almeVel.httpTransfer transfer = new almeVel.httpTransfer();
+                ConcurrentQueue<int> percents = new ConcurrentQueue<int>();
+                almeVel.httpTransfer.dlResult result = almeVel.httpTransfer.dlResult.dlError;
+                ManualResetEventSlim done = new ManualResetEventSlim();
+                transfer.EvtDownloadInProgress += percent => percents.Enqueue(percent);
+                transfer.EvtDownloadCompleted += completed => { result = completed; done.Set(); };
+                try
+                {
+                    transfer.StartDownload(url + "setup.msi", file);
+                    Assert.True(done.Wait(30000));
+                    Assert.Equal(almeVel.httpTransfer.dlResult.dlOK, result);
+                    Assert.Equal(30000, new FileInfo(file).Length);
+                    Assert.All(percents, percent => Assert.InRange(percent, 0, 100));
+                }
+                finally
+                {
+                    File.Delete(config);
+                    File.Delete(file);
+                }
+            }
         }
     }
 }

@@ -245,6 +245,9 @@ Public Class TelephonyJobsTests
         Assert.Equal("101", message.CallerNb)
         Assert.True(message.UnRead)
         Assert.Equal(MessagesManager.aocMessageItemState.Play, message.Play())
+        Dim position As Integer
+        Assert.Equal(MessagesManager.aocMessageItemState.PlayPaused, message.Pause(position))
+        Assert.Equal(1, position)
         items.UpdateMailBoxItemList()
         Assert.False(items.ItemByIndex(1).UnRead)
         items.DeleteMessage(message.MsgId)

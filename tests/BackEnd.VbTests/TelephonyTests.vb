@@ -20,4 +20,16 @@ Public Class TelephonyTests
         Assert.Null(line)
         Assert.Equal(0, lines.Count)
     End Sub
+
+    <Fact>
+    Public Sub ProxyIsBuiltFromASettingsFileThatLacksSomeKeys()
+        ' valtaZa.dll.config in the current directory, without usedefaultproxy and bypasslocal
+        Dim config = Path.Combine(Directory.GetCurrentDirectory(), "valtaZa.dll.config")
+        File.WriteAllText(config, "<configuration><assemblySettings><add key=""usecustomizedproxy"" value=""true"" /><add key=""proxyaddress"" value=""127.0.0.1"" /><add key=""proxyport"" value=""3128"" /></assemblySettings></configuration>")
+        Try
+            Assert.Equal(New Uri("http://127.0.0.1:3128/"), New ValtaZa.Configuration.ProxySettings().Proxy.Address)
+        Finally
+            File.Delete(config)
+        End Try
+    End Sub
 End Class

@@ -24,7 +24,7 @@ Public Class AssemblySettings
       Dim value As String = String.Empty
 
       If Not settings Is Nothing Then
-        value = CStr(settings(key))
+        value = If(CStr(settings(key)), String.Empty)
       End If
 
       Item = value
